@@ -1,0 +1,4 @@
+Partial Class frmFerraillage
+    Inherits System.Windows.Forms.Form
+
+End Class
