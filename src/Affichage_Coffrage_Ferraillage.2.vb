@@ -117,10 +117,10 @@ Partial Module Affichage_Coffrage_Ferraillage
                     ' and the loop does not end.
                     Do
                         g.DrawLine(mypen, XB, len1, XB, len2)
-                        g.DrawLine(mypen, XB + red * .Prefa_TS_joint.LacierY(0), len1, XB + red * .Prefa_TS_joint.LacierY(0), len2)
+                        g.DrawLine(mypen, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len1, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len2)
                         ' The diagonal across each module is what marks it as welded mesh on the
                         ' plan.
-                        g.DrawLine(mypen, XB, len2, XB + red * .Prefa_TS_joint.LacierY(0), len1)
+                        g.DrawLine(mypen, XB, len2, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len1)
                         XB = XB + red * .Prefa_TS_joint.LacierY(0)
 
                     Loop While XB + red * .Prefa_TS_joint.LacierY(0) < YB
@@ -217,9 +217,9 @@ Partial Module Affichage_Coffrage_Ferraillage
                     len2 = YA + red * .Prefa_TS_RiveLaterale.X2acier
                     Do
                         g.DrawLine(mypen, XB, len1, XB, len2)
-                        g.DrawLine(mypen, XB + red * .Prefa_TS_joint.LacierY(0), len1, XB + red * .Prefa_TS_joint.LacierY(0), len2)
+                        g.DrawLine(mypen, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len1, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len2)
 
-                        g.DrawLine(mypen, XB, len2, XB + red * .Prefa_TS_joint.LacierY(0), len1)
+                        g.DrawLine(mypen, XB, len2, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len1)
                         XB = XB + red * .Prefa_TS_joint.LacierY(0)
 
                     Loop While XB + red * .Prefa_TS_joint.LacierY(0) < YB
@@ -234,10 +234,10 @@ Partial Module Affichage_Coffrage_Ferraillage
 
 
                     'Cercle
-                    g.FillEllipse(Brushes.White, XB - red * .Prefa_TS_joint.LacierY(0) / 2 - 10, len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2, 20, 20)
+                    g.FillEllipse(Brushes.White, CSng(XB - red * .Prefa_TS_joint.LacierY(0) / 2 - 10), CSng(len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2), 20, 20)
                     ' The circle sits half a module left of the last module's end and halfway down
                     ' the part inside the span.
-                    g.DrawEllipse(mypen, XB - red * .Prefa_TS_joint.LacierY(0) / 2 - 10, len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2, 20, 20)
+                    g.DrawEllipse(mypen, CSng(XB - red * .Prefa_TS_joint.LacierY(0) / 2 - 10), CSng(len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2), 20, 20)
 
                     'Chiffre
                     s = numero_pan1.ToString("#")
@@ -247,8 +247,8 @@ Partial Module Affichage_Coffrage_Ferraillage
                     If .Prefa_TS_RiveLaterale.LacierY.Count = 2 Then
                         XB = YB - red * .Prefa_TS_joint.LacierY(1) / 2
                         'Cercle
-                        g.FillEllipse(Brushes.White, XB + 10, len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2, 20, 20)
-                        g.DrawEllipse(mypen, XB + 10, len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2, 20, 20)
+                        g.FillEllipse(Brushes.White, CSng(XB + 10), CSng(len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2), 20, 20)
+                        g.DrawEllipse(mypen, CSng(XB + 10), CSng(len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2), 20, 20)
                         'Chiffre
                         s = numero_pan2.ToString("#")
                         x1 = g.MeasureString(s, myFont)
@@ -286,8 +286,8 @@ Partial Module Affichage_Coffrage_Ferraillage
                     Do
 
                         g.DrawLine(mypen, XB, len1, XB, len2)
-                        g.DrawLine(mypen, XB + red * .Prefa_TS_joint.LacierY(0), len1, XB + red * .Prefa_TS_joint.LacierY(0), len2)
-                        g.DrawLine(mypen, XB, len2, XB + red * .Prefa_TS_joint.LacierY(0), len1)
+                        g.DrawLine(mypen, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len1, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len2)
+                        g.DrawLine(mypen, XB, len2, CSng(XB + red * .Prefa_TS_joint.LacierY(0)), len1)
                         XB = XB + red * .Prefa_TS_joint.LacierY(0)
 
                     Loop While XB + red * .Prefa_TS_joint.LacierY(0) < YB
@@ -301,8 +301,8 @@ Partial Module Affichage_Coffrage_Ferraillage
 
 
                     'Cercle
-                    g.FillEllipse(Brushes.White, XB - red * .Prefa_TS_joint.LacierY(0) / 2 - 10, len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2, 20, 20)
-                    g.DrawEllipse(mypen, XB - red * .Prefa_TS_joint.LacierY(0) / 2 - 10, len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2, 20, 20)
+                    g.FillEllipse(Brushes.White, CSng(XB - red * .Prefa_TS_joint.LacierY(0) / 2 - 10), CSng(len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2), 20, 20)
+                    g.DrawEllipse(mypen, CSng(XB - red * .Prefa_TS_joint.LacierY(0) / 2 - 10), CSng(len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2), 20, 20)
 
                     'Chiffre
                     s = numero_pan1.ToString("#")
@@ -312,8 +312,8 @@ Partial Module Affichage_Coffrage_Ferraillage
                     If .Prefa_TS_RiveLaterale.LacierY.Count = 2 Then
                         XB = YB - red * .Prefa_TS_joint.LacierY(1) / 2
                         'Cercle
-                        g.FillEllipse(Brushes.White, XB + 10, len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2, 20, 20)
-                        g.DrawEllipse(mypen, XB + 10, len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2, 20, 20)
+                        g.FillEllipse(Brushes.White, CSng(XB + 10), CSng(len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2), 20, 20)
+                        g.DrawEllipse(mypen, CSng(XB + 10), CSng(len2 - red * .Prefa_TS_RiveLaterale.X2acier / 2), 20, 20)
                         'Chiffre
                         s = numero_pan2.ToString("#")
                         x1 = g.MeasureString(s, myFont)
@@ -362,8 +362,8 @@ Partial Module Affichage_Coffrage_Ferraillage
                         For i = 1 To pan._Tremie(j - 1)._HA_Ly.nbar
                             ' Each opening's bars are pushed out by 3 px times its index j, so
                             ' bars of different openings do not overlap.
-                            g.DrawLine(Pen_AX, XB - j * 3, YB + Len2 - red * pan._Tremie(j - 1)._HA_Ly.Lacier1 / 2, XB - j * 3, YB + Len2 + red * pan._Tremie(j - 1)._HA_Ly.Lacier1 / 2)  '
-                            g.DrawLine(Pen_AX, XB + 2 * Len1 + j * 3, YB + Len2 - red * pan._Tremie(j - 1)._HA_Ly.Lacier1 / 2, XB + 2 * Len1 + j * 3, YB + Len2 + red * pan._Tremie(j - 1)._HA_Ly.Lacier1 / 2)  '
+                            g.DrawLine(Pen_AX, CSng(XB - j * 3), CSng(YB + Len2 - red * pan._Tremie(j - 1)._HA_Ly.Lacier1 / 2), CSng(XB - j * 3), CSng(YB + Len2 + red * pan._Tremie(j - 1)._HA_Ly.Lacier1 / 2))  '
+                            g.DrawLine(Pen_AX, CSng(XB + 2 * Len1 + j * 3), CSng(YB + Len2 - red * pan._Tremie(j - 1)._HA_Ly.Lacier1 / 2), CSng(XB + 2 * Len1 + j * 3), CSng(YB + Len2 + red * pan._Tremie(j - 1)._HA_Ly.Lacier1 / 2))  '
                             '
                             s = "R2_" & (PlanCont.IndexOf(pan) + 1).ToString() & "_" & j.ToString("#")
                             x1 = g.MeasureString(s, myFont)
@@ -376,11 +376,11 @@ Partial Module Affichage_Coffrage_Ferraillage
                             ' plus anchorage L13acier at both ends. Otherwise it is centred on the
                             ' opening.
                             If pan._Tremie(j - 1)._HA_Lx.Lacier1 >= pan.Lx Then
-                                g.DrawLine(Pen_AX, XA - red * pan._Tremie(j - 1)._HA_Lx.L13acier, YB - j * 3, XA + red * (pan.Lx + pan._Tremie(j - 1)._HA_Lx.L13acier), YB - j * 3)
-                                g.DrawLine(Pen_AX, XA - red * pan._Tremie(j - 1)._HA_Lx.L13acier, YB + 2 * Len2 + j * 3, XA + red * (pan.Lx + pan._Tremie(j - 1)._HA_Lx.L13acier), YB + 2 * Len2 + j * 3)
+                                g.DrawLine(Pen_AX, CSng(XA - red * pan._Tremie(j - 1)._HA_Lx.L13acier), CSng(YB - j * 3), CSng(XA + red * (pan.Lx + pan._Tremie(j - 1)._HA_Lx.L13acier)), CSng(YB - j * 3))
+                                g.DrawLine(Pen_AX, CSng(XA - red * pan._Tremie(j - 1)._HA_Lx.L13acier), CSng(YB + 2 * Len2 + j * 3), CSng(XA + red * (pan.Lx + pan._Tremie(j - 1)._HA_Lx.L13acier)), CSng(YB + 2 * Len2 + j * 3))
                             Else
-                                g.DrawLine(Pen_AX, XB + Len1 - red * pan._Tremie(j - 1)._HA_Lx.Lacier1 / 2, YB - j * 3, XB + Len1 + red * pan._Tremie(j - 1)._HA_Lx.Lacier1 / 2, YB - j * 3)  '
-                                g.DrawLine(Pen_AX, XB + Len1 - red * pan._Tremie(j - 1)._HA_Lx.Lacier1 / 2, YB + 2 * Len2 + j * 3, XB + Len1 + red * pan._Tremie(j - 1)._HA_Lx.Lacier1 / 2, YB + 2 * Len2 + j * 3)  '
+                                g.DrawLine(Pen_AX, CSng(XB + Len1 - red * pan._Tremie(j - 1)._HA_Lx.Lacier1 / 2), CSng(YB - j * 3), CSng(XB + Len1 + red * pan._Tremie(j - 1)._HA_Lx.Lacier1 / 2), CSng(YB - j * 3))  '
+                                g.DrawLine(Pen_AX, CSng(XB + Len1 - red * pan._Tremie(j - 1)._HA_Lx.Lacier1 / 2), CSng(YB + 2 * Len2 + j * 3), CSng(XB + Len1 + red * pan._Tremie(j - 1)._HA_Lx.Lacier1 / 2), CSng(YB + 2 * Len2 + j * 3))  '
                             End If
                             '
                             '

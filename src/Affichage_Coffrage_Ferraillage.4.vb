@@ -1,4 +1,4 @@
-Module Affichage_Coffrage_Ferraillage
+Partial Module Affichage_Coffrage_Ferraillage
     ''' <summary>
     ''' Sub pour mise en page les calepinages des préalles
     ''' </summary>

@@ -1,4 +1,4 @@
-Module Affichage_Coffrage_Ferraillage
+Partial Module Affichage_Coffrage_Ferraillage
 
 #Region "Nomenclature Appuis Modèle Supérieur"
     ''' <summary>

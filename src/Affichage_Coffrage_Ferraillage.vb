@@ -85,27 +85,27 @@ Partial Module Affichage_Coffrage_Ferraillage
         ' Any other value leaves that side unfilled.
         Select Case PlanCont(0).AppuiH
             Case 1
-                g.FillRectangle(hachebrush, EchX + EchXmax * PlanCont(0).LappG, EchY,
-                                            EchXmax * (PlanCont(0).Lx + PlanCont(0).LappD), EchXmax * PlanCont(0).LappH)
+                g.FillRectangle(hachebrush, CSng(EchX + EchXmax * PlanCont(0).LappG), EchY,
+                                            CSng(EchXmax * (PlanCont(0).Lx + PlanCont(0).LappD)), CSng(EchXmax * PlanCont(0).LappH))
             Case 2
-                g.FillRectangle(hachebrush1, EchX + EchXmax * PlanCont(0).LappG, EchY,
-                                            EchXmax * (PlanCont(0).Lx + PlanCont(0).LappD), EchXmax * PlanCont(0).LappH)
+                g.FillRectangle(hachebrush1, CSng(EchX + EchXmax * PlanCont(0).LappG), EchY,
+                                            CSng(EchXmax * (PlanCont(0).Lx + PlanCont(0).LappD)), CSng(EchXmax * PlanCont(0).LappH))
         End Select
         Select Case PlanCont(0).AppuiB
             Case 1
-                g.FillRectangle(hachebrush, EchX + EchXmax * PlanCont(0).LappG, aR2 - EchXmax * PlanCont(0).LappB,
-                                            EchXmax * (PlanCont(0).Lx + PlanCont(0).LappD), EchXmax * PlanCont(0).LappB)
+                g.FillRectangle(hachebrush, CSng(EchX + EchXmax * PlanCont(0).LappG), CSng(aR2 - EchXmax * PlanCont(0).LappB),
+                                            CSng(EchXmax * (PlanCont(0).Lx + PlanCont(0).LappD)), CSng(EchXmax * PlanCont(0).LappB))
             Case 2
-                g.FillRectangle(hachebrush1, EchX + EchXmax * PlanCont(0).LappG, aR2 - EchXmax * PlanCont(0).LappB,
-                                            EchXmax * (PlanCont(0).Lx + PlanCont(0).LappD), EchXmax * PlanCont(0).LappB)
+                g.FillRectangle(hachebrush1, CSng(EchX + EchXmax * PlanCont(0).LappG), CSng(aR2 - EchXmax * PlanCont(0).LappB),
+                                            CSng(EchXmax * (PlanCont(0).Lx + PlanCont(0).LappD)), CSng(EchXmax * PlanCont(0).LappB))
         End Select
         Select Case PlanCont(0).AppuiG
             Case 1
-                g.FillRectangle(hachebrush, EchX, EchY, EchXmax * PlanCont(0).LappG,
-                                            EchXmax * (PlanCont(0).LappH + PlanCont(0).Ly + PlanCont(0).LappB))
+                g.FillRectangle(hachebrush, EchX, EchY, CSng(EchXmax * PlanCont(0).LappG),
+                                            CSng(EchXmax * (PlanCont(0).LappH + PlanCont(0).Ly + PlanCont(0).LappB)))
             Case 2
-                g.FillRectangle(hachebrush1, EchX, EchY, EchXmax * PlanCont(0).LappG,
-                                            EchXmax * (PlanCont(0).LappH + PlanCont(0).Ly + PlanCont(0).LappB))
+                g.FillRectangle(hachebrush1, EchX, EchY, CSng(EchXmax * PlanCont(0).LappG),
+                                            CSng(EchXmax * (PlanCont(0).LappH + PlanCont(0).Ly + PlanCont(0).LappB)))
         End Select
         g.DrawLine(mypen0, OriX, OriY, OriX, aR2)
         g.DrawLine(mypen0, EchX, aR2, aR1, aR2)
@@ -116,29 +116,29 @@ Partial Module Affichage_Coffrage_Ferraillage
             EchX = aR1 + EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD)
             Select Case PlanCont(i).AppuiH
                 Case 1
-                    g.FillRectangle(hachebrush, aR1, EchY, EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD),
-                                                EchXmax * PlanCont(i).LappH)
+                    g.FillRectangle(hachebrush, aR1, EchY, CSng(EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD)),
+                                                CSng(EchXmax * PlanCont(i).LappH))
                 Case 2
-                    g.FillRectangle(hachebrush1, aR1, EchY, EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD),
-                                                EchXmax * PlanCont(i).LappH)
+                    g.FillRectangle(hachebrush1, aR1, EchY, CSng(EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD)),
+                                                CSng(EchXmax * PlanCont(i).LappH))
             End Select
             Select Case PlanCont(i).AppuiB
                 Case 1
-                    g.FillRectangle(hachebrush, aR1, aR2 - EchXmax * PlanCont(i).LappB,
-                                                EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD), EchXmax * PlanCont(i).LappB)
+                    g.FillRectangle(hachebrush, aR1, CSng(aR2 - EchXmax * PlanCont(i).LappB),
+                                                CSng(EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD)), CSng(EchXmax * PlanCont(i).LappB))
                 Case 2
-                    g.FillRectangle(hachebrush1, aR1, aR2 - EchXmax * PlanCont(i).LappB,
-                                                EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD), EchXmax * PlanCont(i).LappB)
+                    g.FillRectangle(hachebrush1, aR1, CSng(aR2 - EchXmax * PlanCont(i).LappB),
+                                                CSng(EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD)), CSng(EchXmax * PlanCont(i).LappB))
             End Select
             Select Case PlanCont(i).AppuiD
                 Case 1
-                    g.FillRectangle(hachebrush, aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD, EchY,
-                                                EchXmax * PlanCont(PlanCont.Count - 1).LappD,
-                                                EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB))
+                    g.FillRectangle(hachebrush, CSng(aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD), EchY,
+                                                CSng(EchXmax * PlanCont(PlanCont.Count - 1).LappD),
+                                                CSng(EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB)))
                 Case 2
-                    g.FillRectangle(hachebrush1, aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD, EchY,
-                                                EchXmax * PlanCont(PlanCont.Count - 1).LappD,
-                                                EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB))
+                    g.FillRectangle(hachebrush1, CSng(aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD), EchY,
+                                                CSng(EchXmax * PlanCont(PlanCont.Count - 1).LappD),
+                                                CSng(EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB)))
             End Select
             g.DrawLine(mypen0, aR1, EchY, EchX, EchY)
             g.DrawLine(mypen0, aR1, aR2, EchX, aR2)
@@ -146,13 +146,13 @@ Partial Module Affichage_Coffrage_Ferraillage
         Next
         Select Case PlanCont(PlanCont.Count - 1).AppuiD
             Case 1
-                g.FillRectangle(hachebrush, aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD, EchY,
-                                            EchXmax * PlanCont(PlanCont.Count - 1).LappD,
-                                            EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB))
+                g.FillRectangle(hachebrush, CSng(aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD), EchY,
+                                            CSng(EchXmax * PlanCont(PlanCont.Count - 1).LappD),
+                                            CSng(EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB)))
             Case 2
-                g.FillRectangle(hachebrush1, aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD, EchY,
-                                            EchXmax * PlanCont(PlanCont.Count - 1).LappD,
-                                            EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB))
+                g.FillRectangle(hachebrush1, CSng(aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD), EchY,
+                                            CSng(EchXmax * PlanCont(PlanCont.Count - 1).LappD),
+                                            CSng(EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB)))
         End Select
         g.DrawLine(mypen0, aR1, OriY, aR1, aR2)
         ' The inner rectangles mark the clear spans between support faces, and all of them use the

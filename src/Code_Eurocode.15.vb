@@ -330,7 +330,7 @@ Partial Module Code_Eurocode
     ''' truncated to the centimetre.
     ''' </summary>
     Private Function Lscel_droit(ByVal nLit As Integer, ByVal j As Integer, ByVal i_trav As Integer, _
-                                 ByVal ELU_ELS As Integer, ByVal σsd As Double, ByVal Partie_courante As Boolean) As Double
+                                 ByVal ELU_ELS As Integer, ByVal σsd As Double, Optional ByVal Partie_courante As Boolean = False) As Double
         'Algorithme §8.4.2
         'Paramètres
         'nLit: Numéro du lit d'armatures

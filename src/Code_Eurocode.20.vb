@@ -1,6 +1,6 @@
 Imports Plancher_BA_EC2.General
 Imports To_Rtf
-Module Code_Eurocode
+Partial Module Code_Eurocode
 
 
     ''' <summary>

@@ -1,6 +1,6 @@
 Imports System.Math
 
-Module Code_Eurocode
+Partial Module Code_Eurocode
 
 #Region "Vérification des états limites de service"
 

@@ -1,6 +1,13 @@
 Imports System.Math
 
 Partial Module Code_Eurocode
+    ' Layout of the deflection table: cell widths and margins in twips, frame colour (black).
+    Private NotInheritable Class Text
+        Public Const TabCellMargin As Double = 50
+        Public Const CellLenght As Double = 1100
+        Public Const CellMargin As Double = 10
+    End Class
+    Private ReadOnly Cadre_Sect_color() As Integer = {&HFF000000}
 
     ''' <summary>
     ''' Writes the deflection table for span i1 into rtf. Only the pass/fail labels are decided
@@ -22,8 +29,8 @@ Partial Module Code_Eurocode
         ' the same method.
         rtf.WriteStartGroup()
         rtf.NewParagraph()
-        rtf.FontSize = Fonts2(1)
-        rtf.FontSize = Fonts2(0)
+        rtf.FontSize = 12
+        rtf.FontSize = 9
 
         ' travée n°
 
@@ -39,7 +46,7 @@ Partial Module Code_Eurocode
         rtf.BeginRow(1.4 * Text.TabCellMargin, 1.4 * Text.TabCellMargin, 1.4 * Text.TabCellMargin, 1.4 * Text.TabCellMargin, 1.4 * Text.TabCellMargin)
         rtf.DeclareCell(CInt(7 * Text.CellLenght), Cadre_Sect_color(0), 0, CInt(Text.CellMargin), CInt(Text.CellMargin), CInt(Text.CellMargin), CInt(Text.CellMargin))
         rtf.BeginCell(True)
-        rtf.WriteString("Vérification de la flèche sous combinaison Quasi-Permanente avec limite L/250 suivant §" & NuPrev("§_Fleche_ELS") & " du " & NDP_EC)
+        rtf.WriteString("Vérification de la flèche sous combinaison Quasi-Permanente avec limite L/250 suivant §" & "3.5.3 du CPT")
         rtf.EndCell()
         rtf.EndRow()
 
@@ -348,7 +355,7 @@ Partial Module Code_Eurocode
         ' from the span length and PlanCont(0).Prefa_fragile.
         rtf.DeclareCell(CInt(7 * Text.CellLenght), Cadre_Sect_color(0), 0, CInt(Text.CellMargin), CInt(Text.CellMargin), CInt(Text.CellMargin), CInt(Text.CellMargin))
         rtf.BeginCell(True)
-        rtf.WriteString("Vérification de la flèche active avec limite L/500 ou plus suivant §" & NuPrev("§_Fleche_ELS") & " du " & NDP_EC)
+        rtf.WriteString("Vérification de la flèche active avec limite L/500 ou plus suivant §" & "3.5.3 du CPT")
         rtf.EndCell()
         rtf.EndRow()
 

@@ -23,7 +23,7 @@ Partial Module Code_Eurocode
         ' takes slots 1 to 11 from Calcul_ELU_armature_flexion. str is shared by every call and
         ' overwritten each time, so each table call must follow the calculation whose values it
         ' prints.
-        Dim flu(General.PlanCont.Count, 4), str(22) As Double 'tableau pour stocker les résultats
+        Dim flu(General.PlanCont.Count, 4), str(22), Ase_TS_Sup_Trv(General.PlanCont.Count, 4) As Double 'tableau pour stocker les résultats
         Dim f As New Ferraillage_HA
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         ''   Calcul des section d'aciers ELU Fondamental 4 appuis
@@ -301,7 +301,7 @@ Partial Module Code_Eurocode
 
                                     ' Mu is reused by the table calls further down, so it must not
                                     ' change between here and those tables.
-                                    Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, , str, message, Verif)
+                                    Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, Ase_TS_Sup_Trv(i1, j), str, message, Verif)
 
                                     ' ** Vérification du bon calcul sinon renvoie message erreur
                                     If Verif = False Then
@@ -337,7 +337,7 @@ Partial Module Code_Eurocode
 
                                     rtf.Write_RTF_Paragraph_Fin_Alinea()
 
-                                    Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, , str, message, Verif)
+                                    Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, Ase_TS_Sup_Trv(i1, j), str, message, Verif)
 
                                     ' ** Vérification du bon calcul sinon renvoie message erreur
                                     If Verif = False Then
@@ -360,7 +360,7 @@ Partial Module Code_Eurocode
 
                             '-> Armatures Sup appui gauche si plus d'une travée
                             '--------------------------------------------------
-                            If .NumStr > 1 Then
+                            If i1 > 1 Then
 
                                 ' ** Grand T: Force de traction sur un appui = (M.Sup appui gauche / Z) + (0.5 . ved . a1 / z) 
                                 Select Case .Type_Acier_Appui_Gauche
@@ -381,7 +381,7 @@ Partial Module Code_Eurocode
                                         If Verif = False Then Exit Sub
 
                                         '-> Armatures en quadrillage de Treillis Soudés 
-                                        If Trim(General.aci.nomTS(.TS_AppG(0).indTS)) = Trim(General.aci.nomTS(.PCA.TS_AppD(0).indTS)) And .TS_AppG.Count = .PCA.TS_AppD.Count Then
+                                        If Trim(General.aci.nomTS(.TS_AppG(0).indTS)) = Trim(General.aci.nomTS(PlanCont(i1 - 2).TS_AppD(0).indTS)) And .TS_AppG.Count = PlanCont(i1 - 2).TS_AppD.Count Then
                                             'identique appui droite de la travée précédente
                                             rtf.Write_RTF_Paragraph_Titre(12, "Ferraillage identique avec le calcul de l'appui droit de la travée précédente " _
                                                                & "car données identiques - Pour les détails du calcul, voir tableau de la travée précédente.")
@@ -404,7 +404,7 @@ Partial Module Code_Eurocode
                                         ' And evaluates both comparisons, so LitSupG and
                                         ' PCA.LitSupD must each have an element 0. Only the bar
                                         ' count and diameter of the first layer are compared.
-                                        If .LitSupG(0).nbar = .PCA.LitSupD(0).nbar And .LitSupG(0).φHA = .PCA.LitSupD(0).φHA Then 'identique appui droite de la travée précédente
+                                        If .LitSupG(0).nbar = PlanCont(i1 - 2).LitSupD(0).nbar And .LitSupG(0).φHA = PlanCont(i1 - 2).LitSupD(0).φHA Then 'identique appui droite de la travée précédente
 
                                             rtf.Write_RTF_Paragraph_Titre(12, "Ferraillage identique avec le calcul de l'appui droit de la travée précédente " _
                                                                        & "car données identiques - Pour les détails du calcul, voir tableau de la travée précédente.")
@@ -500,7 +500,7 @@ Partial Module Code_Eurocode
                                     End If
 
                                     rtf.Write_RTF_Paragraph_Fin_Alinea()
-                                    Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, , str, message, Verif)
+                                    Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, Ase_TS_Sup_Trv(i1, j), str, message, Verif)
 
                                     ' ** Vérification du bon calcul sinon renvoie message erreur
                                     If Verif = False Then
@@ -536,7 +536,7 @@ Partial Module Code_Eurocode
                                     End If
 
                                     rtf.Write_RTF_Paragraph_Fin_Alinea()
-                                    Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, , str, message, Verif)
+                                    Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, Ase_TS_Sup_Trv(i1, j), str, message, Verif)
 
                                     ' ** Vérification du bon calcul sinon renvoie message erreur
                                     If Verif = False Then
@@ -619,7 +619,7 @@ Partial Module Code_Eurocode
                             '(2.a) Calcul aciers longitduinaux
                             '---------------------------------
 
-                            Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, , str, message, Verif)
+                            Calcul_ELU_armature_flexion(1, i1, j, Mu, d, flu, AinfC, Ase_TS_Sup_Trv(i1, j), str, message, Verif)
                             ' ** Vérification du bon calcul sinon renvoie message erreur
                             If Verif = False Then Exit Sub
 

@@ -51,7 +51,7 @@ Partial Module Code_Eurocode
                 ' Dans le premier quart de la travée
                 gauche = 1
                 droit = 2
-                indice_acier = Indice_Acier(CType(.Item(1), Ferraillage_HA).φHA)
+                indice_acier = Code_Eurocode.Indice_Acier(CType(.Item(1), Ferraillage_HA).φHA)
 
                 ' A nonzero L13acier means the left end already carries an anchorage length, and
                 ' X1acier and X1acierLS are then left as they are.
@@ -178,12 +178,12 @@ Partial Module Code_Eurocode
             '--------------------------
             If .LappH >= 0.05 Then
                 x1 = .LappH - .enrLat
-                Ancrage_lit(0, i1, 1, x1, 4, ELU_ELS, σsd, 36, 0.0, extremite_lit:=True)
+                Ancrage_lit(0, i1, 1, x1, 4, ELU_ELS, σsd, 36, 0.0, Partie_Courante:=True)
             End If
             '--------------------------
             If .LappB >= 0.05 Then
                 x1 = .LappB - .enrLat
-                Ancrage_lit(0, i1, 1, x1, 4, ELU_ELS, σsd, 36, 0.0, extremite_lit:=True)
+                Ancrage_lit(0, i1, 1, x1, 4, ELU_ELS, σsd, 36, 0.0, Partie_Courante:=True)
             End If
         End With
     End Sub
@@ -212,7 +212,7 @@ Partial Module Code_Eurocode
             ' appui Extrème mur gauche 
             If i1 = 1 And .LappG >= 0.05 And General.Aff.Reprise_M0_1_porteur = True Then
                 x1 = .LappG - .enrLat
-                Ancrage_lit(1, i1, 1, x1, 2, ELU_ELS, σsd, 9, 0.0, extremite_lit:=False)
+                Ancrage_lit(1, i1, 1, x1, 2, ELU_ELS, σsd, 9, 0.0, Partie_Courante:=False)
             Else
                 '________________________________________________
                 ' lit supérieur 
@@ -225,7 +225,7 @@ Partial Module Code_Eurocode
                                 '________________________________________________
                                 ' Lit acier supérieur juste au nu
                                 If .LitSupG(0).X2acier > .Lx Then
-                                    indice_acier = Indice_Acier(CType(.LitSupG(0), Ferraillage_HA).φHA)
+                                    indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupG(0), Ferraillage_HA).φHA)
                                     ancrage_acier_console(i1, indice_acier, L21, L22, L23)
                                     .LitSupG(0).X2acier = .Lx - .enrLat - L23
                                     .LitSupG(0).X2acierLS = .Lx - .enrLat - L23
@@ -236,7 +236,7 @@ Partial Module Code_Eurocode
                                     ' poursuite de la console
                                     .LitSupG(0).X1acier = 0.0
                                     .LitSupG(0).X1acierLS = 0.0
-                                    indice_acier = Indice_Acier(CType(.LitSupG(0), Ferraillage_HA).φHA)
+                                    indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupG(0), Ferraillage_HA).φHA)
                                     ' On rajoute un ancrage de 1/4 de la poutre
                                     If General.Aff.Consol_Equerre = True Then
                                         ancrage_acier_console(i1, indice_acier, L21, L22, L23)
@@ -261,7 +261,7 @@ Partial Module Code_Eurocode
                                 '________________________________________________
                                 ' lit acier plus bas
                                 Point_intersection_moment_negatif(ELU_ELS, i1, 2, n, Mur, courbe_moment, x0, x1min, M2d, x2)
-                                indice_acier = Indice_Acier(CType(.LitSupG(n - 1), Ferraillage_HA).φHA)
+                                indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupG(n - 1), Ferraillage_HA).φHA)
                                 '________________________________________________
                                 ' Le BAEL exige que l'effort soit équilibré au droit du premier appui intérieur
                                 '==============================================================================
@@ -398,7 +398,7 @@ Partial Module Code_Eurocode
                 x1 = .LappG - .enrLat
                 ' Unlike the bar version, this case returns as soon as the anchorage is done, and
                 ' it passes extremite_lit as True.
-                Ancrage_lit(1, i1, 1, x1, 2, ELU_ELS, σsd, 9, 0.0, extremite_lit:=True)
+                Ancrage_lit(1, i1, 1, x1, 2, ELU_ELS, σsd, 9, 0.0, Partie_Courante:=True)
                 Exit Sub
             End If
             '________________________________________________
@@ -516,7 +516,7 @@ Partial Module Code_Eurocode
                 ' Only a right bearing strictly above 0.05 takes this path; exactly 0.05 falls
                 ' through to the span code, whereas the left support accepts 0.05.
                 x1 = .LappD - .enrLat
-                Ancrage_lit(2, i1, 1, x1, 3, ELU_ELS, σsd, 9, 0.0, extremite_lit:=False)
+                Ancrage_lit(2, i1, 1, x1, 3, ELU_ELS, σsd, 9, 0.0, Partie_Courante:=False)
             Else
                 '________________________________________________
                 ' lit inférieur 
@@ -530,7 +530,7 @@ Partial Module Code_Eurocode
                             Case 1
                                 ' Lit acier Supérieur juste au nu c'est Forcement le sup de gauche
                                 If .LitSupD(0).X1acier < 0 Then
-                                    indice_acier = Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
+                                    indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
                                     ancrage_acier_console(i1, indice_acier, L11, L12, L13)
                                     .LitSupD(0).X1acier = .enrLat + L13
                                     .LitSupD(0).X1acierLS = .enrLat + L13
@@ -542,7 +542,7 @@ Partial Module Code_Eurocode
                                     ' poursuite de la console
                                     .LitSupD(0).X2acier = .Lx
                                     .LitSupD(0).X2acierLS = .Lx
-                                    indice_acier = Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
+                                    indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
                                     ' le BAEL ne prévois pas l'ancrage d'armature à la fin d'une console !!!
                                     If General.Aff.Consol_Equerre = True Then
                                         ancrage_acier_console(i1, indice_acier, L11, L12, L13)
@@ -567,7 +567,7 @@ Partial Module Code_Eurocode
                                 .LitSupD(n - 1).X2acier = .Lx
                                 .LitSupD(n - 1).X2acierLS = .Lx
                                 .LitSupD(n - 1).X1acier = Math.Truncate(x3 * 100) / 100
-                                indice_acier = Indice_Acier(CType(.LitSupD(n - 1), Ferraillage_HA).φHA)
+                                indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(n - 1), Ferraillage_HA).φHA)
                                 ' CInt rounds the full-stress point to the nearest hundredth, so
                                 ' 2.347 is stored as 2.35, while the stop itself is truncated.
                                 .LitSupD(n - 1).X1acierLS = x3 + Lscel_droit(n - 1, 3, i1, ELU_ELS, σsd, True)
@@ -621,7 +621,7 @@ Partial Module Code_Eurocode
                                         CInt(Math.Truncate((x0(ELU_ELS, i1, 2) - -100 * .al) * 100)) / 100
                                     ' Test si les barres arrêter le lit supérieur
                                     If .LitSupD(0).X1acier < 0 Then
-                                        indice_acier = Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
+                                        indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
                                         If i1 = 1 Then ' recalculer l'ancrage mur1 flexion composée
                                             MsgBox("voir ligne 1391 - Eurocode")
                                             Stop

@@ -34,7 +34,7 @@ Partial Module Code_Eurocode
 
 				Long_min_Liais_Att = .LappD - .enrLat
 
-				Call Ancrage_lit(2, i1, 1, Long_min_Liais_Att, 3, ELU_ELS, σsd, cst_position_moment.appui_lat_cisaill_sup_max_ou_egal_05m, 0, True)
+				Call Ancrage_lit(2, i1, 1, Long_min_Liais_Att, 3, ELU_ELS, σsd, 9, 0, True)
 				'fléchissement  ou lit inférieur ou milieu et zigzag
 				' On prolonge le lit inférieur au delà de l'appui de gauche pour équilibrer le moment positif résultat de l'application du poids propre, la surcharge ou la précont de la travée suivante
 

@@ -2768,4 +2768,16 @@ Module General
 
     End Sub
 
+    ''' <summary>Steel type of a span or support (Type_Acier_*): 1 welded mesh, 2 HA bars.</summary>
+    Public Enum TypeAcier
+        TS = 1
+        HA = 2
+    End Enum
+
+    ''' <summary>Slab model (modele_calcul): 1 one-way, 2 two-way.</summary>
+    Public Enum typePlancher
+        porteur_1sens = 1
+        porteur_2sens = 2
+    End Enum
+
 End Module

@@ -140,6 +140,7 @@ Public Class Plancher
     Public Property Prefa_fragile As Boolean = True
     Public Property Prefa_Contrainte As Boolean = False
     Public Property Prefa_etai_L As Double
+    Public Property type_prefa As Boolean = False
 
     Public Property Prefa_TS_joint As New Ferraillage_TS
     Public Property Prefa_TS_RiveLaterale As New Ferraillage_TS

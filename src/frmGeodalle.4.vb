@@ -4,6 +4,19 @@ Partial Public Class frmGeodalle
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' Parses a text box into Result and shows or clears the matching ErrorProvider message.
+    ''' Returns False on empty or non-numeric text (frmEnvironnement has its twin).
+    ''' </summary>
+    Private Function gestionderreur(ByVal e As TextBox, Optional ByRef Result As Double = 0) As Boolean
+        If Not Double.TryParse(e.Text, Result) Then
+            Me.EP1.SetError(e, If(String.IsNullOrEmpty(e.Text), "le champ est vide, il n'a pas été renseigné!!", "le champ n'est pas une valeur numérique !!"))
+            Return False
+        End If
+        Me.EP1.SetError(e, "")
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Deletes the opening shown on the tremie tab for the slab shown. Saved openings of the slab
     ''' live in General.PlanCont(j - 1)._Tremie; unsaved ones live only in the Tr_ arrays, slots 1
     ''' to 10.

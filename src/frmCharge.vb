@@ -1,0 +1,3 @@
+Public Class frmCharge
+    Inherits Form
+End Class

@@ -1,4 +1,0 @@
-Partial Class frmFerraillage
-    Inherits System.Windows.Forms.Form
-
-End Class
