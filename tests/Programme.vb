@@ -25,4 +25,25 @@ Friend Module Programme
         Global.Plancher_BA_EC2.My.MyProject.Forms.frmPlancher = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Runs action and answers every message box it shows with its default button; returns the
+    ''' texts of those boxes (title and message), so a test can check what the program said.
+    ''' </summary>
+    Friend Function Messages(action As Action) As List(Of String)
+        Dim vus As New List(Of String)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If f.GetType().Name.Contains("MessageBox") Then
+                                           vus.Add(f.Text & " | " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(f)))))
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        Return vus
+    End Function
+
 End Module
