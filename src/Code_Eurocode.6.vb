@@ -659,7 +659,7 @@ Partial Module Code_Eurocode
 
                 Affichage_Moment(g, n, 2, 0, 530, 330, 1, M, Mmax, Mmin, m1d, m2d, m3d, Mur, x1Max, ΔM)
                 'enregistrer l'image
-                b.Save(Directory.GetCurrentDirectory.ToString & "\test1.bmp")
+                b.Save(IO.Path.Combine(Directory.GetCurrentDirectory.ToString, "test1.bmp"))
                 ' The Graphics is released before the bitmap goes into the report.
                 g.Dispose()
                 rtf.InsertImage(b)

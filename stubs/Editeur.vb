@@ -20,7 +20,13 @@ Namespace Editeur
 
         ''' <summary>Loads the RTF file and shows the window.</summary>
         Public Sub Affichage_frmEdit(fichier As String)
-            Rtb.LoadFile(fichier, RichTextBoxStreamType.RichText)
+            Dim rtf As String = IO.File.ReadAllText(fichier)
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                ' Mono's RichTextBox reads at most one picture and runs table cells together: there
+                ' the note is shown with a mark in place of each picture and a tab after each cell.
+                rtf = System.Text.RegularExpressions.Regex.Replace(rtf, "\{\\pict[^}]*\}", "[figure]").Replace("\cell ", "\cell\tab ")
+            End If
+            Rtb.LoadFile(New IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes(rtf)), RichTextBoxStreamType.RichText)
             Text = "Note de calcul - " & IO.Path.GetFileName(fichier)
             Show()
         End Sub
