@@ -239,4 +239,122 @@ Partial Public Class frmFerraillage
     End Sub
 #End Region
 
+#Region "Stock barres HA"
+    ''' <summary>
+    ''' The mandrel boxes of the HA stock tab (Longitudinal, Transversal, Coudés), each wired like
+    ''' TxtC32 and TxtC40.
+    ''' </summary>
+    Private Sub TxtL6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL6.KeyPress
+        Gestion_Keypress(e, TxtL6, True, False)
+    End Sub
+
+    Private Sub TxtL8_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL8.KeyPress
+        Gestion_Keypress(e, TxtL8, True, False)
+    End Sub
+
+    Private Sub TxtL10_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL10.KeyPress
+        Gestion_Keypress(e, TxtL10, True, False)
+    End Sub
+
+    Private Sub TxtL12_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL12.KeyPress
+        Gestion_Keypress(e, TxtL12, True, False)
+    End Sub
+
+    Private Sub TxtL14_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL14.KeyPress
+        Gestion_Keypress(e, TxtL14, True, False)
+    End Sub
+
+    Private Sub TxtL16_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL16.KeyPress
+        Gestion_Keypress(e, TxtL16, True, False)
+    End Sub
+
+    Private Sub TxtL20_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL20.KeyPress
+        Gestion_Keypress(e, TxtL20, True, False)
+    End Sub
+
+    Private Sub TxtL25_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL25.KeyPress
+        Gestion_Keypress(e, TxtL25, True, False)
+    End Sub
+
+    Private Sub TxtL32_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL32.KeyPress
+        Gestion_Keypress(e, TxtL32, True, False)
+    End Sub
+
+    Private Sub TxtL40_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtL40.KeyPress
+        Gestion_Keypress(e, TxtL40, True, False)
+    End Sub
+
+    Private Sub TxtT6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT6.KeyPress
+        Gestion_Keypress(e, TxtT6, True, False)
+    End Sub
+
+    Private Sub TxtT8_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT8.KeyPress
+        Gestion_Keypress(e, TxtT8, True, False)
+    End Sub
+
+    Private Sub TxtT10_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT10.KeyPress
+        Gestion_Keypress(e, TxtT10, True, False)
+    End Sub
+
+    Private Sub TxtT12_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT12.KeyPress
+        Gestion_Keypress(e, TxtT12, True, False)
+    End Sub
+
+    Private Sub TxtT14_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT14.KeyPress
+        Gestion_Keypress(e, TxtT14, True, False)
+    End Sub
+
+    Private Sub TxtT16_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT16.KeyPress
+        Gestion_Keypress(e, TxtT16, True, False)
+    End Sub
+
+    Private Sub TxtT20_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT20.KeyPress
+        Gestion_Keypress(e, TxtT20, True, False)
+    End Sub
+
+    Private Sub TxtT25_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT25.KeyPress
+        Gestion_Keypress(e, TxtT25, True, False)
+    End Sub
+
+    Private Sub TxtT32_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT32.KeyPress
+        Gestion_Keypress(e, TxtT32, True, False)
+    End Sub
+
+    Private Sub TxtT40_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtT40.KeyPress
+        Gestion_Keypress(e, TxtT40, True, False)
+    End Sub
+
+    Private Sub TxtC6_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtC6.KeyPress
+        Gestion_Keypress(e, TxtC6, True, False)
+    End Sub
+
+    Private Sub TxtC8_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtC8.KeyPress
+        Gestion_Keypress(e, TxtC8, True, False)
+    End Sub
+
+    Private Sub TxtC10_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtC10.KeyPress
+        Gestion_Keypress(e, TxtC10, True, False)
+    End Sub
+
+    Private Sub TxtC12_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtC12.KeyPress
+        Gestion_Keypress(e, TxtC12, True, False)
+    End Sub
+
+    Private Sub TxtC14_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtC14.KeyPress
+        Gestion_Keypress(e, TxtC14, True, False)
+    End Sub
+
+    Private Sub TxtC16_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtC16.KeyPress
+        Gestion_Keypress(e, TxtC16, True, False)
+    End Sub
+
+    Private Sub TxtC20_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtC20.KeyPress
+        Gestion_Keypress(e, TxtC20, True, False)
+    End Sub
+
+    Private Sub TxtC25_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtC25.KeyPress
+        Gestion_Keypress(e, TxtC25, True, False)
+    End Sub
+#End Region
+
 End Class
