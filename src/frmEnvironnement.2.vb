@@ -1,7 +1,7 @@
 Partial Public Class frmEnvironnement
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmEnvironnement_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmEnvironnement_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ' With one span the controls that act on several spans are hidden.
         If General.PlanCont.Count = 1 Then

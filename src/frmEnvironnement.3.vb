@@ -674,7 +674,7 @@ Partial Public Class frmEnvironnement
         frmSaisieEnv_help.Show()
     End Sub
 
-    Private Sub BtnHlpEcretage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnHlpEcretage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnHlpEcretage.Click
         Dim frmSaisieEnv_help As New frmAide
         Aff.FichierAide = 9
         frmSaisieEnv_help.Show()
