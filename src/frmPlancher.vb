@@ -118,11 +118,9 @@ Partial Public Class frmPlancher
 
         Text = "Plancher en béton armé : [ aucun fichier chargé ]"
 
-        ' The active MDI child must be the frmDonnees window opened at load; CType fails on any
-        ' other active child.
-        CType(Me.ActiveMdiChild, frmDonnees).Affichage_Données()
-        CType(Me.ActiveMdiChild, frmDonnees).Affichage_Charges()
-        CType(Me.ActiveMdiChild, frmDonnees).Pb1.Refresh()
+        Me.MdiChildren.OfType(Of frmDonnees)().First().Affichage_Données()
+        Me.MdiChildren.OfType(Of frmDonnees)().First().Affichage_Charges()
+        Me.MdiChildren.OfType(Of frmDonnees)().First().Pb1.Refresh()
     End Sub
 
     Private Sub OpenFile(ByVal sender As Object, ByVal e As EventArgs) Handles OpenToolStripMenuItem.Click, btnProjetExistant.Click
@@ -178,9 +176,9 @@ Partial Public Class frmPlancher
                     If vrai Then
                         DeSerializeData(Racine, vrai)
                         Text = "Plancher en béton armé : [" & nomf & " ]"
-                        CType(Me.ActiveMdiChild, frmDonnees).Affichage_Données()
-                        CType(Me.ActiveMdiChild, frmDonnees).Affichage_Charges()
-                        CType(Me.ActiveMdiChild, frmDonnees).Pb1.Refresh()
+                        Me.MdiChildren.OfType(Of frmDonnees)().First().Affichage_Données()
+                        Me.MdiChildren.OfType(Of frmDonnees)().First().Affichage_Charges()
+                        Me.MdiChildren.OfType(Of frmDonnees)().First().Pb1.Refresh()
                     Else
                         ' A failed path split changes the title only when no floor is loaded.
                         ' Otherwise the title of the project already open stays.
