@@ -6,8 +6,8 @@ Partial Module Code_Eurocode
                          ByRef rtf As RtfAnsiTextWriter)
         ' Both tables are indexed by Nature - 2, so only loads with Nature 2 to 7 may read them;
         ' Nature 7 gives 0.
-        Dim coef_concomittance() As Double = {0.3, 0.6, 0.8, 0.6, 0.3, 0.0}
-        Dim coef_psy2() As Double = {0.7, 0.7, 1.0, 0.7, 0.7, 0.0}
+        Dim coef_concomittance() As Double = {0.7, 0.7, 1.0, 0.7, 0.7, 0.0}
+        Dim coef_psy2() As Double = {0.3, 0.6, 0.8, 0.6, 0.3, 0.0}
 
         rtf.WriteStartGroup()
         rtf.NewParagraph()

@@ -451,9 +451,9 @@ Partial Module Code_Eurocode
 
                 End If
 
-                ' Transverse bars must stay thinner than the main bar. Reaching that diameter
+                ' Transverse bars must not be thicker than the main bar. Passing that diameter
                 ' drops this bar count.
-                If General.aci.Ø_Norm(ind) >= Acier.φHA Then Continue For
+                If General.aci.Ø_Norm(ind) > Acier.φHA Then Continue For
 
             Loop Until Longueur >= AcY * Pl.Lx
 

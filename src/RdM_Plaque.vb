@@ -6,8 +6,8 @@ Module RdM_Plaque
     ''' results of the loads that combination puts on that plate. These are summed per combination
     ''' number into ELU_Str (type 1), ELS_Car (type 3) or ELS_QP (type 4). It then builds per-strip
     ''' envelopes along y, then the plate extremes, and finally writes the report. The result and
-    ''' envelope lists are expected empty on entry: nothing here clears them, and an entry that
-    ''' already has the same combination number is added into.
+    ''' envelope lists of each plate are emptied first, since an entry that already has the same
+    ''' combination number is added into.
     ''' </summary>
     Public Sub Calcul_Lagrange_Navier(ByRef rtf As RtfAnsiTextWriter)
         Dim a As Double, b As Double, c As Double, d As Double
@@ -65,6 +65,8 @@ Module RdM_Plaque
 
         For Each P1 In PlanCont
             Dim Pl = P1
+            Pl.ELU_Str.Clear() : Pl.ELS_Car.Clear() : Pl.ELS_QP.Clear()
+            Pl.ELU_Str_Env = New Result : Pl.ELS_Car_Env = New Result : Pl.ELS_QP_Env = New Result
             For Each Cb In Combinaisons
                 Dim coef_K As Double = 0
                 ' Plate stiffness uses the long-term modulus g and ν_fl. It depends only on the

@@ -49,9 +49,9 @@ Partial Public Class frmPlancher
     Private m_ChildFormNumber As Integer  'Variable servant à compter le nombre de fenêtres ouvertes
 
     ''' <summary>
-    ''' Starts a new floor. It clears previous results, resets and reloads the configuration
-    ''' (defaults when cfg_PlancherBA_EC2.ini is missing or unreadable), replaces the project data
-    ''' when a floor exists, then refreshes the data window.
+    ''' Starts a new floor. It clears previous results, replaces the project data when a floor
+    ''' exists, resets and reloads the configuration into it (defaults when cfg_PlancherBA_EC2.ini
+    ''' is missing or unreadable), then refreshes the data window.
     ''' </summary>
     Private Sub ShowNewForm(ByVal sender As Object, ByVal e As EventArgs) Handles btnNouveauProjet.Click, NewToolStripMenuItem.Click
 
@@ -73,6 +73,17 @@ Partial Public Class frmPlancher
         V = Nothing
         ΔM = Nothing : x1MAX = Nothing
 
+        ' Same reset rule as in OpenFile: the project objects are replaced only when a span
+        ' exists.
+        If PlanCont.Count >= 1 Then
+            PlanCont = New List(Of Plancher)
+            Combinaisons = New List(Of Combinaison)
+            Aciers = New List(Of Acier)
+            bet = New Beton
+            aci = New Acier
+            Aff = New clsAffaire
+            det_Ndc = New Detail_Ndc
+        End If
         Try
             '' on réinitialise les variables générales contenues dans le module Principal
             Variables_generales()
@@ -104,17 +115,6 @@ Partial Public Class frmPlancher
              MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Try
         End Try
-        ' Same reset rule as in OpenFile: the project objects are replaced only when a span
-        ' exists.
-        If PlanCont.Count >= 1 Then
-            PlanCont = New List(Of Plancher)
-            Combinaisons = New List(Of Combinaison)
-            Aciers = New List(Of Acier)
-            bet = New Beton
-            aci = New Acier
-            Aff = New clsAffaire
-            det_Ndc = New Detail_Ndc
-        End If
 
         Text = "Plancher en béton armé : [ aucun fichier chargé ]"
 
@@ -196,7 +196,7 @@ Partial Public Class frmPlancher
     End Sub
 
     ''' <summary>
-    ''' Splits a full path at its last backslash. toto comes back as the file name alone, and Racine
+    ''' Splits a full path at its last backslash (or slash). toto comes back as the file name alone, and Racine
     ''' as the folder with its trailing backslash. Example: "C:\Data\Ex1.txt" is 15 characters with
     ''' its last "\" at position 8, so it gives Racine "C:\Data\" (8 characters) and toto "Ex1.txt"
     ''' (7). With no backslash InStrRev returns 0, leaving Racine empty and toto as the whole
@@ -214,7 +214,7 @@ Partial Public Class frmPlancher
             toto = Trim(toto)
             l = Len(toto)
             n = l
-            x = InStrRev(toto, "\") ' recherche caractère "\"
+            x = Math.Max(InStrRev(toto, "\"), InStrRev(toto, "/")) ' recherche caractère "\" (ou "/")
             l = l - x
             d = toto           ' Affectation à d de toute la chaine initiale
             n = n - l          ' Détermination longueur de la chaine contenant la racine
@@ -230,7 +230,7 @@ Partial Public Class frmPlancher
 
     End Sub
 
-    Private Sub SaveToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveToolStripMenuItem.Click
+    Private Sub SaveToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SaveToolStripMenuItem.Click, btnSaveProjetExistant.Click
         ''procedure d'enregistrement
         Try
             '' Si aucun projet en cours (non nommé) 
