@@ -20,6 +20,17 @@ Friend Module Programme
         Return f
     End Function
 
+    ''' <summary>The example project shipped in examples/.</summary>
+    Friend ReadOnly Exemple As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../examples/exemple_2_travees.txt"))
+
+    ''' <summary>Opens a project as Fichier > Ouvrir does once its dialog has returned the file.</summary>
+    Friend Sub Ouvrir(f As frmPlancher, fichier As String)
+        General.Aff.FileName = fichier
+        Dim args As Object() = {fichier, "", True}
+        GetType(frmPlancher).GetMethod("Lecture_chaine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, args)
+        General.DeSerializeData(CStr(args(1)), True)
+    End Sub
+
     ''' <summary>Disposes the main form's default instance without its closing question.</summary>
     Friend Sub Arreter()
         Global.Plancher_BA_EC2.My.MyProject.Forms.frmPlancher = Nothing
