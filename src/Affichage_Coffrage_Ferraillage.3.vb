@@ -288,7 +288,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                         g.DrawLine(mypen, X, Y, X2b, Y2)
                         g.DrawLine(mypen, X, Y, X, Y2)
                         g.DrawLine(mypen, X2b, Y, X2b, Y2)
-                    Loop While Y + red * myPlancher.TS_AppG(0).LacierY(0) < OriY + red * (myPlancher.LappH + myPlancher.Ly)
+                    Loop While Y + red * myPlancher.TS_AppD(u - 1).LacierY(0) < OriY + red * (myPlancher.LappH + myPlancher.Ly)
                     ' A second width is one closing sheet of height LacierY(1), laid after the
                     ' full ones.
                     If myPlancher.TS_AppD(u - 1).LacierY.Count = 2 Then

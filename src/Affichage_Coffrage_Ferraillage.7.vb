@@ -393,7 +393,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                         ' A bar at least as long as the floor's Lx is sketched straight. A shorter
                         ' one is drawn with equal extensions beyond the opening.
                         If TremiePlancher._Tremie.Item(w - 1)._HA_Lx.Lacier1 >= TremiePlancher.Lx Then
-                            Figure8(g, Support, mypen, myBrush, myFont, Lsup, frmX, frmY, j, 6, 1, 0, 0)
+                            Figure8(g, Support, mypen, myBrush, myFont, Lsup, frmX, frmY, 1, 6, 0, 0, 0)
                         Else
                             ' Each extension is half the excess over the opening width. For
                             ' example, a 1.50 bar over a 0.90 opening gives 0.30 on each side.
