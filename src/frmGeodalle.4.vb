@@ -21,13 +21,16 @@ Partial Public Class frmGeodalle
     ''' live in General.PlanCont(j - 1)._Tremie; unsaved ones live only in the Tr_ arrays, slots 1
     ''' to 10.
     ''' </summary>
-    Private Sub btnTremieSuppression_Click(sender As Object, e As EventArgs)
+    Private Sub btnTremieSuppression_Click(sender As Object, e As EventArgs) Handles btnTremieSuppression.Click
         Dim verif As Boolean = True
         Dim msgtotal As String = String.Empty
         ' i is the 1-based opening number and j the 1-based slab number on screen. The list index
         ' is one less; the array index is the same number.
         Dim i As Integer = CInt(LblTremieNum2.Text)
         Dim j As Integer = CInt(lblDalle.Text)
+        ' The saved list first takes the openings entered since it was written, so that the one
+        ' removed below is the one shown; after a removal the slots are copied back from it.
+        If General.PlanCont.Count >= j Then Ecriture_Tremies(j)
         'Lecture dans les textbox et enregistrement dans la base de donnée
         'Si i= 1  soit suppression=dernière trémie soit suppression=valeur par default
 
@@ -65,6 +68,7 @@ Partial Public Class frmGeodalle
                         ' One opening remains, so the view returns to number 1 and both navigation
                         ' buttons are hidden.
                         General.PlanCont(j - 1)._Tremie.RemoveAt(i - 1)
+                        Chargement_Tremies(j)
                         nbTremie(j) = 1
                         i = 1
                         LblTremieNum2.Text = i.ToString
@@ -75,6 +79,7 @@ Partial Public Class frmGeodalle
                         ' With three or more, the counter follows the list count, the view returns
                         ' to number 1 and only the forward button shows.
                         General.PlanCont(j - 1)._Tremie.RemoveAt(i - 1)
+                        Chargement_Tremies(j)
                         nbTremie(j) = General.PlanCont(j - 1)._Tremie.Count
                         i = 1
                         LblTremieNum2.Text = i.ToString
@@ -150,6 +155,7 @@ Partial Public Class frmGeodalle
                         Erase_Tremie(j)
                     Case 2
                         General.PlanCont(j - 1)._Tremie.RemoveAt(i - 1)
+                        Chargement_Tremies(j)
                         nbTremie(j) = 1
                         i = 1
                         LblTremieNum2.Text = i.ToString
@@ -158,6 +164,7 @@ Partial Public Class frmGeodalle
                         Affichage_Onglet_Tremie(j, i)
                     Case Else
                         General.PlanCont(j - 1)._Tremie.RemoveAt(i - 1)
+                        Chargement_Tremies(j)
                         nbTremie(j) = General.PlanCont(j - 1)._Tremie.Count
                         i = 1
                         LblTremieNum2.Text = i.ToString
@@ -370,11 +377,12 @@ Partial Public Class frmGeodalle
         Else
             cloison = False
         End If
-        ' Trimmer code is 1 when checked and 0 otherwise.
+        ' Trimmer code is 1 when checked and otherwise 2, the opening's default that the
+        ' calculation reads as "no model imposed".
         If ChkbChevetre.Checked = True Then
             chevetre = 1
         Else
-            chevetre = 0
+            chevetre = 2
         End If
         ' On failure no slot is touched, so a half-filled opening never reaches the arrays.
         If Verif = False Then Exit Sub
@@ -565,7 +573,7 @@ Partial Public Class frmGeodalle
         extAide.Show()
     End Sub
 
-    Private Sub BtnHlpTravIso_Click(sender As Object, e As EventArgs)
+    Private Sub BtnHlpTravIso_Click(sender As Object, e As EventArgs) Handles BtnHlpTravIso.Click
         Dim extAide As New frmAide
         General.Aff.FichierAide = 25
         extAide.Show()
