@@ -3,14 +3,7 @@ Public Class DonneesTests
     <Fact>
     Public Sub La_fenetre_de_donnees_liste_les_travees_et_suit_Nouveau_apres_un_dessin()
         Dim f = Programme.Demarrer()
-        For i = 1 To 2
-            Dim t As New Plancher With {.Nom = "T" & i, .Lx = 3 + i, .Ly = 6, .H = 0.18, .modele_calcul = 1,
-                                        .LappG = 0.2, .LappD = 0.2, .LappH = 0.2, .LappB = 0.2, .Type_Acier_Travée = 2}
-            t.Chge.Add(New Charge With {.Num = 1, .Nature = 1, .schem = 1, .P1 = 0.006})
-            t.Chge.Add(New Charge With {.Num = 2, .Nature = 2, .schem = 1, .P1 = 0.0025})
-            General.PlanCont.Add(t)
-            General.Combinaisons.Add(New Combinaison With {.Num = 1, .Type = 1, .Trav = i, .Charge = 1, .Pond = 1.35})
-        Next
+        Programme.Ouvrir(f, Programme.Exemple)
         Dim d = f.MdiChildren.OfType(Of frmDonnees)().Single()
         d.Affichage_Données()
         d.Affichage_Charges()
