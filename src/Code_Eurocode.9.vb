@@ -29,13 +29,13 @@ Partial Module Code_Eurocode
         Select Case bet.Classe
             ' α1 keeps its default of 0 when Classe matches none of these cases.
             Case Section_Acier.BétonClass.CLASSE_R
-                α1 = -1
+                α1 = 1
             Case Section_Acier.BétonClass.CLASSE_N
                 α1 = 0
             Case Section_Acier.BétonClass.CLASSE_S
-                α1 = 1
+                α1 = -1
         End Select
-        ' With α1 = 0 the age is unchanged. With α1 = 1 and t0p = 28, 28^1.2 ≈ 54.5, so the result
+        ' With α1 = 0 the age is unchanged. With α1 = 1 (class R) and t0p = 28, 28^1.2 ≈ 54.5, so the result
         ' is 28 × (9/56.5 + 1) ≈ 32.5 days.
         t0ajust = t0p * (9 / (2 + t0p ^ 1.2) + 1) ^ α1 'ajustement en fonction du type de ciment
         ' The adjusted age is floored at half a day before any power of it is taken.
