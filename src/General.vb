@@ -288,13 +288,9 @@ Module General
             texte = fichier.ReadLine                                    '  "       "       deuxième
             texte = fichier.ReadLine                                    '  "       "       troisième
 
-            LectureGen(texte, Tableau)
-            ' Values pass through LectureGen, so they arrive lowercased and cut at the first
-            ' space: a name of two words keeps only its first.
-            Aff.Redacteur = Tableau(1)                                  ' On lit toutes les lignes
+            Aff.Redacteur = texte                                  ' On lit toutes les lignes
             texte = fichier.ReadLine
-            LectureGen(texte, Tableau)
-            Aff.Chantier = Tableau(1)                                  ' On lit toutes les lignes
+            Aff.Chantier = texte                                  ' On lit toutes les lignes
             ' Folder lines are taken whole, without lowercasing or splitting, so they may contain
             ' spaces.
             texte = fichier.ReadLine                                     ' On lit la ligne de texte de remarque

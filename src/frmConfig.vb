@@ -86,14 +86,17 @@ Public Class frmConfig
         'Vérifie si l'utilisateur veut réinitiliser les données
         msg = "Attention, vous allez modifier vos préférences !!!!" & Environment.NewLine & "Voulez-vous continuer?"
 
-        ' Choosing No changes nothing. Choosing Yes reloads the default values and redisplays
-        ' them, but nothing is written to the file until Sauvegarder is used.
+        ' Choosing No changes nothing. Choosing Yes shows the default values in the window; they
+        ' are taken by OK or Sauvegarder, and the project's materials stay as they are.
         If MessageBox.Show(msg, "Plancher BA EC2", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
             'réinitialisation = OUI
+            Dim b = bet, a = aci, f = AFF
+            bet = New Beton : aci = New Acier : AFF = New clsAffaire
             Call Variables_generales()
 
             'XML par défaut
             Call Affichage()
+            bet = b : aci = a : AFF = f
 
         End If
 
