@@ -15,8 +15,8 @@ Option Strict On
     Private _i_data As Integer = 1
     Private _Editeur As Integer = 1
     ''' <summary>
-    ''' The four combination numbers start at 0 and are only ever raised, by Combinaison_ELU_ELS. A
-    ''' type with no combination stays at 0.
+    ''' The four combination numbers are set by Combinaison_ELU_ELS. A type with no combination
+    ''' stays at 0.
     ''' </summary>
     Private x_ELU As Integer        ' Combinaison n° xx pour ELU fondamental durable
     Private x_ELU_EQ As Integer    ' Combinaison n° xx pour l'ELU Equilibre
@@ -176,13 +176,13 @@ Option Strict On
     End Property
 
     ''' <summary>
-    ''' Keeps, for each type 1 to 4, the highest Num found in General.Combinaisons. The fields are
-    ''' not reset first, so a second call can only raise them. Example: combinations of type 1
-    ''' numbered 3, 7 and 5 give ELU = 7.
+    ''' Keeps, for each type 1 to 4, the highest Num found in General.Combinaisons. Example:
+    ''' combinations of type 1 numbered 3, 7 and 5 give ELU = 7.
     ''' </summary>
     Public Sub Combinaison_ELU_ELS()
         ' Détermine la combinaison maximale concernant l'ELU et la retourne par les variables x
         Dim Ci As New Combinaison
+        x_ELU = 0 : x_ELU_EQ = 0 : x_ELS_car = 0 : x_ELS_QP = 0
         For Each Ci In General.Combinaisons
             Select Case Ci.Type
                 Case 1 ' ELU fondamental durable
