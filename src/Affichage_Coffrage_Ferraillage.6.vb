@@ -355,6 +355,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                         txt = " TS " & aci.nomTS(.TS_trav(recherche_ref - 1).indTS) & " - Largeur: " & (.TS_trav(recherche_ref - 1).LacierY(NumPredal - 1) * 100).ToString("#0.0") & " - Longueur: " & (.TS_trav(recherche_ref - 1).Lacier2 * 100).ToString("#0.0")
 
                     Case 2
+                        txt = " HA " & (.LitInf(recherche_ref - 1).φHA * 1000).ToString("#") & " - Longueur: " & (.LitInf(recherche_ref - 1).Lacier1 * 100).ToString("#0.0")
                 End Select
                 Y = CSng(position + Haut_first + (recherche_ref - 1) * ecart + ecart / 2)
                 Txtsize = g.MeasureString(txt, myFont)
@@ -377,7 +378,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                 End Select
 
                 'Colonne - 4 - valeurs
-                txt = .TS_trav(recherche_ref - 1).nbrePanneaux.ToString
+                txt = If(.Type_Acier_Travée = 1, .TS_trav(recherche_ref - 1).nbrePanneaux, .LitInf(recherche_ref - 1).nbar).ToString
                 Txtsize = g.MeasureString(txt, myFont)
                 X = CSng(largeur_c1 + largeur_c2 + largeur_c3 + largeur_c4 + largeur_c5 / 2 - Txtsize.Width / 2)
                 g.DrawString(txt, myFont, myBrush, X, CSng(Y - Txtsize.Height / 2))

@@ -420,13 +420,15 @@ Partial Module Code_Eurocode
                     'géré par : .Prefa_TS_joint.indTS en fonction de .Prefa_TS_RiveLaterale
                     .Prefa_TS_joint.indTS = 0
                     'ajouté ci dessous le 20/03/09
-                    Select Case aci.Øtrans(.TS_trav(0).indTS)
+                    ' With HA bars in the span (no TS_trav) the lap follows the joint mesh itself.
+                    Dim iTS As Integer = If(.TS_trav.Count > 0, .TS_trav(0).indTS, .Prefa_TS_joint.indTS)
+                    Select Case aci.Øtrans(iTS)
                         ' Lap length depends on transverse wire diameter. Up to 6 mm it is at
                         ' least 15 cm and 2 pitches, up to 8.5 mm 25 cm and 3 pitches, and beyond
                         ' that 35 cm and 4 pitches. A 0.10 pitch with 6 mm gives 0.20.
-                        Case Is <= 0.006 : corde_As1 = 0.15 : If corde_As1 < 2 * aci.Esp_Long(.TS_trav(0).indTS) Then corde_As1 = 2 * aci.Esp_Long(.TS_trav(0).indTS)
-                        Case Is <= 0.0085 : corde_As1 = 0.25 : If corde_As1 < 3 * aci.Esp_Long(.TS_trav(0).indTS) Then corde_As1 = 3 * aci.Esp_Long(.TS_trav(0).indTS)
-                        Case Else : corde_As1 = 0.35 : If corde_As1 < 4 * aci.Esp_Long(.TS_trav(0).indTS) Then corde_As1 = 4 * aci.Esp_Long(.TS_trav(0).indTS)
+                        Case Is <= 0.006 : corde_As1 = 0.15 : If corde_As1 < 2 * aci.Esp_Long(iTS) Then corde_As1 = 2 * aci.Esp_Long(iTS)
+                        Case Is <= 0.0085 : corde_As1 = 0.25 : If corde_As1 < 3 * aci.Esp_Long(iTS) Then corde_As1 = 3 * aci.Esp_Long(iTS)
+                        Case Else : corde_As1 = 0.35 : If corde_As1 < 4 * aci.Esp_Long(iTS) Then corde_As1 = 4 * aci.Esp_Long(iTS)
                     End Select
                     'les aciers sont posés sur l'axe de la nervure pour la dalle suivante, donc cette dalle.
                     .Prefa_TS_joint.Lacier1 = Math.Truncate(((2 * corde_As1) + .Prefa_esp + .Prefa_h + 0.01) * 10 ^ 2) / 10 ^ 2   '10mm= enrobage inf. additionnel imposé par le profilé, et compris dans Prefa .H

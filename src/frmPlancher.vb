@@ -303,6 +303,9 @@ Partial Public Class frmPlancher
             AddHandler frmDessin.Pdoc.PrintPage, AddressOf frmDessin.pdoc_PrintPage
             Dim PrintPreviewDialog As New PrintPreviewDialog
             PrintPreviewDialog.Document = frmDessin.Pdoc
+            ' Under Mono the document keeps the controller of the previous preview, which left
+            ' every later preview blank: it starts again from the default one.
+            frmDessin.Pdoc.PrintController = Nothing
             ' The landscape setting stays on the document's default page settings, so a later
             ' print through the same document is landscape as well.
             PrintPreviewDialog.Document.DefaultPageSettings.Landscape = True
@@ -1325,7 +1328,7 @@ Partial Public Class frmPlancher
             btnPredalPrecedent.Visible = False
         End If
         Niveau = 4
-        Me.Refresh()
+        frmdessin1.Refresh()
     End Sub
 
     Private Sub PredalSuivant_Click(sender As Object, e As EventArgs) Handles btnPredalSuivant.Click
@@ -1349,7 +1352,7 @@ Partial Public Class frmPlancher
         ' Any forward step makes a way back available, so the "previous" arrow is shown.
         btnPredalPrecedent.Visible = True
         Niveau = 4
-        Me.Refresh()
+        frmdessin1.Refresh()
     End Sub
 
     Private Sub btnCalepinagePredal_Click(sender As Object, e As EventArgs)

@@ -225,10 +225,20 @@ Public Class frmPredalDecoup
 
     Private Sub BtnOK_Click(sender As Object, e As EventArgs) Handles BtnOK.Click
 
+        Dim Verif As Boolean = True
+        ' The span on screen is stored like on + / -; on a read error the window stays open.
+        Lecture_Tableau(CInt(LblnbTrav.Text), Verif)
+        If Not Verif Then Exit Sub
         Annuler = False
         Me.Close()
         Me.Dispose()
         Me.Finalize()
+    End Sub
+
+    Private Sub BtnRafraichirAffichage_Click(sender As Object, e As EventArgs) Handles btnRafraichirAffichage.Click
+        Dim Verif As Boolean = True
+        Lecture_Tableau(CInt(LblnbTrav.Text), Verif)
+        Pb.Refresh()
     End Sub
 
     Private Sub BtnAnnuler_Click(sender As Object, e As EventArgs) Handles BtnAnnuler.Click

@@ -1,0 +1,99 @@
+Public Class PredallesTests
+
+    ''' <summary>One precast span 4 m × 6 m, 20 cm slab on 5 cm panels 1.20 m wide, loads and HA bars as in the example.</summary>
+    Private Shared Sub Projet()
+        Dim t As New Plancher With {.Nom = "T1", .Lx = 4, .Ly = 6, .H = 0.2, .modele_calcul = 1,
+            .LappG = 0.2, .LappD = 0.2, .LappH = 0.2, .LappB = 0.2, .Prefa = True, .Prefa_h = 0.05,
+            .Prefa_L = 1.2, .Prefa_esp = 0.01, .Prefa_ReposLisse = 2, .Prefa_Reprise = 1, .Prefa_etai_L = 2,
+            .Type_Acier_Travée = 2, .Type_Acier_Appui_Gauche = 2, .Type_Acier_Appui_Droit = 2,
+            .MaxnbLitTravee = 1, .MaxnbLitAppui = 1, .Choix_Esp = 1, .Espmin = 0.08, .Repartition = 1, .XC1 = True}
+        t.Chge.Add(New Charge With {.Num = 1, .Nature = 1, .schem = 1, .P1 = 0.006, .suspendue = 1, .taux = 0.8, .Lx = 4, .Ly = 6})
+        t.Chge.Add(New Charge With {.Num = 2, .Nature = 2, .schem = 1, .P1 = 0.0025, .suspendue = 1, .taux = 0.2, .Lx = 4, .Ly = 6})
+        General.PlanCont.Add(t)
+        Dim pond = {1.35, 1.5, 1, 1, 1, 0.3}
+        For i = 0 To 5
+            General.Combinaisons.Add(New Combinaison With {.Num = i \ 2 + 1, .Type = {1, 3, 4}(i \ 2), .Charge = i Mod 2 + 1, .Pond = pond(i), .Trav = 1})
+        Next
+        General.aci.Ha_Lg = Enumerable.Repeat(True, 10).ToList()
+        General.aci.Ha_Tr = Enumerable.Repeat(True, 10).ToList()
+        General.aci.TS = Enumerable.Repeat(True, 13).ToList()
+        General.bet.dg = 0.02
+        General.Aff.Combinaison_ELU_ELS()
+    End Sub
+
+    ''' <summary>Runs Calcul; when the cutting window shows, answer(window) acts on it. Returns the message boxes.</summary>
+    Private Shared Function Calcul(f As frmPlancher, answer As Action(Of frmPredalDecoup)) As List(Of String)
+        Return Programme.Messages(Sub()
+                                      Using t As New Timer With {.Interval = 200}
+                                          AddHandler t.Tick, Sub()
+                                                                 For Each d In Application.OpenForms.OfType(Of frmPredalDecoup)().ToList()
+                                                                     t.Stop()
+                                                                     answer(d)
+                                                                 Next
+                                                             End Sub
+                                          t.Start()
+                                          f.mnuCalcul.PerformClick()
+                                      End Using
+                                  End Sub)
+    End Function
+
+    <Fact>
+    Public Sub Le_decoupage_couvre_la_portee_avec_les_espaces()
+        Programme.Demarrer()
+        Projet()
+        General.Decoupage_Predalles()
+        With General.PlanCont(0)
+            Assert.Equal(5, .Prefa_nb)
+            Assert.Equal({11, 12, 13, 14, 15}, .Prefa_Num.ToArray())
+            Assert.Equal(.Ly, .Prefa_Ly.Sum() + (.Prefa_nb - 1) * .Prefa_esp, 6)
+            Assert.Equal(1.16, .Prefa_Ly(4), 6)
+            Assert.All(.Prefa_Lx, Sub(l) Assert.Equal(4.0, l, 6))
+        End With
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>
+    ''' Calcul opens the cutting window: Annuler stops the run; the second time the first panel is
+    ''' narrowed in the grid and redrawn, the second narrowed and OK keeps both. The note holds the interface shear and the
+    ''' panels' deflection table; the layout plan opens, then each panel model in turn.
+    ''' </summary>
+    <Fact>
+    Public Sub Calcul_avec_decoupage_note_et_plans_des_predalles()
+        Dim f = Programme.Demarrer()
+        Projet()
+        General.Aff.Affich_Predal = True
+        Assert.Empty(Calcul(f, Sub(d) d.BtnAnnuler.PerformClick()))
+        Assert.False(f.mnuResultat.Enabled)
+
+        Dim rafraichi As Double
+        Dim vus = Calcul(f, Sub(d)
+                                d.DgvPredal.Item(1, 0).Value = 1.ToString("0.00")
+                                d.btnRafraichirAffichage.PerformClick()
+                                rafraichi = General.PlanCont(0).Prefa_Ly(0)
+                                d.DgvPredal.Item(1, 1).Value = 1.1.ToString("0.00")
+                                d.BtnOK.PerformClick()
+                            End Sub)
+        Assert.Equal(1.0, rafraichi, 6)
+        Assert.Equal(1, vus.Count)
+        Assert.Contains("Calcul terminé", vus(0))
+        Assert.Equal(5, General.PlanCont(0).Prefa_nb)
+        Assert.Equal({1.0, 1.1, 1.2, 1.2, 1.16}, General.PlanCont(0).Prefa_Ly.Take(5).ToArray())
+        Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "*.rtf").Single())
+        Assert.Contains("l'interface eq 6.24", note)
+        Assert.Contains("Quasi-Permanente avec limite L/250", note)
+        Assert.Equal(3, f.Niveau)
+
+        Dim titres As New List(Of String)
+        vus = Programme.Messages(Sub()
+                                     f.PrédallesToolStripMenuItem.PerformClick() : titres.Add(f.Titre)
+                                     f.btnPredalSuivant.PerformClick() : titres.Add(f.Titre)
+                                     f.btnPredalSuivant.PerformClick() : titres.Add(f.Titre)
+                                     f.PlanArmaturesSurPrédallesToolStripMenuItem.PerformClick()
+                                 End Sub)
+        Assert.Empty(vus)
+        Assert.Equal({"Prédalle n°11", "Prédalle n°12", "Prédalles n°13 - 14"}, titres.ToArray())
+        Assert.Equal(5, f.Niveau)
+        Programme.Arreter()
+    End Sub
+
+End Class
