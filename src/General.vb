@@ -2740,9 +2740,10 @@ Module General
                     Largeur_residu = .Ly - nb_Prefa * (.Prefa_L + .Prefa_esp)
 
                     ' On prend en compte un découpage régulier
+                    ' The plank lists of an earlier calculation are emptied first, or the planks
+                    ' would be listed twice.
+                    .Prefa_Ly.Clear() : .Prefa_Lx.Clear() : .Prefa_Num.Clear()
                     For i = 0 To nb_Prefa - 1
-                        ' The plank lists are appended to, not cleared. They must be empty before
-                        ' this runs, or the planks are listed twice.
                         .Prefa_Ly.Add(.Prefa_L)
                         .Prefa_Lx.Add(lx_prefa)
                         ' Plank number = span position × 10 + plank index, so the planks of span 2

@@ -77,7 +77,7 @@ Public Class PredallesTests
         Assert.Equal(1, vus.Count)
         Assert.Contains("Calcul terminé", vus(0))
         Assert.Equal(5, General.PlanCont(0).Prefa_nb)
-        Assert.Equal({1.0, 1.1, 1.2, 1.2, 1.16}, General.PlanCont(0).Prefa_Ly.Take(5).ToArray())
+        Assert.Equal({1.0, 1.1, 1.2, 1.2, 1.16}, General.PlanCont(0).Prefa_Ly.ToArray())
         Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "*.rtf").Single())
         Assert.Contains("l'interface eq 6.24", note)
         Assert.Contains("Quasi-Permanente avec limite L/250", note)
