@@ -1,5 +1,9 @@
+''' <summary>
+''' Progress of the plate calculation: RdM_Plaque shows it, moves ProgressIndicator once per plate
+''' and combination, then hides and disposes it.
+''' </summary>
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmTaskProgress
+Partial Public Class frmTaskProgress
     Inherits System.Windows.Forms.Form
 
     'Form remplace la méthode Dispose pour nettoyer la liste des composants.
