@@ -9,5 +9,5 @@ export MONO_IOMAP=all LANG=fr_FR.UTF-8
 if [ -n "${DISPLAY:-}" ]; then
   exec mono PlancherBAEC2.exe
 else
-  exec xvfb-run -a -s "-screen 0 1400x900x24" mono PlancherBAEC2.exe
+  exec xvfb-run -a -s "-screen 0 1920x1080x24" mono PlancherBAEC2.exe
 fi

@@ -2,8 +2,6 @@
 ' Only the members the program calls, written from how it calls them. Generate() writes a complete
 ' 7-bit ASCII RTF document: text, bold, underline, font sizes, paragraphs, tabs, tables whose cells
 ' are declared by width, and PNG pictures.
-Imports System.IO
-Imports System.Text
 
 Namespace To_Rtf
 
@@ -118,7 +116,6 @@ Namespace To_Rtf
             Middle = 1
             Mid = 1
             VA_CENTER = 1
-            Bottom = 2
         End Enum
 
         Public Enum Colors As Integer
@@ -217,7 +214,7 @@ Namespace To_Rtf
             If RowDefs Is Nothing Then BeginRow(70, 70, 70, 70, 70)
             Dim cf As Integer = ColorTable.IndexOf(borderColor)
             If cf < 0 Then ColorTable.Add(borderColor) : cf = ColorTable.Count - 1
-            RowDefs.Append(If(vAlign = VerticalAlign.Top, "\clvertalt", If(vAlign = VerticalAlign.Bottom, "\clvertalb", "\clvertalc")))
+            RowDefs.Append(If(vAlign = VerticalAlign.Top, "\clvertalt", "\clvertalc"))
             For Each side As String In {"t", "l", "b", "r"}
                 RowDefs.Append("\clbrdr").Append(side).Append("\brdrs\brdrw10\brdrcf").Append(cf + 1)
             Next
