@@ -957,8 +957,8 @@ Partial Public Class frmPlancher
                     Next
                     ' A loop that completes without stopping leaves i at 0, meaning no earlier
                     ' panel of another model exists in this span. The position then moves to the
-                    ' previous span, never below span 1, with the panel number reduced by one and
-                    ' 1 as the lowest value.
+                    ' previous span, on its last panel, from which the next forward step goes on. In
+                    ' span 1 the panel number is reduced by one instead, with 1 as the lowest value.
                     If i = 0 Then
                         If NumPredal > 1 Then
                             NumPredal -= 1
@@ -966,7 +966,7 @@ Partial Public Class frmPlancher
                             NumPredal = 1
                         End If
                         NumTrav -= 1
-                        If NumTrav = 0 Then NumTrav = 1
+                        If NumTrav = 0 Then NumTrav = 1 Else NumPredal = PlanCont(NumTrav - 1).Prefa_nb
                         ' Both pairs are set equal here, so callers may index PlanCont with either
                         ' NumTrav or NumTrav1 after a backward step.
                         NumTrav1 = NumTrav

@@ -96,4 +96,27 @@ Public Class PredallesTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>The example's two spans on 2.40 m panels: "précédente" from the last panel meets, in reverse, the panels "suivante" met.</summary>
+    <Fact>
+    Public Sub Precedente_revient_sur_les_predalles_de_suivante()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        For Each p In General.PlanCont
+            p.Prefa = True : p.Prefa_h = 0.05 : p.Prefa_L = 2.4 : p.Prefa_esp = 0.01 : p.Prefa_etai_L = 1.5 : p.Prefa_ReposLisse = 2
+        Next
+        Calcul(f, Sub(d) d.BtnOK.PerformClick())
+        Dim vus As New List(Of String)
+        Dim voir = Sub(b As ToolStripItem)
+                       b.PerformClick()
+                       vus.Add(String.Join(" ", f.Titre.Split({"°", " - "}, StringSplitOptions.None).Skip(1).OrderBy(Function(n) n)))
+                   End Sub
+        Assert.Empty(Programme.Messages(Sub()
+                                            voir(f.PrédallesToolStripMenuItem)
+                                            For k = 1 To 3 : voir(f.btnPredalSuivant) : Next
+                                            For k = 1 To 3 : voir(f.btnPredalPrecedent) : Next
+                                        End Sub))
+        Assert.Equal({"11 12", "13", "21 22", "23", "21 22", "13", "11 12"}, vus.ToArray())
+        Programme.Arreter()
+    End Sub
+
 End Class
