@@ -63,6 +63,7 @@ Partial Public Class frmPlancher
         Fichier_NotedeCalcul = String.Empty
 
         '' Initialisation des variables
+        Effacement_Résultats()
         NumTrav = 0
         NumPredal = 0
         frmdessin1 = New frmDessin
@@ -118,9 +119,11 @@ Partial Public Class frmPlancher
 
         Text = "Plancher en béton armé : [ aucun fichier chargé ]"
 
-        Me.MdiChildren.OfType(Of frmDonnees)().First().Affichage_Données()
-        Me.MdiChildren.OfType(Of frmDonnees)().First().Affichage_Charges()
-        Me.MdiChildren.OfType(Of frmDonnees)().First().Pb1.Refresh()
+        For Each f In Me.MdiChildren.OfType(Of frmDonnees)()
+            f.Affichage_Données()
+            f.Affichage_Charges()
+            f.Pb1.Refresh()
+        Next
     End Sub
 
     Private Sub OpenFile(ByVal sender As Object, ByVal e As EventArgs) Handles OpenToolStripMenuItem.Click, btnProjetExistant.Click
@@ -150,6 +153,7 @@ Partial Public Class frmPlancher
 
                 '' Affichage  et retour si ok
                 If .ShowDialog(Me) = DialogResult.OK Then
+                    Effacement_Résultats()
 
                     ' Data from an earlier project is discarded only when PlanCont holds a span.
                     ' With an empty PlanCont the current objects are kept as they are.
@@ -176,9 +180,11 @@ Partial Public Class frmPlancher
                     If vrai Then
                         DeSerializeData(Racine, vrai)
                         Text = "Plancher en béton armé : [" & nomf & " ]"
-                        Me.MdiChildren.OfType(Of frmDonnees)().First().Affichage_Données()
-                        Me.MdiChildren.OfType(Of frmDonnees)().First().Affichage_Charges()
-                        Me.MdiChildren.OfType(Of frmDonnees)().First().Pb1.Refresh()
+                        For Each f In Me.MdiChildren.OfType(Of frmDonnees)()
+                            f.Affichage_Données()
+                            f.Affichage_Charges()
+                            f.Pb1.Refresh()
+                        Next
                     Else
                         ' A failed path split changes the title only when no floor is loaded.
                         ' Otherwise the title of the project already open stays.
@@ -1419,14 +1425,13 @@ Partial Public Class frmPlancher
     End Sub
 
     ''' <summary>
-    ''' Hides result buttons until a calculation succeeds. It creates the Data, Note_de_calcul and
-    ''' Aide folders under the current directory, reads or creates the configuration file, then
-    ''' opens the frmDonnees child that the other handlers expect as the active MDI child.
+    ''' The results side as the program starts: the windows of an earlier floor's results closed
+    ''' (every child but the data window), Résultats disabled, plan, print and panel buttons hidden.
     ''' </summary>
-    Private Sub FrmPlancher_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-
-        Dim Ind_Fichier_ini As Boolean = True ' On suppose que le fichier cfg.ini est présent
-        Me.StatusStrip.Visible = False
+    Private Sub Effacement_Résultats()
+        For Each fen In Me.MdiChildren.Where(Function(c) Not TypeOf c Is frmDonnees)
+            fen.Close()
+        Next
         Me.btnImprimer.Visible = False
         Me.btnVisualiser.Visible = False
         Me.btnCalepinagePredal.Visible = False
@@ -1436,6 +1441,18 @@ Partial Public Class frmPlancher
         Me.btnPredalPrecedent.Visible = False
         Me.btnPredalSuivant.Visible = False
         Me.mnuResultat.Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' Hides result buttons until a calculation succeeds. It creates the Data, Note_de_calcul and
+    ''' Aide folders under the current directory, reads or creates the configuration file, then
+    ''' opens the frmDonnees child that the other handlers expect as the active MDI child.
+    ''' </summary>
+    Private Sub FrmPlancher_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+        Dim Ind_Fichier_ini As Boolean = True ' On suppose que le fichier cfg.ini est présent
+        Me.StatusStrip.Visible = False
+        Effacement_Résultats()
         Dim Informations_enregistrées As Boolean = True
         Dim Fichier_cfg As String = String.Empty 'Fichier de configuration cfg.ini
         Try
