@@ -558,7 +558,7 @@ Partial Module Code_Eurocode
                 If k + 1 = General.aci.Ha_Lg.Count Then Exit Do
             Loop While As_r_HA1 < As_r * long_diag
             ' The strict < keeps the first bar count that reaches the smallest area.
-            If As_r_HA1 < As_min_HA Then
+            If As_r_HA1 >= As_r * long_diag And As_r_HA1 < As_min_HA Then
                 MyHA_L1 = New Ferraillage_HA
                 As_min_HA = As_r_HA1
                 With MyHA_L1
