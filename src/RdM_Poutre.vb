@@ -1459,7 +1459,7 @@ Module RdM_Poutre
                     Ry(k, i) = V(k, General.PlanCont.Count - 1, 0) - V(k, General.PlanCont.Count - 2, ib)
                 End If
                 If i > 1 And i < Nbapp Then
-                    ib = Math.Truncate(General.PlanCont(i - 1).Lcx * 100)
+                    ib = Math.Truncate(General.PlanCont(i - 2).Lcx * 100)
                     Ry(k, i) = V(k, i, 0) - V(k, i - 1, ib)
                 End If
 
@@ -1486,7 +1486,7 @@ Module RdM_Poutre
                     Ry(k, i) = V(k, General.PlanCont.Count - 1, 0) - V(k, General.PlanCont.Count - 2, ib)
                 End If
                 If i > 1 And i < Nbapp Then
-                    ib = Math.Truncate(General.PlanCont(i - 1).Lcx * 100)
+                    ib = Math.Truncate(General.PlanCont(i - 2).Lcx * 100)
                     Ry(k, i) = V(k, i, 0) - V(k, i - 1, ib)
                 End If
             Next i

@@ -30,6 +30,14 @@ Public Class ArmaturesTests
     End Sub
 
     <Fact>
+    Public Sub La_reaction_de_l_appui_central_somme_les_deux_efforts_tranchants()
+        ' The note's shears either side of support 2 are 31.71 and 36.09 kN.
+        Dim m = Text.RegularExpressions.Regex.Match(NoteExemple(), "Appui n°2\W*Comb\. n° 1 - ELU STR\W*Réaction d'appui = ([\d,]+)")
+        Assert.True(m.Success)
+        Assert.InRange(Nombre(m, 1), 67.8 * 0.99, 67.8 * 1.01)
+    End Sub
+
+    <Fact>
     Public Sub Les_renforts_de_tremie_sont_du_stock_et_atteignent_la_section()
         ' One precast span 4 m × 6 m, G 15 and Q 2.5 kN/m², an opening 0.50 × 0.60 m inside a
         ' panel; HA6 to HA10 in stock. 2 HA10 fall short of the X reinforcement, 3 HA10 reach it.
