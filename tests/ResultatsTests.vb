@@ -1,0 +1,111 @@
+Public Class ResultatsTests
+
+    ''' <summary>The example project opened and calculated by Calcul.</summary>
+    Private Shared Function Calcule() As frmPlancher
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        Assert.Contains(Programme.Messages(Sub() f.mnuCalcul.PerformClick()), Function(t) t.Contains("Calcul terminé"))
+        Return f
+    End Function
+
+    ''' <summary>What control c paints.</summary>
+    Private Shared Function Image(c As Control) As Bitmap
+        Dim bmp As New Bitmap(c.Width, c.Height)
+        c.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+        Return bmp
+    End Function
+
+    <Fact>
+    Public Sub La_note_de_calcul_s_ouvre_dans_le_visualiseur()
+        Dim f = Calcule()
+        Assert.Empty(Programme.Messages(Sub() f.NoteDeCalculToolStripMenuItem.PerformClick()))
+        Dim v = Application.OpenForms.OfType(Of Editeur.frmEdit)().Single()
+        Assert.Contains("Travée n°2: 5,00 m suivant X et 6,00 m suivant Y", v.Controls.OfType(Of RichTextBox)().Single().Text)
+        v.Close()
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>
+    ''' Choosing combination 1 draws its curve on span 1; Suivant shows span 2 and Précédent,
+    ''' which brings span 1 back.
+    ''' </summary>
+    <Fact>
+    Public Sub Les_courbes_suivent_la_combinaison_et_la_travee()
+        Dim f = Calcule()
+        Assert.Empty(Programme.Messages(Sub() f.CourbesDesMomentsToolStripMenuItem.PerformClick()))
+        Dim c = f.MdiChildren.OfType(Of FrmCourbe)().Single()
+        Dim courbe = Function()
+                         Using m As New MemoryStream
+                             Image(c.PbImage).Save(m, Imaging.ImageFormat.Bmp)
+                             Return m.ToArray()
+                         End Using
+                     End Function
+        Dim aucune = courbe()
+        c.CBoxAffichage.SelectedIndex = 0
+        Dim travee1 = courbe()
+        Assert.NotEqual(aucune, travee1)
+        c.BtnSuivant.PerformClick()
+        Assert.NotEqual(travee1, courbe())
+        Assert.False(c.BtnSuivant.Enabled)
+        c.Btnprecedent.PerformClick()
+        Assert.Equal(travee1, courbe())
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>
+    ''' The plan draws the example's one top bar, over the middle support, with the thick pen; its
+    ''' schedule (490 px on the right, rows of 50 px under a 20 px header at y 20) has that one row.
+    ''' </summary>
+    <Fact>
+    Public Sub Le_plan_des_armatures_hautes_et_sa_nomenclature()
+        Dim f = Calcule()
+        Assert.Empty(Programme.Messages(Sub() f.PlanFerraillageHautToolStripMenuItem.PerformClick()))
+        Using bmp = Image(f.MdiChildren.OfType(Of frmDessin)().Single())
+            ' Dark pixels of each row of the plan, left of the schedule.
+            Dim plan = Enumerable.Range(0, bmp.Height).Select(Function(y) Enumerable.Range(0, bmp.Width - 490).Count(Function(x) bmp.GetPixel(x, y).R < 128 AndAlso bmp.GetPixel(x, y).G < 128)).ToArray()
+            Assert.Contains(Enumerable.Range(0, plan.Length - 3), Function(y) plan.Skip(y).Take(4).All(Function(n) n > 200))
+            Dim colonne = bmp.Width - 470
+            Assert.True(bmp.GetPixel(colonne, 85).R < 128)
+            Assert.False(bmp.GetPixel(colonne, 95).R < 128)
+        End Using
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>
+    ''' A two-way plate's note leaves out the flexure detail rows and the strip moments until both
+    ''' boxes of Configuration de la note de calcul are ticked.
+    ''' </summary>
+    <Fact>
+    Public Sub Les_cases_de_la_note_ajoutent_les_details_de_la_plaque()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        General.PlanCont.RemoveAt(1)
+        General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
+        With General.PlanCont(0)
+            .modele_calcul = 2 : .Ly = 5
+            For Each c In .Chge : c.Ly = 5 : Next
+        End With
+        Dim note = Function()
+                       Programme.Messages(Sub() f.mnuCalcul.PerformClick())
+                       Dim n = Directory.GetFiles("Note_de_calcul").Single()
+                       Dim s = File.ReadAllText(n)
+                       File.Delete(n)
+                       Return s
+                   End Function
+        Dim sans = note()
+        Assert.DoesNotContain("Rapport x/d", sans)
+        Assert.DoesNotContain("suivant maillage retenu", sans)
+
+        f.Config_Ndc_ToolStripMenuItem.PerformClick()
+        Dim d = Global.Plancher_BA_EC2.My.MyProject.Forms.frmDetailNdc
+        d.ChkbFlexion.Checked = True
+        d.ChkbMoment.Checked = True
+        d.BtnOK.PerformClick()
+        Dim avec = note()
+        Assert.Contains("Rapport x/d", avec)
+        Assert.Contains("suivant maillage retenu", avec)
+        General.det_Ndc = New Detail_Ndc
+        Programme.Arreter()
+    End Sub
+
+End Class
