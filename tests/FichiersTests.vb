@@ -24,4 +24,30 @@ Public Class FichiersTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>Enregistrer sous, its dialog answered with a new name in the data folder it opens on; a new session opens that file to the same project.</summary>
+    <Fact>
+    Public Sub Enregistrer_sous_puis_rouvrir_rend_le_meme_projet()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        Dim projet = Function() String.Join(";", General.PlanCont.Select(Function(p) p.Lx & "/" & p.Chge.Count)) & "|" & General.Combinaisons.Count
+        Dim avant = projet()
+        Dim copie = Path.Combine(Directory.GetCurrentDirectory(), "Data", "Autre nom.txt")
+        Using t As New Timer With {.Interval = 200}
+            AddHandler t.Tick, Sub()
+                                   Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o.Text = "Enregistrer le projet sous ...")
+                                   If d Is Nothing Then Return
+                                   t.Stop()
+                                   d.Controls.OfType(Of ComboBox)().Single(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = copie
+                                   CType(d.AcceptButton, Button).PerformClick()
+                               End Sub
+            t.Start()
+            Assert.Empty(Programme.Messages(Sub() f.SaveAsToolStripMenuItem.PerformClick()))
+        End Using
+        Assert.Equal(copie, General.Aff.FileName)
+
+        Assert.Empty(Programme.Messages(Sub() Programme.Ouvrir(Programme.Demarrer(), copie)))
+        Assert.Equal(avant, projet())
+        Programme.Arreter()
+    End Sub
+
 End Class
