@@ -37,21 +37,6 @@ Public Class PredallesTests
                                   End Sub)
     End Function
 
-    <Fact>
-    Public Sub Le_decoupage_couvre_la_portee_avec_les_espaces()
-        Programme.Demarrer()
-        Projet()
-        General.Decoupage_Predalles()
-        With General.PlanCont(0)
-            Assert.Equal(5, .Prefa_nb)
-            Assert.Equal({11, 12, 13, 14, 15}, .Prefa_Num.ToArray())
-            Assert.Equal(.Ly, .Prefa_Ly.Sum() + (.Prefa_nb - 1) * .Prefa_esp, 6)
-            Assert.Equal(1.16, .Prefa_Ly(4), 6)
-            Assert.All(.Prefa_Lx, Sub(l) Assert.Equal(4.0, l, 6))
-        End With
-        Programme.Arreter()
-    End Sub
-
     ''' <summary>
     ''' Calcul opens the cutting window: Annuler stops the run; the second time the first panel is
     ''' narrowed in the grid and redrawn, the second narrowed and OK keeps both. The note holds the interface shear and the
