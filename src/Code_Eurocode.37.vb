@@ -293,9 +293,10 @@ Partial Module Code_Eurocode
         Dim Lg As Double
 
         Call Pourcent_mini_acier_flexion(i1, d, Min_ACu_long)
-
-        If AcX < Min_ACu_long Then AcX = Min_ACu_long
         If AcY < Min_ACu_long Then AcY = Min_ACu_long
+        ' In the span d is the depth of the upper (Y) bars; the X bars lie 7 mm lower, as for Afinf.
+        If j = 1 Then Call Pourcent_mini_acier_flexion(i1, Pl.H - Pl.enrInf - 0.007, Min_ACu_long)
+        If AcX < Min_ACu_long Then AcX = Min_ACu_long
 
         Select Case j
 
