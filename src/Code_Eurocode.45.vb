@@ -431,12 +431,12 @@ Partial Module Code_Eurocode
                 End Select
 
                 ' Select Case takes the first matching case. With a single span, index 0 goes to
-                ' Case 0, so the last-span branch and its right support are not run. Middle spans
-                ' handle only their left support, which they share with the previous span.
+                ' Case 0, which then also measures its right support. Middle spans handle only
+                ' their left support, which they share with the previous span.
                 Select Case PlanCont.IndexOf(pp1)
                     Case 0
                         'appui gauche (poutre reprise au poteau ou 1/2 lin. supp)
-                        If .LappG > 0.05 And Aff.Reprise_M0_2_porteur Then
+                        If .LappG > 0.05 Then
 
                             'Appui gauche 
                             Select Case .Type_Acier_Appui_Gauche
@@ -461,6 +461,17 @@ Partial Module Code_Eurocode
 
                             End Select
 
+                        End If
+
+                        If PlanCont.Count = 1 And .LappD > 0.05 Then  'appui droit de la dalle unique
+                            For ii = 1 To .TS_AppD.Count
+                                .TS_AppD(ii - 1).Lacier2 = pp1.Lx - .TS_AppD(ii - 1).X1acier
+                                .TS_AppD(ii - 1).Lacier1 = .TS_AppD(ii - 1).Lacier2 + .TS_AppD(ii - 1).L21acier + .TS_AppD(ii - 1).L22acier + .TS_AppD(ii - 1).L23acier
+                            Next
+                            For ii = 1 To .LitSupD.Count
+                                .LitSupD(ii - 1).Lacier2 = pp1.Lx - .LitSupD(ii - 1).X1acier
+                                .LitSupD(ii - 1).Lacier1 = .LitSupD(ii - 1).Lacier2 + .LitSupD(ii - 1).L21acier + .LitSupD(ii - 1).L22acier + .LitSupD(ii - 1).L23acier
+                            Next
                         End If
 
                     Case PlanCont.Count - 1
@@ -493,7 +504,7 @@ Partial Module Code_Eurocode
 
 
                         'appui droit (poutre reprise au poteau ou 1/2 lin. supp)
-                        If pp1.LappD > 0.05 And Aff.Reprise_M0_2_porteur Then
+                        If pp1.LappD > 0.05 Then
 
                             'Appui droit
                             Select Case .Type_Acier_Appui_Droit

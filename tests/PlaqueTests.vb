@@ -14,6 +14,15 @@ Public Class PlaqueTests
         Return f
     End Function
 
+    ''' <summary>Résultats > Plan Ferraillage - Armatures hautes, then the plan window painted.</summary>
+    Private Shared Sub Plan_haut(f As frmPlancher)
+        f.PlanFerraillageHautToolStripMenuItem.PerformClick()
+        Dim d = Application.OpenForms.OfType(Of frmDessin)().Single()
+        Using b As New Bitmap(d.Width, d.Height)
+            d.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Les_barres_X_de_la_plaque_atteignent_leur_minimum()
         Plaque()
@@ -22,6 +31,15 @@ Public Class PlaqueTests
         Dim mini = CDbl(Text.RegularExpressions.Regex.Match(note, "As min\\cell \\pard\\intbl cm\\u178\?/ml\\cell \\pard\\intbl ([0-9,]+)").Groups(1).Value)
         Dim donne = CDbl(Text.RegularExpressions.Regex.Match(note, "suivant X\): \d+ HA.*?partie = ([0-9,]+)").Groups(1).Value)
         Assert.True(donne >= mini, donne & " < " & mini)
+        Programme.Arreter()
+    End Sub
+
+    <Fact>
+    Public Sub Le_plan_haut_de_la_plaque_donne_la_longueur_des_barres_de_rive()
+        Dim f = Plaque()
+        Plan_haut(f)
+        Assert.True(General.PlanCont(0).LitSupG(0).Lacier1 > 0)
+        Assert.True(General.PlanCont(0).LitSupD(0).Lacier1 > 0)
         Programme.Arreter()
     End Sub
 
