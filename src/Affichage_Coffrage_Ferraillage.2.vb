@@ -531,7 +531,7 @@ WE:
         N_Pan1 = N_Pan1 + 1
         For Each pan In PlanCont
             With pan
-                If .LappH > 0.05 And (Aff.Reprise_M0_1_porteur Or Aff.Reprise_M0_2_porteur) Then
+                If .LappH > 0.05 And (Aff.EncastPartiel_1_porteur Or Aff.Reprise_M0_2_porteur) Then
                     Select Case .Type_Acier_Travée
                         Case 1 'Treillis soudé
                             'Dessin des barres sup de reprise de longueur (.LappH+ Larg. treill.soudé)
@@ -548,7 +548,7 @@ WE:
                 End If
                 '
 
-                If .LappB > 0.05 And (Aff.Reprise_M0_1_porteur Or Aff.Reprise_M0_2_porteur) Then
+                If .LappB > 0.05 And (Aff.EncastPartiel_1_porteur Or Aff.Reprise_M0_2_porteur) Then
 
                     Select Case .Type_Acier_Travée
                         Case 1

@@ -43,4 +43,15 @@ Public Class PlaqueTests
         Programme.Arreter()
     End Sub
 
+    <Fact>
+    Public Sub Le_plan_haut_avec_15_pourcent_M0_se_dessine()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        ' Modélisation > ELU: 15 % M0 ticked, partial fixity not.
+        General.Aff.Reprise_M0_1_porteur = True : General.Aff.EncastPartiel_1_porteur = False
+        Assert.DoesNotContain(Programme.Messages(Sub() f.mnuCalcul.PerformClick()), Function(t) t.Contains("pas pu charger l'image"))
+        Plan_haut(f)
+        Programme.Arreter()
+    End Sub
+
 End Class
