@@ -42,21 +42,12 @@ Public Class ArmaturesTests
         ' One precast span 4 m × 6 m, G 15 and Q 2.5 kN/m², an opening 0.50 × 0.60 m inside a
         ' panel; HA6 to HA10 in stock. 2 HA10 fall short of the X reinforcement, 3 HA10 reach it.
         Dim f = Programme.Demarrer()
-        Dim t As New Plancher With {.Nom = "T1", .Lx = 4, .Ly = 6, .H = 0.2, .modele_calcul = 1,
-            .LappG = 0.2, .LappD = 0.2, .LappH = 0.2, .LappB = 0.2, .Prefa = True, .Prefa_h = 0.05,
-            .Prefa_L = 1.2, .Prefa_esp = 0.01, .Prefa_ReposLisse = 2, .Prefa_Reprise = 1, .Prefa_etai_L = 2,
-            .Type_Acier_Travée = 2, .Type_Acier_Appui_Gauche = 2, .Type_Acier_Appui_Droit = 2,
-            .MaxnbLitTravee = 1, .MaxnbLitAppui = 1, .Choix_Esp = 1, .Espmin = 0.08, .Repartition = 1, .XC1 = True}
-        t.Chge.Add(New Charge With {.Num = 1, .Nature = 1, .schem = 1, .P1 = 0.015, .suspendue = 1, .taux = 0.8, .Lx = 4, .Ly = 6})
-        t.Chge.Add(New Charge With {.Num = 2, .Nature = 2, .schem = 1, .P1 = 0.0025, .suspendue = 1, .taux = 0.2, .Lx = 4, .Ly = 6})
-        t._Tremie.Add(New Tremie With {._Lx = 0.5, ._Ly = 0.6, ._xA = 1.5, ._yA = 0.5})
-        General.PlanCont.Add(t)
-        For i = 0 To 5
-            General.Combinaisons.Add(New Combinaison With {.Num = i \ 2 + 1, .Type = {1, 3, 4}(i \ 2), .Charge = i Mod 2 + 1, .Pond = {1.35, 1.5, 1, 1, 1, 0.3}(i), .Trav = 1})
-        Next
+        PredallesTests.Projet()
+        With General.PlanCont(0)
+            .Chge(0).P1 = 0.015
+            ._Tremie.Add(New Tremie With {._Lx = 0.5, ._Ly = 0.6, ._xA = 1.5, ._yA = 0.5})
+        End With
         General.aci.Ha_Lg = {True, True, True, False, False, False, False, False, False, False}.ToList()
-        General.bet.dg = 0.02
-        General.Aff.Combinaison_ELU_ELS()
         General.Aff.Affich_Predal = False
         Dim m = Text.RegularExpressions.Regex.Match(Note(f), "Renfort: aciers principaux.*?section retenue = ([\d,]+)cm² par côté\.\s*Soit \d+HA(\d+)x[\d,]+ totalisant ([\d,]+)cm²")
         Assert.True(m.Success)

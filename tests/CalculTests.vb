@@ -22,15 +22,7 @@ Public Class CalculTests
 
     <Fact>
     Public Sub Calcul_de_la_plaque_deux_fois_de_suite()
-        Dim f = Programme.Demarrer()
-        Programme.Ouvrir(f, Programme.Exemple)
-        ' One 4 m × 5 m plate, the loads as patches over the whole plate.
-        General.PlanCont.RemoveAt(1)
-        General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
-        With General.PlanCont(0)
-            .modele_calcul = 2 : .Ly = 5 : .ν_eff = 0.2 : .ν_fl = 0
-            For Each c In .Chge : c.Ly = 5 : Next
-        End With
+        Dim f = Programme.Plaque()
         ' A second run in the same session gives the same moments (Navier, ν = 0: 10.6 and 6.3 kN·m/m).
         For essai = 1 To 2
             Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))

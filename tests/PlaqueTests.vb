@@ -1,15 +1,8 @@
 Public Class PlaqueTests
 
-    ''' <summary>The example opened and turned into one 4 m × 5 m plate, as CalculTests does, then calculated.</summary>
+    ''' <summary>The example made into one 4 m × 5 m plate, then calculated.</summary>
     Private Shared Function Plaque() As frmPlancher
-        Dim f = Programme.Demarrer()
-        Programme.Ouvrir(f, Programme.Exemple)
-        General.PlanCont.RemoveAt(1)
-        General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
-        With General.PlanCont(0)
-            .modele_calcul = 2 : .Ly = 5 : .ν_eff = 0.2 : .ν_fl = 0
-            For Each c In .Chge : c.Ly = 5 : Next
-        End With
+        Dim f = Programme.Plaque()
         Assert.Contains(Programme.Messages(Sub() f.mnuCalcul.PerformClick()), Function(t) t.Contains("Calcul terminé"))
         Return f
     End Function

@@ -1,7 +1,7 @@
 Public Class PredallesTests
 
     ''' <summary>One precast span 4 m × 6 m, 20 cm slab on 5 cm panels 1.20 m wide, loads and HA bars as in the example.</summary>
-    Private Shared Sub Projet()
+    Friend Shared Sub Projet()
         Dim t As New Plancher With {.Nom = "T1", .Lx = 4, .Ly = 6, .H = 0.2, .modele_calcul = 1,
             .LappG = 0.2, .LappD = 0.2, .LappH = 0.2, .LappB = 0.2, .Prefa = True, .Prefa_h = 0.05,
             .Prefa_L = 1.2, .Prefa_esp = 0.01, .Prefa_ReposLisse = 2, .Prefa_Reprise = 1, .Prefa_etai_L = 2,

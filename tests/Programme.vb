@@ -31,6 +31,19 @@ Friend Module Programme
         General.DeSerializeData(CStr(args(1)), True)
     End Sub
 
+    ''' <summary>The example opened and made into one 4 m × 5 m plate, the loads as patches over the whole plate.</summary>
+    Friend Function Plaque() As frmPlancher
+        Dim f = Demarrer()
+        Ouvrir(f, Exemple)
+        General.PlanCont.RemoveAt(1)
+        General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
+        With General.PlanCont(0)
+            .modele_calcul = 2 : .Ly = 5 : .ν_eff = 0.2 : .ν_fl = 0
+            For Each c In .Chge : c.Ly = 5 : Next
+        End With
+        Return f
+    End Function
+
     ''' <summary>Disposes the main form's default instance without its closing question.</summary>
     Friend Sub Arreter()
         Global.Plancher_BA_EC2.My.MyProject.Forms.frmPlancher = Nothing

@@ -77,14 +77,7 @@ Public Class ResultatsTests
     ''' </summary>
     <Fact>
     Public Sub Les_cases_de_la_note_ajoutent_les_details_de_la_plaque()
-        Dim f = Programme.Demarrer()
-        Programme.Ouvrir(f, Programme.Exemple)
-        General.PlanCont.RemoveAt(1)
-        General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
-        With General.PlanCont(0)
-            .modele_calcul = 2 : .Ly = 5
-            For Each c In .Chge : c.Ly = 5 : Next
-        End With
+        Dim f = Programme.Plaque()
         Dim note = Function()
                        Programme.Messages(Sub() f.mnuCalcul.PerformClick())
                        Dim n = Directory.GetFiles("Note_de_calcul").Single()
