@@ -287,6 +287,10 @@ Partial Public Class frmPlancher
         Try
             PrintDialog1.Document = frmDessin.Pdoc
             If PrintDialog1.ShowDialog() = DialogResult.OK Then
+                ' A preview leaves its own controller on the document, which would print into the
+                ' preview again; the page is landscape before the job is opened.
+                frmDessin.Pdoc.PrintController = New PrintControllerWithStatusDialog(New Printing.StandardPrintController())
+                frmDessin.Pdoc.DefaultPageSettings.Landscape = True
                 frmDessin.Pdoc.Print()
             End If
         Catch ex As Exception
@@ -300,7 +304,6 @@ Partial Public Class frmPlancher
     Private Sub PrintPreviewToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnVisualiser.Click
         ''Visualisaiton avant impression
         Try
-            AddHandler frmDessin.Pdoc.PrintPage, AddressOf frmDessin.pdoc_PrintPage
             Dim PrintPreviewDialog As New PrintPreviewDialog
             PrintPreviewDialog.Document = frmDessin.Pdoc
             ' Under Mono the document keeps the controller of the previous preview, which left
