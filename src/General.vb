@@ -2397,8 +2397,8 @@ Module General
     Public Sub SerializeData()
 
         ' A project is saved as an index text file at Aff.FileName plus five XML files in
-        ' Aff.msgData. The index holds a title line, then the five base names in the order
-        ' DeSerializeData reads them back.
+        ' the index's folder, where DeSerializeData reads them. The index holds a title line,
+        ' then the five base names in the order DeSerializeData reads them back.
         Dim fichier_sauv_Plancont As String = String.Empty
         Dim fichier_sauv_Acier As String = String.Empty
         Dim fichier_sauv_Beton As String = String.Empty
@@ -2445,13 +2445,14 @@ Module General
 
 
         ' Sérialisation des données dans les fichiers XML
-        SerializeSysKeys(Aff.msgData & "\" & fichier_sauv_Plancont & ".xml", PlanCont)
+        Dim dossier As String = Strings.Left(Aff.FileName, Math.Max(InStrRev(Aff.FileName, "\"), InStrRev(Aff.FileName, "/")) - 1)
+        SerializeSysKeys(dossier & "\" & fichier_sauv_Plancont & ".xml", PlanCont)
         ' Each object is saved separately. A failure is reported by SerializeSysKeys and the
         ' remaining files are still written, so a save can be partial.
-        SerializeSysKeys(Aff.msgData & "\" & fichier_sauv_Acier & ".xml", aci)
-        SerializeSysKeys(Aff.msgData & "\" & fichier_sauv_Beton & ".xml", bet)
-        SerializeSysKeys(Aff.msgData & "\" & fichier_sauv_Combinaisons & ".xml", Combinaisons)
-        SerializeSysKeys(Aff.msgData & "\" & fichier_sauv_Affaire & ".xml", Aff)
+        SerializeSysKeys(dossier & "\" & fichier_sauv_Acier & ".xml", aci)
+        SerializeSysKeys(dossier & "\" & fichier_sauv_Beton & ".xml", bet)
+        SerializeSysKeys(dossier & "\" & fichier_sauv_Combinaisons & ".xml", Combinaisons)
+        SerializeSysKeys(dossier & "\" & fichier_sauv_Affaire & ".xml", Aff)
 
 
     End Sub

@@ -24,14 +24,14 @@ Public Class FichiersTests
         Programme.Arreter()
     End Sub
 
-    ''' <summary>Enregistrer sous, its dialog answered with a new name in the data folder it opens on; a new session opens that file to the same project.</summary>
+    ''' <summary>Enregistrer sous, its dialog answered with a new name in a folder other than the data folder it opens on; a new session opens that file to the same project.</summary>
     <Fact>
     Public Sub Enregistrer_sous_puis_rouvrir_rend_le_meme_projet()
         Dim f = Programme.Demarrer()
         Programme.Ouvrir(f, Programme.Exemple)
         Dim projet = Function() String.Join(";", General.PlanCont.Select(Function(p) p.Lx & "/" & p.Chge.Count)) & "|" & General.Combinaisons.Count
         Dim avant = projet()
-        Dim copie = Path.Combine(Directory.GetCurrentDirectory(), "Data", "Autre nom.txt")
+        Dim copie = Path.Combine(Directory.CreateDirectory("Ailleurs").FullName, "Autre nom.txt")
         Using t As New Timer With {.Interval = 200}
             AddHandler t.Tick, Sub()
                                    Dim d = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(o) o.Text = "Enregistrer le projet sous ...")
