@@ -731,9 +731,10 @@ Partial Public Class frmPlancher
                 End If
             Next
             ' An open drawing window is assumed to be frmdessin1, and only that instance is
-            ' refreshed.
+            ' refreshed and brought to the front.
             If Vr Then
                 frmdessin1.Refresh()
+                frmdessin1.Activate()
             Else
                 frmdessin1 = New frmDessin
                 frmdessin1.MdiParent = Me
@@ -774,6 +775,7 @@ Partial Public Class frmPlancher
             Next
             If Vr Then
                 frmdessin1.Refresh()
+                frmdessin1.Activate()
             Else
                 frmdessin1 = New frmDessin
                 frmdessin1.MdiParent = Me
@@ -809,6 +811,7 @@ Partial Public Class frmPlancher
             Next
             If Vr Then
                 frmdessin1.Refresh()
+                frmdessin1.Activate()
             Else
                 frmdessin1 = New frmDessin
                 frmdessin1.MdiParent = Me
@@ -869,6 +872,7 @@ Partial Public Class frmPlancher
             Next
             If Vr Then
                 frmdessin1.Refresh()
+                frmdessin1.Activate()
             Else
                 frmdessin1 = New frmDessin
                 frmdessin1.MdiParent = Me
@@ -999,6 +1003,7 @@ Partial Public Class frmPlancher
             Next
             If Vr Then
                 frmdessin1.Refresh()
+                frmdessin1.Activate()
             Else
                 frmdessin1 = New frmDessin
                 frmdessin1.MdiParent = Me
@@ -1032,6 +1037,7 @@ Partial Public Class frmPlancher
             Next
             If Vr Then
                 frmdessin1.Refresh()
+                frmdessin1.Activate()
             Else
                 frmdessin1 = New frmDessin
                 frmdessin1.MdiParent = Me

@@ -71,6 +71,20 @@ Public Class ResultatsTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>The plan items bring the open drawing window in front of the curves or the data window.</summary>
+    <Fact>
+    Public Sub Les_plans_passent_devant_les_autres_fenetres()
+        Dim f = Calcule()
+        Dim dessin = f.MdiChildren.OfType(Of frmDessin)().Single()
+        f.CourbesDesMomentsToolStripMenuItem.PerformClick()
+        f.PlanFerraillageHautToolStripMenuItem.PerformClick()
+        Assert.Same(dessin, f.ActiveMdiChild)
+        f.MdiChildren.OfType(Of frmDonnees)().Single().Activate()
+        f.PlanFerraillageBasToolStripMenuItem.PerformClick()
+        Assert.Same(dessin, f.ActiveMdiChild)
+        Programme.Arreter()
+    End Sub
+
     ''' <summary>
     ''' A two-way plate's note leaves out the flexure detail rows and the strip moments until both
     ''' boxes of Configuration de la note de calcul are ticked.
