@@ -327,6 +327,7 @@ Partial Module Code_Eurocode
             numa = Math.Floor(._Tremie(i - 1)._Ly / Lca)
             If (numa * Lca) < ._Tremie(i - 1)._Ly Then numa = numa + 1
             ' hypothèse de cadres HA8 espacés de moins de 1.14m (5.2.5. CB pour classe B) permet de dire qu'il n'y a pas de moment hors des trémies quelque soit le chargement. DOnc le ferraillage est imposé dans les trémies
+            ._Tremie(i - 1)._HA_Ly_Susp = New Ferraillage_HA_Tranchant With {.st = New Double(numa - 2) {}.ToList()}
             ._Tremie(i - 1)._HA_Ly_Susp.φHA = 6 / 1000
             ' Counts two legs per stirrup against the full strip load P_av·Lpx. If HA8 still falls
             ' short, HA8 is kept and only a warning is added.
@@ -340,7 +341,6 @@ Partial Module Code_Eurocode
                 End If
             End If
             For k_st = 1 To numa - 1
-                ' st must hold at least numa - 1 entries, one per gap.
                 ._Tremie(i - 1)._HA_Ly_Susp.st(k_st - 1) = Lca
             Next
             Dim Lanc() As Single

@@ -118,6 +118,7 @@ Partial Module Code_Eurocode
             ' stirrups.
             Dim Nb_cadre As Integer = Math.Floor(.[_Tremie](i - 1)._Ly / St)
             If Nb_cadre * St < .[_Tremie](i - 1)._Ly Then Nb_cadre += 1
+            .[_Tremie](i - 1)._HA_Ly_Susp = New Ferraillage_HA_Tranchant With {.st = New Double(Nb_cadre - 2) {}.ToList()}
             .[_Tremie](i - 1)._HA_Ly_Susp.φHA = 0.006
             ' Two legs per stirrup at fyd. HA6 is tried first, and HA8 only if P1 × Long_porteuse
             ' is not carried. A warning follows if HA8 still falls short.
@@ -132,8 +133,7 @@ Partial Module Code_Eurocode
                 Dim tx As String = "Travée n°" & j.ToString & " - trémie n°" & i.ToString & ": les aciers de suspentes en HA8 espacés tous les " & (St * 100).ToString("#0") & "cm sont insuffisants pour suspendre la charge. A revoir."
                 General.Aff.msg_Avertiss.Add(tx)
             End If
-            ' This fills Nb_cadre - 1 gaps, so st must hold at least that many entries. Nothing is
-            ' written when Nb_cadre is 1 or less.
+            ' This fills the Nb_cadre - 1 gaps. Nothing is written when Nb_cadre is 1 or less.
             For t As Integer = 1 To Nb_cadre - 1
                 'construction du tableau d'espacement des cadres de suspentes
                 .[_Tremie](i - 1)._HA_Ly_Susp.st(t - 1) = St
@@ -239,7 +239,7 @@ Partial Module Code_Eurocode
                         If aci.Ha_Lg(v) = True Then Aire_h = (r * Math.PI * (aci.Ø_Norm(v) ^ 2) / 4)
                         If v + 1 = 8 Then Exit Do   'soit  jusqu'à HA32 max (12x20mm=24cm²,mais F221 vérifier avant)
                     Loop While Aire_h < corde
-                    If Aire_h < Aire_ss Then
+                    If Aire_h >= corde And Aire_h < Aire_ss Then
                         Aire_ss = Aire_h
                         With .[_Tremie](i - 1)._HA_Lx
                             .nbar = r
@@ -248,7 +248,7 @@ Partial Module Code_Eurocode
                     End If
                 Next
                 ' nbar was set to 0 before the loop, so the loop stops at the first width where
-                ' any candidate area is below the 0.1 m² start value of Aire_ss.
+                ' a stocked bar count reaches corde.
                 If .[_Tremie](i - 1)._HA_Lx.nbar > 1 Then Exit Do
                 'ok on repart
             Loop While Larg_bande < 0.35
