@@ -216,7 +216,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                     path.AddPolygon(P)
                     g.FillPath(MyBrush, path)
                 Next
-                DeltaX2 = DeltaX2 + EchXmax * a1.Lx
+                DeltaX2 = DeltaX2 + EchXmax * (a1.Lx + a1.LappD)
             Next
         End If
 

@@ -41,4 +41,26 @@ Public Class TremiesTests
         Assert.True(barres.Aire() * 10000 >= Double.Parse(m.Groups(1).Value, New Globalization.CultureInfo("fr-FR")))
     End Sub
 
+    ''' <summary>
+    ''' The example with a 1 × 1 m opening at x(A) 1.5 m, y(A) 2 m in span 2: the bottom plan (1400 × 900,
+    ''' 910/9.6 px/m from x 0) fills its wedge from 0.2 + 4 + 0.2 + 1.5 m, not one 0.2 m support short of it.
+    ''' </summary>
+    <Fact>
+    Public Sub La_tremie_de_la_travee_2_est_dessinee_a_sa_place()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        General.PlanCont(1)._Tremie.Add(New Tremie With {._xA = 1.5, ._yA = 2, ._Lx = 1, ._Ly = 1})
+        Programme.Messages(Sub() f.mnuCalcul.PerformClick())
+        Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            Affichage_Coffrage_Ferraillage.Affichage_Dalle_Pleine(g, 1, 1, bmp.Width, bmp.Height)
+            Dim e = 910 / 9.6, x = CInt(e * 5.9), y = CInt(450 - 0.8 * e)
+            ' Dark pixels in 12 × 20 px just below the top edge, from x1.
+            Dim noirs = Function(x1 As Integer) Enumerable.Range(x1, 12).Sum(Function(i) Enumerable.Range(y + 5, 20).Count(Function(j) bmp.GetPixel(i, j).R < 128))
+            Assert.True(noirs(x + 3) > 200)
+            Assert.True(noirs(x - 15) < 60)
+        End Using
+        Programme.Arreter()
+    End Sub
+
 End Class
