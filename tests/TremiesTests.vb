@@ -1,0 +1,92 @@
+Public Class TremiesTests
+
+    ''' <summary>The issue's floor: one precast span 5 m × 6 m on 2.40 m panels, G 6.5 and Q 3.5 kN/m², 1 × 1 m openings at x(A) 2 m and these y(A).</summary>
+    Private Shared Function Calcule(ParamArray yA As Double()) As frmPlancher
+        Dim f = Programme.Demarrer()
+        PredallesTests.Projet()
+        With General.PlanCont(0)
+            .Lx = 5 : .Prefa_L = 2.4 : .Prefa_etai_L = 1.5 : .Chge(0).P1 = 0.0065 : .Chge(1).P1 = 0.0035
+            For Each c In .Chge : c.Lx = 5 : Next
+            For Each y In yA : ._Tremie.Add(New Tremie With {._xA = 2, ._yA = y, ._Lx = 1, ._Ly = 1}) : Next
+        End With
+        General.aci.Ha_Lg = {True, True, True, True, True, False, False, False, False, False}.ToList()
+        General.Aff.Affich_Predal = False
+        Assert.Contains(Programme.Messages(Sub() f.mnuCalcul.PerformClick()), Function(t) t.Contains("Calcul terminé"))
+        Return f
+    End Function
+
+    ''' <summary>The note of a calculated floor, as its viewer shows it.</summary>
+    Private Shared Function Note() As String
+        Programme.Arreter()
+        Using v As New Editeur.frmEdit
+            v.Affichage_frmEdit(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())
+            Return v.Controls(0).Text
+        End Using
+    End Function
+
+    ''' <summary>The opening at y(A) 2.5 m takes the trimmer and HA bars, the one at 0.7 m the embedded band; the note gives both their stirrups.</summary>
+    <Fact>
+    Public Sub Les_tremies_d_une_predalle_se_calculent()
+        Calcule(2.5, 0.7)
+        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(Note(), "Chevêtre: aciers de suspente: cadres HA6").Count)
+    End Sub
+
+    ''' <summary>HA6 to HA14 in stock: 2 HA14 fall short of the embedded band's 3.87 cm², 3 HA14 reach it (not 2 bars of a diameter out of stock).</summary>
+    <Fact>
+    Public Sub Les_barres_de_la_bande_noyee_atteignent_la_section()
+        Calcule(0.7)
+        Dim barres = General.PlanCont(0)._Tremie(0)._HA_Lx
+        Dim m = Text.RegularExpressions.Regex.Match(Note(), "Bande noyée: aciers principaux.*?aciers retenus = ([\d,]+)cm²")
+        Assert.InRange(barres.φHA * 1000, 6, 14)
+        Assert.True(barres.Aire() * 10000 >= Double.Parse(m.Groups(1).Value, New Globalization.CultureInfo("fr-FR")))
+    End Sub
+
+    ''' <summary>
+    ''' The example with a 1 × 1 m opening at x(A) 1.5 m, y(A) 2 m in span 2: the bottom plan (1400 × 900,
+    ''' 910/9.6 px/m from x 0) fills its wedge from 0.2 + 4 + 0.2 + 1.5 m, not one 0.2 m support short of it.
+    ''' </summary>
+    <Fact>
+    Public Sub La_tremie_de_la_travee_2_est_dessinee_a_sa_place()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        General.PlanCont(1)._Tremie.Add(New Tremie With {._xA = 1.5, ._yA = 2, ._Lx = 1, ._Ly = 1})
+        Programme.Messages(Sub() f.mnuCalcul.PerformClick())
+        Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            Affichage_Coffrage_Ferraillage.Affichage_Dalle_Pleine(g, 1, 1, bmp.Width, bmp.Height)
+            Dim e = 910 / 9.6, x = CInt(e * 5.9), y = CInt(450 - 0.8 * e)
+            ' Dark pixels in 12 × 20 px just below the top edge, from x1.
+            Dim noirs = Function(x1 As Integer) Enumerable.Range(x1, 12).Sum(Function(i) Enumerable.Range(y + 5, 20).Count(Function(j) bmp.GetPixel(i, j).R < 128))
+            Assert.True(noirs(x + 3) > 200)
+            Assert.True(noirs(x - 15) < 60)
+        End Using
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>
+    ''' The issue's floor without opening: panel 11's plan (1400 × 900, text from x 950) ends on its mass,
+    ''' concrete at 2100 kg/m³ plus the HA bars it lists (count × length × 7850 kg/m³ × section); the same
+    ''' mass drawn with no bars and that steel's weight added to the concrete.
+    ''' </summary>
+    <Fact>
+    Public Sub La_masse_d_une_predalle_compte_ses_barres_HA()
+        Calcule()
+        Dim masse = Function()
+                        Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
+                            g.Clear(Color.White)
+                            Affichage_Coffrage_Ferraillage.Predalle(g, 1, bmp.Width, bmp.Height, 1, 1, "")
+                            Dim noir = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).R < 128
+                            Dim bas = Enumerable.Range(0, 900).Last(Function(y) Enumerable.Range(950, 450).Any(Function(x) noir(x, y)))
+                            Return String.Concat(From y In Enumerable.Range(bas - 11, 12) From x In Enumerable.Range(950, 450) Select If(noir(x, y), "1", "0"))
+                        End Using
+                    End Function
+        Dim avec = masse()
+        With General.PlanCont(0)
+            .Prefa_h += .LitInf.Sum(Function(l) l.nbar * l.Lacier1 * Math.PI * l.φHA ^ 2 / 4 * 7850) / 2100 / .Prefa_Lx(0) / .Prefa_Ly(0)
+            For Each l In .LitInf : l.nbar = 0 : Next
+        End With
+        Assert.Equal(masse(), avec)
+        Programme.Arreter()
+    End Sub
+
+End Class
