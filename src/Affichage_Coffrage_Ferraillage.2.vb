@@ -458,9 +458,10 @@ WE:
         'Si Appui de rive
         '-----------------
         With PlanCont(0)
-            ' End-support steel is drawn only if the support is wider than 0.05 and one of the two
-            ' top-reinforcement options is set. Type 1 is welded mesh and type 2 is bars.
-            If .LappG > 0.05 And (Aff.Reprise_M0_1_porteur Or Aff.Reprise_M0_2_porteur) Then
+            ' End-support steel is drawn if the support is wider than 0.05 and the steel is computed:
+            ' on a plate always, on a one-way floor under 15 % M0 or partial fixity. Type 1 is welded
+            ' mesh and type 2 is bars.
+            If .LappG > 0.05 And (Aff.Reprise_M0_1_porteur Or Aff.EncastPartiel_1_porteur Or .modele_calcul = 2) Then
                 Select Case .Type_Acier_Appui_Gauche
                     Case 1 ' Treillis soudé
                         'Renforts  sup de part et d'autre de l'appui
@@ -493,7 +494,7 @@ WE:
             '
             'Appui de Rive droit
             '-------------------
-            If Aff.Reprise_M0_1_porteur Or Aff.Reprise_M0_2_porteur Then
+            If Aff.Reprise_M0_1_porteur Or Aff.EncastPartiel_1_porteur Or PlanCont(0).modele_calcul = 2 Then
                 ' The right support takes the number after the last one used.
                 N_Pan1 = N_Pan1 + 1
                 With PlanCont(PlanCont.Count - 1)
@@ -507,7 +508,7 @@ WE:
             End If
         Else
             With PlanCont(0)
-                If .LappD > 0.05 And (Aff.Reprise_M0_1_porteur Or Aff.Reprise_M0_2_porteur) Then
+                If .LappD > 0.05 And (Aff.Reprise_M0_1_porteur Or Aff.EncastPartiel_1_porteur Or .modele_calcul = 2) Then
                     N_Pan1 = N_Pan1 + 1
                     ' With a single span, X2 is that span's left edge.
                     XA = OriX + red * .LappG
@@ -531,7 +532,7 @@ WE:
         N_Pan1 = N_Pan1 + 1
         For Each pan In PlanCont
             With pan
-                If .LappH > 0.05 And (Aff.EncastPartiel_1_porteur Or Aff.Reprise_M0_2_porteur) Then
+                If .LappH > 0.05 And (Aff.EncastPartiel_1_porteur Or .modele_calcul = 2) Then
                     Select Case .Type_Acier_Travée
                         Case 1 'Treillis soudé
                             'Dessin des barres sup de reprise de longueur (.LappH+ Larg. treill.soudé)
@@ -548,7 +549,7 @@ WE:
                 End If
                 '
 
-                If .LappB > 0.05 And (Aff.EncastPartiel_1_porteur Or Aff.Reprise_M0_2_porteur) Then
+                If .LappB > 0.05 And (Aff.EncastPartiel_1_porteur Or .modele_calcul = 2) Then
 
                     Select Case .Type_Acier_Travée
                         Case 1

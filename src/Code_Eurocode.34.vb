@@ -236,8 +236,8 @@ Partial Module Code_Eurocode
                     ' right support is handled just below.
                     Case 0 'premier appui
                         ' End supports get top steel only when the support is wider than 0.05 and
-                        ' Reprise_M0_1_porteur is set.
-                        If pl.LappG > 0.05 And Aff.Reprise_M0_1_porteur Then
+                        ' Reprise_M0_1_porteur or EncastPartiel_1_porteur is set.
+                        If pl.LappG > 0.05 And (Aff.Reprise_M0_1_porteur Or Aff.EncastPartiel_1_porteur) Then
                             Select Case .Type_Acier_Appui_Gauche
                                 Case 1 'aciers de type TS / treillis soudé / NAPPES / QUADRILLAGES
                                     For i = 1 To .TS_AppG.Count
@@ -303,7 +303,7 @@ Partial Module Code_Eurocode
                                     End With
                                 Next
                         End Select
-                        If pl.LappD > 0.05 And Aff.Reprise_M0_1_porteur Then
+                        If pl.LappD > 0.05 And (Aff.Reprise_M0_1_porteur Or Aff.EncastPartiel_1_porteur) Then
                             Select Case .Type_Acier_Appui_Droit
                                 Case 1 'aciers de type TS / treillis soudé / NAPPES / QUADRILLAGES
                                     For i = 1 To .TS_AppD.Count

@@ -499,9 +499,9 @@ Partial Module Code_Eurocode
                             rtf.WriteString("Lit appui bas: TS " & aci.nomTS(.TS_AppB(0).indTS) & " - section = " & (section * 10000.0).ToString("#,##0.00") & " cm²/ml.")
                             rtf.NewLine()
                         Case 2 'Type Free Edge
-                            ' The top support is described only when LappH > 0.05 and
-                            ' Aff.Reprise_M0_2_porteur is set. Only then is LitSupH(0) read.
-                            If .LappH > 0.05 And Aff.Reprise_M0_2_porteur Then
+                            ' The top support is described only when LappH > 0.05. Only then is
+                            ' LitSupH(0) read.
+                            If .LappH > 0.05 Then
                                 rtf.WriteString("sur appui Haut " & .LitSupH(0).nbar.ToString & " HA" & (.LitSupH(0).φHA * 1000.0).ToString("#") & " - ")
                                 rtf.WriteString("s = " & (.LitSupH(0).Scourant * 100.0).ToString("#0.0") & " cm ")
                                 ' The per-metre area here is taken over Lx, not Ly.
@@ -511,7 +511,7 @@ Partial Module Code_Eurocode
                                 rtf.NewLine()
                             End If
                             'Suivant X
-                            If .LappB > 0.05 And Aff.Reprise_M0_2_porteur Then
+                            If .LappB > 0.05 Then
                                 ' When the top support is also active, the bottom is reported as
                                 ' identical and LitSupB is never read. LitSupB(0) has to exist
                                 ' only when LappH ≤ 0.05.

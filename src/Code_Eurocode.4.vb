@@ -210,7 +210,7 @@ Partial Module Code_Eurocode
             '________________________________________________
             ' appui intermédiaire
             ' appui Extrème mur gauche 
-            If i1 = 1 And .LappG >= 0.05 And General.Aff.Reprise_M0_1_porteur = True Then
+            If i1 = 1 And .LappG >= 0.05 And (General.Aff.Reprise_M0_1_porteur = True Or General.Aff.EncastPartiel_1_porteur) Then
                 x1 = .LappG - .enrLat
                 Ancrage_lit(1, i1, 1, x1, 2, ELU_ELS, σsd, 9, 0.0, Partie_Courante:=False)
             Else
