@@ -474,8 +474,8 @@ Partial Module Affichage_Coffrage_Ferraillage
     End Sub
 
     ''' <summary>
-    ''' Mark numbers restart at 1 in every span here, and all panels of one mesh layer share a
-    ''' single number.
+    ''' Mark numbers run on from span to span, as in the schedule, and all panels of one mesh
+    ''' layer share a single number.
     ''' </summary>
     Private Sub Ferraillages_inferieurs_TS(ByVal g As Graphics, ByVal mypen As Pen, ByVal mypen2 As Pen, ByVal mypen3 As Pen,
                                            ByVal myBrush As SolidBrush, ByVal myFont As Font, ByVal red As Double,
@@ -503,8 +503,8 @@ Partial Module Affichage_Coffrage_Ferraillage
         g.DrawString(myStr, myFont, myBrush, X1, Y1)
         myFont = New Font("Times New Roman", 9, FontStyle.Regular)
         aR1 = OriX
+        num = 0
         For i = 1 To PlanCont.Count
-            num = 0
             Dim Pl As Plancher = PlanCont(i - 1)
             For nbre = 1 To Pl.TS_trav.Count
                 Dim CorrectionX As Single

@@ -198,7 +198,7 @@ Partial Module Code_Eurocode
                                             If .LitInf.Count = 2 Then maxAc += .LitInf(1).Aire() / .Ly
                                     End Select
                                 Case 2
-                                    Select Case .Type_Acier_Travée
+                                    Select Case .Type_Acier_Appui_Gauche
                                         Case 1
                                             maxAc = General.aci.As_long(.TS_AppG(0).indTS)
                                             If .TS_AppG.Count = 2 Then maxAc += General.aci.As_long(.TS_AppG(1).indTS)
@@ -207,7 +207,7 @@ Partial Module Code_Eurocode
                                             If .LitSupG.Count = 2 Then maxAc += .LitSupG(1).Aire() / .Ly
                                     End Select
                                 Case 3
-                                    Select Case .Type_Acier_Travée
+                                    Select Case .Type_Acier_Appui_Droit
                                         Case 1
                                             maxAc = General.aci.As_long(.TS_AppD(0).indTS)
                                             If .TS_AppD.Count = 2 Then maxAc += General.aci.As_long(.TS_AppD(1).indTS)
@@ -533,7 +533,7 @@ Partial Module Code_Eurocode
                                 rtf.EndCell()
                                 rtf.EndRow()
 
-                                Select Case .Type_Acier_Travée
+                                Select Case .Type_Acier_Appui_Gauche
                                     Case 1
                                         Ac_ELU = General.aci.As_long(.TS_AppG(0).indTS)
                                         If .TS_AppG.Count = 2 Then Ac_ELU += General.aci.As_long(.TS_AppG(1).indTS)
@@ -581,7 +581,7 @@ Partial Module Code_Eurocode
                                 rtf.EndCell()
                                 rtf.EndRow()
 
-                                Select Case .Type_Acier_Travée
+                                Select Case .Type_Acier_Appui_Droit
                                     Case 1
                                         Ac_ELU = General.aci.As_long(.TS_AppD(0).indTS)
                                         If .TS_AppD.Count = 2 Then Ac_ELU += General.aci.As_long(.TS_AppD(1).indTS)

@@ -178,7 +178,7 @@ Partial Module Code_Eurocode
                             ' is the leftover width plus LapHA on both edges. Example: Ly 5.00,
                             ' width 2.40 and lap 0.40 give 2.00 per sheet and 1.00 left over. With
                             ' LapHA 0.10 the strip is 1.20, and there are 2 full sheets.
-                            pas = .Ly Mod (Larg - .TS_trav(i - 1).RecouvTr)
+                            pas = (.Ly - .TS_trav(i - 1).RecouvTr) Mod (Larg - .TS_trav(i - 1).RecouvTr) + .TS_trav(i - 1).RecouvTr
                             pas += .LapHA * 2
                             .TS_trav(i - 1).nbrePanneaux = 0
                             ' If the leftover exceeds a full width, it counts as one more full
@@ -201,7 +201,7 @@ Partial Module Code_Eurocode
                             End Select
                             ' The full sheets are added to the 0 or 1 set above. LacierY holds the
                             ' full width first, then the leftover strip if there is one.
-                            .TS_trav(i - 1).nbrePanneaux += Fix(.Ly / (Larg - .TS_trav(i - 1).RecouvTr))
+                            .TS_trav(i - 1).nbrePanneaux += Fix((.Ly - .TS_trav(i - 1).RecouvTr) / (Larg - .TS_trav(i - 1).RecouvTr))
                         Else 'hourdis
                             .TS_trav(i - 1).nbrePanneaux = 1
                             .TS_trav(i - 1).LacierY.Clear()

@@ -478,6 +478,8 @@ Partial Module Code_Eurocode
         rtf.WriteEndGroup()
         Calcul_au_feu_4appuis(rtf)
 
+        ' Metre lays out the mesh panels (TS_trav, TS_AppH, TS_AppB), then the plate's own lengths.
+        Metre()
         Metre_4appuis()
         rtf.WriteStartGroup()
         rtf.NewParagraph()

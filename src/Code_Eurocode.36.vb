@@ -226,7 +226,7 @@ Partial Module Code_Eurocode
 
                                 '-> par paire
                                 '------------
-                                Aciers_longitudinaux_par_lit_HA_4appuis(1, i1, j, Afinf, Afsup, d, Verif)
+                                Aciers_longitudinaux_par_lit_TS_4appuis(i1, j, Afinf, Afsup, 1, d, str, Verif)
                                 ' ** Vérification du bon calcul sinon renvoie message erreur
                                 If Verif = False Then Exit Sub
 
@@ -377,7 +377,7 @@ Partial Module Code_Eurocode
                                         ' and the compressive force mechanism in the field. It is safe to ignore shear VED in the check if carried out 
                                         ' in accordance with nationally determined parameters for shear forces and the remarks at the beginningof 9.2.1.4. 
 
-                                        Aciers_longitudinaux_par_lit_TS_4appuis(1, i1, j, Afinf, 0, d, str, Verif)
+                                        Aciers_longitudinaux_par_lit_TS_4appuis(i1, j, Afinf, 0, 1, d, str, Verif)
                                         If Verif = False Then Exit Sub
 
                                         '-> Armatures en quadrillage de Treillis Soudés 
@@ -426,7 +426,7 @@ Partial Module Code_Eurocode
                                     ' inner-support branch above does not. The single Verif test
                                     ' after the Select covers both steel types.
                                     Case 1 ' ((Sachant déjà calculé dans boucle sur le nombre d'intervalle (j) au dessus))
-                                        Aciers_longitudinaux_par_lit_TS_4appuis(1, i1, j, Afinf, 0, d, str, Verif)
+                                        Aciers_longitudinaux_par_lit_TS_4appuis(i1, j, Afinf, 0, 1, d, str, Verif)
                                     Case 2
                                         Aciers_longitudinaux_par_lit_HA_4appuis(1, i1, j, Afinf, 0, d, Verif)
                                 End Select
@@ -563,7 +563,7 @@ Partial Module Code_Eurocode
                                 ' Verif test after the Select covers both.
                                 Case 1
 
-                                    Aciers_longitudinaux_par_lit_TS_4appuis(1, i1, j, Afinf, 0, d, str, Verif)
+                                    Aciers_longitudinaux_par_lit_TS_4appuis(i1, j, Afinf, 0, 1, d, str, Verif)
                                 Case 2
                                     Aciers_longitudinaux_par_lit_HA_4appuis(1, i1, j, Afinf, 0, d, Verif)
                             End Select
@@ -635,11 +635,11 @@ Partial Module Code_Eurocode
                             ' (4.a) Aciers longitudinaux supérieurs
                             ' --------------------------------------------
 
-                            Select Case .Type_Acier_Appui_Droit
-                                ' The steel type for these supports is read from
-                                ' Type_Acier_Appui_Droit.
+                            Select Case .Type_Acier_Travée
+                                ' The top/bottom supports use the midspan steel type, as the
+                                ' note, the curtailment and the plans do.
                                 Case 1
-                                    Aciers_longitudinaux_par_lit_TS_4appuis(1, i1, j, Afinf, 0, d, str, Verif)
+                                    Aciers_longitudinaux_par_lit_TS_4appuis(i1, j, Afinf, 0, 1, d, str, Verif)
 
                                 Case 2 '-> Barres
                                     Aciers_longitudinaux_par_lit_HA_4appuis(1, i1, j, Afinf, 0, d, Verif)

@@ -359,7 +359,7 @@ Partial Module Code_Eurocode
 
                             ' The portefeuille note is text only. The totals below are not doubled
                             ' for it.
-                            If .Prefa_Lx(0) > 5.8 Then
+                            If .Lx > 5.8 Then
                                 Text = "La portée dépasse la longueur commerciale disponible, le lit n°1 sera doublé et disposé en portefeuille (voir plan de ferraillage)."
                                 rtf.WriteString(Text)
                                 rtf.NewLine()

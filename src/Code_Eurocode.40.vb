@@ -29,9 +29,9 @@ Partial Module Code_Eurocode
                             ' Mesh sections need at least one entry, because list(0) is read
                             ' without a count check. Area is looked up in aci.As_long by indTS,
                             ' and only the first two entries get an area.
-                            As_1(1) = aci.As_long(list(0).indTS)
+                            As_1(1) = aci.As_long(list(0).indTS) * .Ly
                             If list.Count = 2 Then
-                                As_1(2) = aci.As_long(list(1).indTS)
+                                As_1(2) = aci.As_long(list(1).indTS) * .Ly
                             End If
                             ' The arrays have slots 0 to 3 and slot 0 is never used, so at most
                             ' three entries fit; a fourth list entry raises
@@ -61,9 +61,9 @@ Partial Module Code_Eurocode
                     Select Case .Type_Acier_Appui_Gauche
                         Case 1
                             Dim list As List(Of Ferraillage_TS) = .TS_AppG
-                            As_1(1) = aci.As_long(list(0).indTS)
+                            As_1(1) = aci.As_long(list(0).indTS) * .Ly
                             If list.Count = 2 Then
-                                As_1(2) = aci.As_long(list(1).indTS)
+                                As_1(2) = aci.As_long(list(1).indTS) * .Ly
                             End If
                             For k = 1 To list.Count
                                 ' For the left support the end abscissa X2acier goes into the x1
@@ -93,9 +93,9 @@ Partial Module Code_Eurocode
                     Select Case .Type_Acier_Appui_Droit
                         Case 1
                             Dim list As List(Of Ferraillage_TS) = .TS_AppD
-                            As_1(1) = aci.As_long(list(0).indTS)
+                            As_1(1) = aci.As_long(list(0).indTS) * .Ly
                             If list.Count = 2 Then
-                                As_1(2) = aci.As_long(list(1).indTS)
+                                As_1(2) = aci.As_long(list(1).indTS) * .Ly
                             End If
                             For k = 1 To list.Count
                                 ' For the right support the start abscissa X1acier is kept,
@@ -120,12 +120,12 @@ Partial Module Code_Eurocode
                             list = Nothing
                     End Select
                 Case 4
-                    Select Case .Type_Acier_Appui_Gauche
+                    Select Case .Type_Acier_Travée
                         Case 1
                             Dim list As List(Of Ferraillage_TS) = .TS_AppH
-                            As_1(1) = aci.As_long(list(0).indTS)
+                            As_1(1) = aci.As_long(list(0).indTS) * .Lx
                             If list.Count = 2 Then
-                                As_1(2) = aci.As_long(list(1).indTS)
+                                As_1(2) = aci.As_long(list(1).indTS) * .Lx
                             End If
                             For k = 1 To list.Count
                                 x1_Act(k) = list(k - 1).X1acier

@@ -27,8 +27,8 @@ Partial Module Code_Eurocode
                                 ' Item(0) is read without a count check, so a type 1 section needs
                                 ' at least one item. Aire(2) is filled only when there are exactly
                                 ' two.
-                                Aire(1) = aci.As_long(.Item(0).indTS)
-                                If .Count = 2 Then Aire(2) = aci.As_long(.Item(1).indTS)
+                                Aire(1) = aci.As_long(.Item(0).indTS) * PlanCont(i1 - 1).Ly
+                                If .Count = 2 Then Aire(2) = aci.As_long(.Item(1).indTS) * PlanCont(i1 - 1).Ly
                                 For i = 1 To .Count
                                     X1Acier(i) = .Item(i - 1).X1acier
                                     X1AlerrLS(i) = .Item(i - 1).X1acierLS
@@ -55,8 +55,8 @@ Partial Module Code_Eurocode
                     Select Case .Type_Acier_Appui_Gauche
                         Case 1
                             With .TS_AppG
-                                Aire(1) = aci.As_long(.Item(0).indTS)
-                                If .Count = 2 Then Aire(2) = aci.As_long(.Item(1).indTS)
+                                Aire(1) = aci.As_long(.Item(0).indTS) * PlanCont(i1 - 1).Ly
+                                If .Count = 2 Then Aire(2) = aci.As_long(.Item(1).indTS) * PlanCont(i1 - 1).Ly
                                 For i = 1 To .Count
                                     ' Left support bars use the item's second point (X2) as their
                                     ' only cut-off point. The X2 slots are zeroed because a
@@ -84,8 +84,8 @@ Partial Module Code_Eurocode
                     Select Case .Type_Acier_Appui_Droit
                         Case 1
                             With .TS_AppD
-                                Aire(1) = aci.As_long(.Item(0).indTS)
-                                If .Count = 2 Then Aire(2) = aci.As_long(.Item(1).indTS)
+                                Aire(1) = aci.As_long(.Item(0).indTS) * PlanCont(i1 - 1).Ly
+                                If .Count = 2 Then Aire(2) = aci.As_long(.Item(1).indTS) * PlanCont(i1 - 1).Ly
                                 For i = 1 To .Count
                                     ' Right support bars keep the item's first point (X1), unlike
                                     ' the left support.
