@@ -294,7 +294,7 @@ Partial Module Code_Eurocode
                             'deux travées avec porte à faux ou trois travées
                             If PlanCont(0).LappG < 0.05 And PlanCont.Count = 2 And PlanCont(1).LappD > 0.05 Then
                                 Call Calcul_au_Feu_dalle_regle_simple(True, 2, Miso, Mur, verification_feu, rtf)
-                            ElseIf PlanCont(0).LappG < 0.05 And PlanCont.Count = 3 And PlanCont(2).LappD < 0.05 Then
+                            ElseIf PlanCont(0).LappG < 0.05 AndAlso PlanCont.Count = 3 AndAlso PlanCont(2).LappD < 0.05 Then
                                 Call Calcul_au_Feu_dalle_regle_simple(True, 2, Miso, Mur, verification_feu, rtf)
                             Else
                                 Call Calcul_au_Feu_dalle_regle_simple(False, 2, Miso, Mur, verification_feu, rtf)

@@ -1260,10 +1260,10 @@ Module RdM_Poutre
 
         ' Comparaison pour avoir l'enveloppe avec appuis
         '================================================
-        If Not (Ind2(1) = 1 And Ind2(2) - Ind1(2) < 2 And Ind2(3) - Ind1(3) < 2 And Ind2(4) - Ind1(4) < 2) Then
+        If Not (Ind2(1) = 1 And Ind2(2) - Ind1(2) < 1 And Ind2(3) - Ind1(3) < 1 And Ind2(4) - Ind1(4) < 1) Then
             i = 1          'On initialise le type de calcul
             Do
-                If Ind2(i) - Ind1(i) > 1 Then          'Si le premier incr de comb = n°ma ou n° min-1 = alors
+                If Ind2(i) - Ind1(i) > 0 Then          'Si le premier incr de comb = n°ma ou n° min-1 = alors
                     For j = 1 To General.PlanCont.Count          'cherche du moment M maxi ou mini qui se cache entre
                         With General.PlanCont(j - 1)             'les bornes du premier incr de comb et ceux en appuis
                             For C = Ind1(i) + 1 To Ind2(i)

@@ -249,7 +249,7 @@ Public Class frmCharge
     End Function
 
     Private Function Copie(ByVal c As Charge) As Charge
-        Return New Charge With {.Nature = c.Nature, .suspendue = c.suspendue, .schem = c.schem, .taux = c.taux, .P1 = c.P1, .P2 = c.P2,
+        Return New Charge With {.Num = c.Num, .Nature = c.Nature, .suspendue = c.suspendue, .schem = c.schem, .taux = c.taux, .P1 = c.P1, .P2 = c.P2,
                                 .a = c.a, .b = c.b, .c = c.c, .d = c.d, .Ox = c.Ox, .Oy = c.Oy, .Lx = c.Lx, .Ly = c.Ly}
     End Function
 
