@@ -279,6 +279,7 @@ Partial Module Code_Eurocode
                     ' Same jump as in the first pass. Case 3 then writes the span heading that
                     ' case 1 would have written.
                     If i = 1 And .LappG < 0.05 Then j = 3
+                    If i = General.PlanCont.Count And .LappD < 0.05 Then Exit For
                     Select Case j
                         Case 1
                             rtf.BeginRow(70, 70, 70, 70, 70)

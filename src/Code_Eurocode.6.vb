@@ -174,8 +174,8 @@ Partial Module Code_Eurocode
             Decalage_moment(x, Mmax, Mmin, n, Abs_Mur(n), ferraillage, x1Max, i_Mur, m1d, m2d, m3d)
 
             For mm = 1 To 4
-                If n = 1 And l.LappG <= 0.05 Then mm = 3
-                If n = PlanCont.Count And l.LappD <= 0.05 Then mm = 2
+                If mm = 1 And n = 1 And l.LappG <= 0.05 Then mm = 3
+                If mm = 1 And n = PlanCont.Count And l.LappD <= 0.05 Then mm = 2
 
                 Select Case mm
                     Case 1 'moment maximum positif de la travée

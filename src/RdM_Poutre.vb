@@ -476,10 +476,12 @@ Module RdM_Poutre
 
         Select Case chge.schem
             Case 1 To 4, 6 To 17    ' charges réparties
-                ' No trapezoid is computed here for the first span when its LappG is below 0.05,
-                ' nor for the last span when its LappD is below 0.05.
+                ' A first span with LappG below 0.05, or a last span with LappD below 0.05, is a
+                ' cantilever.
                 If General.PlanCont(0).LappG < 0.05 And General.PlanCont.IndexOf(Dalle) = 0 Then
+                    Call ConsolG_Prépartie(0, a, b, d, e, Mx, Vx, EIrotx, EIfx)
                 ElseIf General.PlanCont(General.PlanCont.Count - 1).LappD < 0.05 And General.PlanCont.IndexOf(Dalle) = General.PlanCont.Count - 1 Then
+                    Call ConsolD_Prépartie(General.PlanCont.Count - 1, a, b, d, e, Mx, Vx, EIrotx, EIfx)
                 Else
                     'Efforts
                     Call Calcul_trapézoidal_partiel(a, b, c, d, e, Mx, Vx, EIrotx, EIfx)
@@ -487,7 +489,11 @@ Module RdM_Poutre
 
             Case 5
                 If General.PlanCont(0).LappG < 0.05 And General.PlanCont.IndexOf(Dalle) = 0 Then
+                    Call ConsolG_Pconcentré(0, a, d, Mx, Vx, EIrotx, EIfx)
                 ElseIf General.PlanCont(General.PlanCont.Count - 1).LappD < 0.05 And General.PlanCont.IndexOf(Dalle) = General.PlanCont.Count - 1 Then
+                    Call ConsolD_Pconcentré(General.PlanCont.Count - 1, a, d, Mx, Vx, EIrotx, EIfx)
+                Else
+                    Call Calcul_charge_concentré(a, d, Mx, Vx, EIrotx, EIfx)
                 End If
 
         End Select
@@ -1456,7 +1462,7 @@ Module RdM_Poutre
                 End If
                 If i = Nbapp And General.PlanCont(General.PlanCont.Count - 1).LappD <= 0.05 Then
                     ib = Math.Truncate(General.PlanCont(General.PlanCont.Count - 2).Lcx * 100)
-                    Ry(k, i) = V(k, General.PlanCont.Count - 1, 0) - V(k, General.PlanCont.Count - 2, ib)
+                    Ry(k, i) = V(k, General.PlanCont.Count, 0) - V(k, General.PlanCont.Count - 1, ib)
                 End If
                 If i > 1 And i < Nbapp Then
                     ib = Math.Truncate(General.PlanCont(i - 2).Lcx * 100)
@@ -1483,7 +1489,7 @@ Module RdM_Poutre
                 End If
                 If i = Nbapp And General.PlanCont(General.PlanCont.Count - 1).LappD <= 0.05 Then
                     ib = Math.Truncate(General.PlanCont(General.PlanCont.Count - 2).Lcx * 100)
-                    Ry(k, i) = V(k, General.PlanCont.Count - 1, 0) - V(k, General.PlanCont.Count - 2, ib)
+                    Ry(k, i) = V(k, General.PlanCont.Count, 0) - V(k, General.PlanCont.Count - 1, ib)
                 End If
                 If i > 1 And i < Nbapp Then
                     ib = Math.Truncate(General.PlanCont(i - 2).Lcx * 100)

@@ -98,7 +98,7 @@ Partial Class frmCharge
         Me.LblCharges.Name = "LblCharges"
         Me.LblCharges.Size = New System.Drawing.Size(924, 30)
         Me.LblCharges.TabIndex = 1
-        Me.LblCharges.Text = "Charges P1, P2 en daN/m², distances en m. P2 : schémas 6 et 7 ; a (depuis le nu de l'appui gauche) et b (longueur chargée) : schémas 4 et 7." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Le poids propre de la dalle n'est pas ajouté par le calcul : le saisir comme charge permanente."
+        Me.LblCharges.Text = "Charges P1, P2 en daN/m² (P1 en daN/m pour la ponctuelle), distances en m. P2 : schémas 6 et 7 ; a (depuis le nu de l'appui gauche) : schémas 4, 5 et 7 ; b (longueur chargée) : 4 et 7." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Le poids propre de la dalle n'est pas ajouté par le calcul : le saisir comme charge permanente."
         '
         'DgvCharges
         '
@@ -142,7 +142,7 @@ Partial Class frmCharge
         'ColSchema
         '
         Me.ColSchema.HeaderText = "Schéma"
-        Me.ColSchema.Items.AddRange(New Object() {"1 - Uniforme sur la portée", "2 - Triangle 0 → P1", "3 - Triangle P1 → 0", "4 - Uniforme partielle (a, b)", "6 - Trapèze P1 → P2", "7 - Trapèze partiel (a, b)"})
+        Me.ColSchema.Items.AddRange(New Object() {"1 - Uniforme sur la portée", "2 - Triangle 0 → P1", "3 - Triangle P1 → 0", "4 - Uniforme partielle (a, b)", "5 - Ponctuelle (a)", "6 - Trapèze P1 → P2", "7 - Trapèze partiel (a, b)"})
         Me.ColSchema.Name = "ColSchema"
         Me.ColSchema.Width = 170
         '

@@ -148,11 +148,12 @@ Public Class frmCharge
                 Else
                     ch.schem = Choix(r.Cells(ColSchema.Index), Verif)
                     Select Case ch.schem
-                        Case 1 To 4 : ch.P2 = 0
+                        Case 1 To 5 : ch.P2 = 0
                         Case 6, 7 : ch.P2 = Valeur(r.Cells(ColP2.Index), Verif) / 100000
                     End Select
                     Select Case ch.schem
                         Case 1, 2, 3, 6 : ch.a = 0 : ch.b = 0
+                        Case 5 : ch.a = Valeur(r.Cells(Cola.Index), Verif) : ch.b = 0
                         Case 4, 7
                             ch.a = Valeur(r.Cells(Cola.Index), Verif)
                             ch.b = Valeur(r.Cells(Colb.Index), Verif)

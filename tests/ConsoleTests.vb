@@ -1,0 +1,105 @@
+''' <summary>
+''' Une travée d'extrémité sans appui (largeur 0 cm) est une console ; les charges ponctuelles
+''' (schéma 5). ELU de l'exemple : 1,35 × 600 + 1,5 × 250 daN/m² = 0,01185 MN/m².
+''' </summary>
+Public Class ConsoleTests
+
+    Private Const q As Double = 0.01185
+
+    Private Shared Function Calculer(f As frmPlancher) As List(Of String)
+        Return Programme.Messages(Sub() f.mnuCalcul.PerformClick())
+    End Function
+
+    Private Shared Function Moments(f As frmPlancher) As Double(,,)
+        Return CType(GetType(frmPlancher).GetField("M", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Double(,,))
+    End Function
+
+    ''' <summary>L'exemple, la travée 2 raccourcie à 1,5 m et son appui droit à 0 cm.</summary>
+    Private Shared Function Console() As frmPlancher
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        With General.PlanCont(1)
+            .Lx = 1.5 : .LappD = 0
+            For Each c In .Chge : c.Lx = 1.5 : Next
+        End With
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub Console_a_droite_calcul_termine_et_reactions()
+        Dim f = Console()
+        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        ' Moment négatif le long de la console, -q·1,5·(a1 + 0,75) à l'encastrement, nul au bout libre.
+        Dim M = Moments(f)
+        With General.PlanCont(1)
+            Assert.Equal(-q * 1.5 * (.a1 + 0.75), M(1, 2, 0), 6)
+            Assert.Equal(0, M(1, 2, CInt(Math.Truncate(.Lcx * 100))), 6)
+        End With
+        ' Les deux réactions portent toute la charge, q·(4 + 1,5) = 65,18 kN.
+        Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "*.rtf").Single())
+        Dim R = Text.RegularExpressions.Regex.Matches(note, "action d'appui = ([0-9,]+) KN").Cast(Of Text.RegularExpressions.Match)()
+        Assert.Equal(2, R.Count)
+        Assert.Equal(q * 5.5 * 1000, R.Sum(Function(x) Double.Parse(x.Groups(1).Value, Globalization.CultureInfo.GetCultureInfo("fr-FR"))), 1)
+        Programme.Arreter()
+    End Sub
+
+    <Fact>
+    Public Sub Console_a_gauche_avec_charge_ponctuelle()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        ' Avec, au bout libre, une charge ponctuelle de 1000 daN/m.
+        General.PlanCont(0).LappG = 0
+        General.PlanCont(0).Chge.Add(New Charge With {.Num = 3, .Nature = 2, .suspendue = 1, .schem = 5, .P1 = 0.01})
+        General.Combinaisons.Add(New Combinaison With {.Num = 1, .Type = 1, .Trav = 1, .Charge = 3, .Pond = 1})
+        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Dim M = Moments(f)
+        With General.PlanCont(0)
+            Assert.Equal(0, M(1, 1, 0), 6)
+            Assert.Equal(-q * 4 * (2 + .a2) - 0.01 * .Lcx, M(1, 1, CInt(Math.Truncate(.Lcx * 100))), 6)
+        End With
+        Programme.Arreter()
+    End Sub
+
+    <Fact>
+    Public Sub Une_charge_ponctuelle_saisie_entre_dans_le_calcul()
+        ' Travée 1 seule (4 m) : 1000 daN/m à 1 m du nu gauche, saisie dans la fenêtre des charges.
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        General.PlanCont.RemoveAt(1)
+        General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
+        Calculer(f)
+        Dim M0 = Moments(f)
+        f.mnuCharge.PerformClick()
+        Dim fc = Global.Plancher_BA_EC2.My.MyProject.Forms.frmCharge
+        fc.BtnAjouterCharge.PerformClick()
+        With fc.DgvCharges.CurrentRow
+            .Cells(fc.ColP1.Index).Value = "1000"
+            .Cells(fc.ColSchema.Index).Value = fc.ColSchema.Items.Cast(Of String).Single(Function(s) s.StartsWith("5 "))
+            .Cells(fc.Cola.Index).Value = "1"
+        End With
+        fc.BtnAjouterComb.PerformClick()
+        With fc.DgvComb.CurrentRow
+            .Cells(fc.ColCNum.Index).Value = "1"
+            .Cells(fc.ColCType.Index).Value = fc.ColCType.Items(0)
+            .Cells(fc.ColCCharge.Index).Value = "3"
+            .Cells(fc.ColCPond.Index).Value = "1"
+        End With
+        Assert.Empty(Programme.Messages(Sub() fc.BtnOK.PerformClick()))
+        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        ' Sous la charge, le moment croît de P·a·b/L.
+        With General.PlanCont(0)
+            Dim a = .a1 + 1, k = CInt(a * 100)
+            Assert.Equal(0.01 * a * (.Lcx - a) / .Lcx, Moments(f)(1, 1, k) - M0(1, 1, k), 5)
+        End With
+        ' Au bout de la console, elle ajoute -P·(a1 + 1,5) à l'encastrement.
+        f = Console()
+        Calculer(f)
+        M0 = Moments(f)
+        General.PlanCont(1).Chge.Add(New Charge With {.Num = 3, .Nature = 2, .suspendue = 1, .schem = 5, .P1 = 0.01, .a = 1.5})
+        General.Combinaisons.Add(New Combinaison With {.Num = 1, .Type = 1, .Trav = 2, .Charge = 3, .Pond = 1})
+        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Assert.Equal(-0.01 * (General.PlanCont(1).a1 + 1.5), Moments(f)(1, 2, 0) - M0(1, 2, 0), 5)
+        Programme.Arreter()
+    End Sub
+
+End Class
