@@ -1,6 +1,6 @@
 Public Class CalculTests
 
-    Private Shared Function Calculer(f As frmPlancher) As List(Of String)
+    Friend Shared Function Calculer(f As frmPlancher) As List(Of String)
         Return Programme.Messages(Sub() f.mnuCalcul.PerformClick())
     End Function
 

@@ -6,10 +6,6 @@ Public Class ConsoleTests
 
     Private Const q As Double = 0.01185
 
-    Private Shared Function Calculer(f As frmPlancher) As List(Of String)
-        Return Programme.Messages(Sub() f.mnuCalcul.PerformClick())
-    End Function
-
     Private Shared Function Moments(f As frmPlancher) As Double(,,)
         Return CType(GetType(frmPlancher).GetField("M", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Double(,,))
     End Function
@@ -28,7 +24,7 @@ Public Class ConsoleTests
     <Fact>
     Public Sub Console_a_droite_calcul_termine_et_reactions()
         Dim f = Console()
-        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
         ' Moment négatif le long de la console, -q·1,5·(a1 + 0,75) à l'encastrement, nul au bout libre.
         Dim M = Moments(f)
         With General.PlanCont(1)
@@ -51,7 +47,7 @@ Public Class ConsoleTests
         General.PlanCont(0).LappG = 0
         General.PlanCont(0).Chge.Add(New Charge With {.Num = 3, .Nature = 2, .suspendue = 1, .schem = 5, .P1 = 0.01})
         General.Combinaisons.Add(New Combinaison With {.Num = 1, .Type = 1, .Trav = 1, .Charge = 3, .Pond = 1})
-        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
         Dim M = Moments(f)
         With General.PlanCont(0)
             Assert.Equal(0, M(1, 1, 0), 6)
@@ -67,7 +63,7 @@ Public Class ConsoleTests
         Programme.Ouvrir(f, Programme.Exemple)
         General.PlanCont.RemoveAt(1)
         General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
-        Calculer(f)
+        CalculTests.Calculer(f)
         Dim M0 = Moments(f)
         f.mnuCharge.PerformClick()
         Dim fc = Global.Plancher_BA_EC2.My.MyProject.Forms.frmCharge
@@ -85,7 +81,7 @@ Public Class ConsoleTests
             .Cells(fc.ColCPond.Index).Value = "1"
         End With
         Assert.Empty(Programme.Messages(Sub() fc.BtnOK.PerformClick()))
-        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
         ' Sous la charge, le moment croît de P·a·b/L.
         With General.PlanCont(0)
             Dim a = .a1 + 1, k = CInt(a * 100)
@@ -93,11 +89,11 @@ Public Class ConsoleTests
         End With
         ' Au bout de la console, elle ajoute -P·(a1 + 1,5) à l'encastrement.
         f = Console()
-        Calculer(f)
+        CalculTests.Calculer(f)
         M0 = Moments(f)
         General.PlanCont(1).Chge.Add(New Charge With {.Num = 3, .Nature = 2, .suspendue = 1, .schem = 5, .P1 = 0.01, .a = 1.5})
         General.Combinaisons.Add(New Combinaison With {.Num = 1, .Type = 1, .Trav = 2, .Charge = 3, .Pond = 1})
-        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
         Assert.Equal(-0.01 * (General.PlanCont(1).a1 + 1.5), Moments(f)(1, 2, 0) - M0(1, 2, 0), 5)
         Programme.Arreter()
     End Sub

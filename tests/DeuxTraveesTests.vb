@@ -1,10 +1,6 @@
 ''' <summary>The two-span example through the loads and Modélisation windows, then Calcul.</summary>
 Public Class DeuxTraveesTests
 
-    Private Shared Function Calculer(f As frmPlancher) As List(Of String)
-        Return Programme.Messages(Sub() f.mnuCalcul.PerformClick())
-    End Function
-
     <Fact>
     Public Sub Charges_OK_sans_changement_garde_les_charges_de_la_travee_2()
         Dim f = Programme.Demarrer()
@@ -12,7 +8,7 @@ Public Class DeuxTraveesTests
         f.mnuCharge.PerformClick()
         Assert.Empty(Programme.Messages(Sub() Global.Plancher_BA_EC2.My.MyProject.Forms.frmCharge.BtnOK.PerformClick()))
         Assert.Equal({1, 2}, General.PlanCont(1).Chge.Select(Function(c) c.Num))
-        Assert.DoesNotContain(Calculer(f), Function(t) t.Contains("soulevée"))
+        Assert.DoesNotContain(CalculTests.Calculer(f), Function(t) t.Contains("soulevée"))
         Programme.Arreter()
     End Sub
 
@@ -30,7 +26,7 @@ Public Class DeuxTraveesTests
         Next
         Assert.Empty(Programme.Messages(Sub() c.BtnOK.PerformClick()))
         Assert.Equal(2, General.Aff.ELU)
-        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
         Dim champ = Function(n As String) CType(GetType(frmPlancher).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Double(,,))
         Dim M = champ("M"), Mmax = champ("Mmax")
         For j = 1 To 2
@@ -50,7 +46,7 @@ Public Class DeuxTraveesTests
         e.CbFeu.SelectedIndex = 2
         Assert.Empty(Programme.Messages(Sub() e.BtnOK.PerformClick()))
         Assert.Equal(2, General.PlanCont(1).Feu_REI)
-        Dim vus = Calculer(f)
+        Dim vus = CalculTests.Calculer(f)
         Assert.DoesNotContain(vus, Function(t) t.Contains("Calcul arrêté"))
         Assert.Contains(vus, Function(t) t.Contains("Calcul terminé"))
         Programme.Arreter()
