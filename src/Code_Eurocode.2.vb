@@ -34,6 +34,8 @@ Partial Module Code_Eurocode
                 .LitSupD_Y.Clear()
                 .LitSupG.Clear()
                 .LitSupG_Y.Clear()
+                .LitSupH.Clear()
+                .LitSupB.Clear()
                 .TS_trav_Portefeuille.Clear()
             End With
         Next

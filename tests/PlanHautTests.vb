@@ -56,6 +56,10 @@ Public Class PlanHautTests
         Dim pg = General.PlanCont(0), pd = General.PlanCont(1)
         Assert.True(pg.LitSupG(0).Lacier2 >= 0.2 * pg.Lx And pd.LitSupD(0).Lacier2 >= 0.2 * pd.Lx, pg.LitSupG(0).Lacier2 & " " & pd.LitSupD(0).Lacier2)
         Appuis_de_rive_dessines()
+        ' Without the option, Calcul again: the edge bars it no longer computes leave the schedule.
+        General.Aff.EncastPartiel_1_porteur = False
+        Programme.Messages(Sub() f.mnuCalcul.PerformClick())
+        Assert.Empty(General.PlanCont.SelectMany(Function(p) p.LitSupH.Concat(p.LitSupB)))
         Programme.Arreter()
     End Sub
 
