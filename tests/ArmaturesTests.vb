@@ -3,6 +3,11 @@ Public Class ArmaturesTests
     ''' <summary>Runs Calcul and returns the note as its viewer shows it.</summary>
     Private Shared Function Note(f As frmPlancher) As String
         Programme.Messages(Sub() f.mnuCalcul.PerformClick())
+        Return Note()
+    End Function
+
+    ''' <summary>The note of a calculated floor, as its viewer shows it.</summary>
+    Friend Shared Function Note() As String
         Programme.Arreter()
         Using v As New Editeur.frmEdit
             v.Affichage_frmEdit(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())

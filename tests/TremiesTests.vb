@@ -15,20 +15,11 @@ Public Class TremiesTests
         Return f
     End Function
 
-    ''' <summary>The note of a calculated floor, as its viewer shows it.</summary>
-    Private Shared Function Note() As String
-        Programme.Arreter()
-        Using v As New Editeur.frmEdit
-            v.Affichage_frmEdit(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())
-            Return v.Controls(0).Text
-        End Using
-    End Function
-
     ''' <summary>The opening at y(A) 2.5 m takes the trimmer and HA bars, the one at 0.7 m the embedded band; the note gives both their stirrups.</summary>
     <Fact>
     Public Sub Les_tremies_d_une_predalle_se_calculent()
         Calcule(2.5, 0.7)
-        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(Note(), "Chevêtre: aciers de suspente: cadres HA6").Count)
+        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(ArmaturesTests.Note(), "Chevêtre: aciers de suspente: cadres HA6").Count)
     End Sub
 
     ''' <summary>HA6 to HA14 in stock: 2 HA14 fall short of the embedded band's 3.87 cm², 3 HA14 reach it (not 2 bars of a diameter out of stock).</summary>
@@ -36,7 +27,7 @@ Public Class TremiesTests
     Public Sub Les_barres_de_la_bande_noyee_atteignent_la_section()
         Calcule(0.7)
         Dim barres = General.PlanCont(0)._Tremie(0)._HA_Lx
-        Dim m = Text.RegularExpressions.Regex.Match(Note(), "Bande noyée: aciers principaux.*?aciers retenus = ([\d,]+)cm²")
+        Dim m = Text.RegularExpressions.Regex.Match(ArmaturesTests.Note(), "Bande noyée: aciers principaux.*?aciers retenus = ([\d,]+)cm²")
         Assert.InRange(barres.φHA * 1000, 6, 14)
         Assert.True(barres.Aire() * 10000 >= Double.Parse(m.Groups(1).Value, New Globalization.CultureInfo("fr-FR")))
     End Sub
