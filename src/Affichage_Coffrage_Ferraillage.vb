@@ -132,12 +132,12 @@ Partial Module Affichage_Coffrage_Ferraillage
             End Select
             Select Case PlanCont(i).AppuiD
                 Case 1
-                    g.FillRectangle(hachebrush, CSng(aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD), EchY,
-                                                CSng(EchXmax * PlanCont(PlanCont.Count - 1).LappD),
+                    g.FillRectangle(hachebrush, CSng(aR1 - EchXmax * PlanCont(i - 1).LappD), EchY,
+                                                CSng(EchXmax * PlanCont(i - 1).LappD),
                                                 CSng(EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB)))
                 Case 2
-                    g.FillRectangle(hachebrush1, CSng(aR1 - EchXmax * PlanCont(PlanCont.Count - 1).LappD), EchY,
-                                                CSng(EchXmax * PlanCont(PlanCont.Count - 1).LappD),
+                    g.FillRectangle(hachebrush1, CSng(aR1 - EchXmax * PlanCont(i - 1).LappD), EchY,
+                                                CSng(EchXmax * PlanCont(i - 1).LappD),
                                                 CSng(EchXmax * (PlanCont(PlanCont.Count - 1).LappH + PlanCont(PlanCont.Count - 1).Ly + PlanCont(PlanCont.Count - 1).LappB)))
             End Select
             g.DrawLine(mypen0, aR1, EchY, EchX, EchY)

@@ -9,7 +9,7 @@ Partial Module Code_Eurocode
     ''' c from Ainf. Modele 2 takes the span from Lx and fixes c at 1.
     ''' </summary>
     Private Sub Dispense_Calcul_Fleche(ByVal Modele As Integer, ByRef Fleche() As Boolean, ByRef rtf As To_Rtf.RtfAnsiTextWriter, Optional ByVal Ainf(,,) As Double = Nothing)
-        Dim i As Integer
+        Dim i, face As Integer
         Dim As1, p, K, ρ As Double
         ' ρ, set next, is the reference ratio √fck·0.001. For fck = 25 it is 0.005, which the ρ0
         ' row prints as 0.50 (%).
@@ -186,6 +186,8 @@ Partial Module Code_Eurocode
                         End Select
 
                 End Select
+                ' Ainf face of As1: 1 at mid-span, the clamp's (3 right, 2 left) on a cantilever.
+                face = If(i = 1, If(.LappG < 0.05, 3, 1), If(i = General.PlanCont.Count And .LappD < 0.05, 2, 1))
             End With
 
             Select Case Modele
@@ -193,14 +195,14 @@ Partial Module Code_Eurocode
                     ' Only Modele 1 reads Ainf, so a caller using Modele 1 must pass it; left as
                     ' Nothing, this index throws. The second index is the span number i, starting
                     ' at 1, so that dimension must reach PlanCont.Count.
-                    If Ainf(1, i, 1) > As1 Then
+                    If Ainf(1, i, face) > As1 Then
                         '7.4.2 (1) et 7.16 les armatures de compression ont donc un coeff de 1.0 sous entendre 1er cac fissration "no damages to partitions"
                         c = 1
                     Else
                         ' c = 500·As1/(fyk·Ainf). For example, fyk = 500, Ainf = 3 and As1 = 4
                         ' give 500/(500·0.75) = 1.33. This branch runs only when Ainf ≤ As1, so
                         ' for a positive Ainf, c is at least 500/fyk.
-                        c = 500 / (aci.fyk * Ainf(1, i, 1) / As1)
+                        c = 500 / (aci.fyk * Ainf(1, i, face) / As1)
                         'inutile va : on choisi par defaut S>1.5xYy ==> 1.0
                         'note : la formule sous-entend le fait que le Min (As_requis) > Min (As_min) ==> S raisonnable
                         '7.45 (+pg111), le coeff est majoré par 500/(fyk*(As,usée/as,cortée)<=1.5

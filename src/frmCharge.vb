@@ -154,6 +154,7 @@ Public Class frmCharge
                     Select Case ch.schem
                         Case 1, 2, 3, 6 : ch.a = 0 : ch.b = 0
                         Case 5 : ch.a = Valeur(r.Cells(Cola.Index), Verif) : ch.b = 0
+                            If ch.a > .Lx + 0.0005 Then Erreur(r.Cells(Cola.Index), "la charge doit rester dans la travée !!", Verif)
                         Case 4, 7
                             ch.a = Valeur(r.Cells(Cola.Index), Verif)
                             ch.b = Valeur(r.Cells(Colb.Index), Verif)

@@ -67,4 +67,17 @@ Public Class ChargeTests
         Programme.Arreter()
     End Sub
 
+    <Fact>
+    Public Sub Une_charge_ponctuelle_hors_de_sa_travee_est_refusee()
+        Dim f = Ouvrir()
+        Charge(f, 1, "1000")
+        f.DgvCharges.CurrentRow.Cells(f.ColSchema.Index).Value = f.ColSchema.Items(4)
+        f.DgvCharges.CurrentRow.Cells(f.Cola.Index).Value = "6"
+        Terme(f, "1", 1, "1", "1")
+        Assert.Single(Programme.Messages(Sub() f.BtnOK.PerformClick()))
+        Assert.Equal("la charge doit rester dans la travée !!", f.DgvCharges.Rows(0).Cells(f.Cola.Index).ErrorText)
+        f.Close()
+        Programme.Arreter()
+    End Sub
+
 End Class

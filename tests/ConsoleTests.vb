@@ -10,12 +10,12 @@ Public Class ConsoleTests
         Return CType(GetType(frmPlancher).GetField("M", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Double(,,))
     End Function
 
-    ''' <summary>L'exemple, la travée 2 raccourcie à 1,5 m et son appui droit à 0 cm.</summary>
-    Private Shared Function Console() As frmPlancher
+    ''' <summary>L'exemple, la travée 2 raccourcie à 1,5 m et son appui droit à 0 cm (à gauche : la travée 1 et son appui gauche).</summary>
+    Private Shared Function Console(Optional gauche As Boolean = False) As frmPlancher
         Dim f = Programme.Demarrer()
         Programme.Ouvrir(f, Programme.Exemple)
-        With General.PlanCont(1)
-            .Lx = 1.5 : .LappD = 0
+        With General.PlanCont(If(gauche, 0, 1))
+            .Lx = 1.5 : If gauche Then .LappG = 0 Else .LappD = 0
             For Each c In .Chge : c.Lx = 1.5 : Next
         End With
         Return f
@@ -37,6 +37,15 @@ Public Class ConsoleTests
         Assert.Equal(2, R.Count)
         Assert.Equal(q * 5.5 * 1000, R.Sum(Function(x) Double.Parse(x.Groups(1).Value, Globalization.CultureInfo.GetCultureInfo("fr-FR"))), 1)
         Programme.Arreter()
+    End Sub
+
+    <Fact>
+    Public Sub La_limite_de_fleche_d_une_console_vient_des_aciers_de_son_encastrement()
+        ' c = As1/Ainf à l'encastrement (fyk = 500) : 2,17/2,08 cm²/ml, non +Infini, à droite comme à gauche.
+        For Each gauche In {False, True}
+            CalculTests.Calculer(Console(gauche))
+            Assert.Equal("1,04", Text.RegularExpressions.Regex.Match(ArmaturesTests.Note(), "\(console\).*?As maj\s+(\S+)", Text.RegularExpressions.RegexOptions.Singleline).Groups(1).Value)
+        Next
     End Sub
 
     <Fact>
