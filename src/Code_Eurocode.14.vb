@@ -115,7 +115,7 @@ Partial Module Code_Eurocode
             ' Any other type leaves the cell empty.
             Select Case .Type_Acier_Travée
                 Case 1 ' FERAILLAGE PAR TRONCON DROIT
-                    rtf.WriteString(aci.As_long(.TS_trav(0).indTS).ToString("#0.00"))
+                    rtf.WriteString((aci.As_long(.TS_trav(0).indTS) * 10000).ToString("#0.00"))
                 Case 2 '  FERAILLAGE PAR LIT CONTINU
                     rtf.WriteString((.LitInf(0).Aire() * 10000 / .Ly).ToString("#0.00"))
             End Select
@@ -139,7 +139,7 @@ Partial Module Code_Eurocode
                 rtf.BeginCell()
                 Select Case .Type_Acier_Travée
                     Case 1 ' FERAILLAGE PAR TRONCON DROIT
-                        rtf.WriteString(aci.As_long(.TS_trav(1).indTS).ToString("#0.00"))
+                        rtf.WriteString((aci.As_long(.TS_trav(1).indTS) * 10000).ToString("#0.00"))
                     Case 2 '  FERAILLAGE PAR LIT CONTINU
                         rtf.WriteString((.LitInf(1).Aire() * 10000 / .Ly).ToString("#0.00"))
                 End Select

@@ -425,7 +425,7 @@ Partial Module Code_Eurocode
                             Fbt = Fs - Fadh
                         End If
                     Case 4
-                        If trav.Type_Acier_Appui_Droit = 1 Then
+                        If trav.Type_Acier_Travée = 1 Then
                             d = aci.Esp_Long(trav.TS_AppH(0).indTS)
                             Fs = σsd * aci.As_long(trav.TS_AppH(0).indTS)
                             Fadh = PI * l3 * aci.nbre_fils_N(trav.TS_AppH(0).indTS) * aci.Ølong(trav.TS_AppH(0).indTS) * fbd

@@ -127,7 +127,7 @@ Partial Module Code_Eurocode
         rtf.WriteString("cm²/ml")
         rtf.EndCell()
         If Plan.Type_Acier_Travée = 1 Then
-            Str = aci.As_long(Plan.TS_trav.Item(0).indTS).ToString("#0.00")
+            Str = (aci.As_long(Plan.TS_trav.Item(0).indTS) * 10000).ToString("#0.00")
         Else
             ' Aire is in m², ×100² turns it into cm², and dividing by the panel width Ly spreads
             ' it per metre. For example, 0.0006 m² over Ly = 4 m gives 1.50 cm²/ml.
@@ -154,7 +154,7 @@ Partial Module Code_Eurocode
             rtf.WriteString("cm²/ml")
             rtf.EndCell()
             If Plan.Type_Acier_Travée = 1 Then
-                Str = aci.As_long(Plan.TS_trav.Item(1).indTS).ToString("#0.00")
+                Str = (aci.As_long(Plan.TS_trav.Item(1).indTS) * 10000).ToString("#0.00")
             Else
                 Str = (Plan.LitInf.Item(1).Aire() * 100 ^ 2 / Plan.Ly).ToString("#0.00")
             End If
@@ -301,7 +301,7 @@ Partial Module Code_Eurocode
             rtf.EndCell()
             If FE(i) < 0 Then
                 If Plan.Type_Acier_Travée = 1 Then
-                    Str = aci.As_long(Plan.TS_trav.Item(0).indTS).ToString("#0.00")
+                    Str = (aci.As_long(Plan.TS_trav.Item(0).indTS) * 10000).ToString("#0.00")
                 Else
                     Str = (Plan.LitInf.Item(0).Aire() * 100 ^ 2).ToString("#0.00")
                 End If
@@ -368,7 +368,7 @@ Partial Module Code_Eurocode
         If Plan.Type_Acier_Travée = 1 Then
             ' For a type 1 span the top and bottom supports read As_trans, while left and right
             ' read As_long.
-            Str = aci.As_trans(Plan.TS_trav.Item(0).indTS).ToString("#0.00")
+            Str = (aci.As_trans(Plan.TS_trav.Item(0).indTS) * 10000).ToString("#0.00")
         Else
             ' The top and bottom supports carry the y-direction layers, so the area is spread over
             ' Lx rather than Ly.
@@ -395,7 +395,7 @@ Partial Module Code_Eurocode
             rtf.WriteString("cm²/ml")
             rtf.EndCell()
             If Plan.Type_Acier_Travée = 1 Then
-                Str = aci.As_trans(Plan.TS_trav.Item(1).indTS).ToString("#0.00")
+                Str = (aci.As_trans(Plan.TS_trav.Item(1).indTS) * 10000).ToString("#0.00")
             Else
                 Str = (Plan.LitInf_Y.Item(1).Aire() * 100 ^ 2 / Plan.Lx).ToString("#0.00")
             End If
@@ -519,7 +519,7 @@ Partial Module Code_Eurocode
             rtf.EndCell()
             If FE(i) < 0 Then
                 If Plan.Type_Acier_Travée = 1 Then
-                    Str = aci.As_trans(Plan.TS_trav.Item(0).indTS).ToString("#0.00")
+                    Str = (aci.As_trans(Plan.TS_trav.Item(0).indTS) * 10000).ToString("#0.00")
                 Else
                     Str = (Plan.LitInf_Y.Item(0).Aire() * 100 ^ 2).ToString("#0.00")
                 End If

@@ -717,11 +717,9 @@ Partial Module Code_Eurocode
                 'lit hz voile
                 If Not .TS_AppH.Count < 1 Then
 
-                    .TS_AppH(0).LacierY.Clear()
-
-                    ' When indTS is not 0, LacierY stays empty after the Clear above and
-                    ' nbrePanneaux keeps its previous value.
+                    ' When indTS is not 0, LacierY and nbrePanneaux keep the values Metre gave them.
                     If .TS_AppH(0).indTS = 0 Then
+                        .TS_AppH(0).LacierY.Clear()
                         'type d'acier
                         A = aci.Long_TS(.TS_AppH(0).indTS)
                         'longueur acier
@@ -746,9 +744,8 @@ Partial Module Code_Eurocode
 
                 If Not .TS_AppB.Count < 1 Then
 
-                    .TS_AppB(0).LacierY.Clear()
-
                     If .TS_AppB(0).indTS = 0 Then
+                        .TS_AppB(0).LacierY.Clear()
                         'type d'acier
                         A = aci.Long_TS(.TS_AppB(0).indTS)
                         'longueur acier

@@ -8,7 +8,7 @@ Public Class PlaqueTests
     End Function
 
     ''' <summary>Résultats > Plan Ferraillage - Armatures hautes, then the plan window painted.</summary>
-    Private Shared Sub Plan_haut(f As frmPlancher)
+    Friend Shared Sub Plan_haut(f As frmPlancher)
         f.PlanFerraillageHautToolStripMenuItem.PerformClick()
         Dim d = Application.OpenForms.OfType(Of frmDessin)().Single()
         Using b As New Bitmap(d.Width, d.Height)

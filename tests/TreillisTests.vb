@@ -37,6 +37,32 @@ Public Class TreillisTests
     End Sub
 
     <Fact>
+    Public Sub La_plaque_TS_lourde_a_ses_panneaux_de_rive_au_plan_haut()
+        ' 16 cm, G 30 and Q 10 kN/m², two span layers: the edge sheets are above ST 10.
+        Dim f = Programme.Plaque()
+        Dim p = General.PlanCont(0)
+        p.H = 0.16 : p.ν_eff = 0 : p.Chge(0).P1 = 0.03 : p.Chge(1).P1 = 0.01 : p.MaxnbLitTravee = 2
+        Calculer(f, 1, 1)
+        ' The anchorage table gives the sheet's area in cm²/ml.
+        Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())
+        Assert.Contains("As1\cell \pard\intbl cm\u178?/ml\cell \pard\intbl " & (General.aci.As_long(p.TS_trav(0).indTS) * 10000).ToString("#0.00"), note)
+        PlaqueTests.Plan_haut(f)
+        Assert.True(p.TS_AppH(0).indTS > 0 And p.TS_AppH(0).LacierY.Count > 0 And p.TS_AppB(0).LacierY.Count > 0)
+        Programme.Arreter()
+    End Sub
+
+    <Fact>
+    Public Sub La_plaque_HA_en_travee_et_TS_sur_appuis_lourde_se_calcule()
+        ' 20 cm, G 50 and Q 15 kN/m².
+        Dim f = Programme.Plaque()
+        Dim p = General.PlanCont(0)
+        p.H = 0.2 : p.Chge(0).P1 = 0.05 : p.Chge(1).P1 = 0.015
+        Calculer(f, 2, 1)
+        PlaqueTests.Plan_haut(f)
+        Programme.Arreter()
+    End Sub
+
+    <Fact>
     Public Sub Deux_travees_TS_et_HA_melanges_se_calculent()
         For Each types In {({1, 2}), ({2, 1})}
             Dim f = Programme.Demarrer()
