@@ -607,7 +607,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                     acier_tot = aci.Poids_TS(.TS_trav(0).indTS) * .Prefa_Lx(NumPredal - 1) * .TS_trav(0).Lacier2
                     If .TS_trav.Count = 2 Then acier_tot += aci.Poids_TS(.TS_trav(1).indTS) * .Prefa_Lx(NumPredal - 1) * .TS_trav(1).Lacier2
                 Case 2
-                    acier_tot = .LitInf.Sum(Function(l) l.nbar * l.Lacier1 * Math.PI * l.φHA ^ 2 / 4 * 7850)
+                    acier_tot = .LitInf.Sum(Function(l) Math.Ceiling(.Prefa_Ly(NumPredal - 1) / l.Scourant) * l.Lacier1 * Math.PI * l.φHA ^ 2 / 4 * 7850)
             End Select
 
             ' "#,##0.0" inserts the current culture's group separator above 999.

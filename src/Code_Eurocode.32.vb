@@ -396,7 +396,7 @@ Partial Module Code_Eurocode
                     If aci.Ha_Lg(Diametre_num) Then Section_calc = numa * Math.PI * (aci.Ø_Norm(Diametre_num) ^ 2) / 4
                     If Diametre_num + 1 = 5 Then Exit Do
                 Loop While Section_calc < AsLx
-                If Section_calc < SectionMiniTot Then
+                If Section_calc >= AsLx And Section_calc < SectionMiniTot Then
                     SectionMiniTot = Section_calc
                     Ha_Lx = ._Tremie(i - 1)._HA_Lx
                     Ha_Lx.nbar = numa

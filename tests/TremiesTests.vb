@@ -22,12 +22,15 @@ Public Class TremiesTests
         Assert.Equal(2, Text.RegularExpressions.Regex.Matches(ArmaturesTests.Note(), "Chevêtre: aciers de suspente: cadres HA6").Count)
     End Sub
 
-    ''' <summary>HA6 to HA14 in stock: 2 HA14 fall short of the embedded band's 3.87 cm², 3 HA14 reach it (not 2 bars of a diameter out of stock).</summary>
-    <Fact>
-    Public Sub Les_barres_de_la_bande_noyee_atteignent_la_section()
-        Calcule(0.7)
+    ''' <summary>
+    ''' HA6 to HA14 in stock: 2 HA14 fall short of the embedded band's 3.87 cm², 3 HA14 reach it (not 2 bars of a diameter
+    ''' out of stock); 2 HA14 (3.08 cm²) fall short of the 3.14 cm² beside the trimmer opening, 3 HA12 reach it.
+    ''' </summary>
+    <Theory, InlineData(0.7, "Bande noyée: aciers principaux"), InlineData(2.5, "Renfort: aciers principaux")>
+    Public Sub Les_barres_le_long_de_la_tremie_atteignent_la_section(yA As Double, texte As String)
+        Calcule(yA)
         Dim barres = General.PlanCont(0)._Tremie(0)._HA_Lx
-        Dim m = Text.RegularExpressions.Regex.Match(ArmaturesTests.Note(), "Bande noyée: aciers principaux.*?aciers retenus = ([\d,]+)cm²")
+        Dim m = Text.RegularExpressions.Regex.Match(ArmaturesTests.Note(), texte & ".*?aciers retenus = ([\d,]+)cm²")
         Assert.InRange(barres.φHA * 1000, 6, 14)
         Assert.True(barres.Aire() * 10000 >= Double.Parse(m.Groups(1).Value, New Globalization.CultureInfo("fr-FR")))
     End Sub
@@ -56,8 +59,8 @@ Public Class TremiesTests
 
     ''' <summary>
     ''' The issue's floor without opening: panel 11's plan (1400 × 900, text from x 950) ends on its mass,
-    ''' concrete at 2100 kg/m³ plus the HA bars it lists (count × length × 7850 kg/m³ × section); the same
-    ''' mass drawn with no bars and that steel's weight added to the concrete.
+    ''' concrete at 2100 kg/m³ plus the HA bars of its 2.40 m width (19 of the span's 48 HA10 at s = 12.7 cm, × length
+    ''' × 7850 kg/m³ × section); the same mass drawn with no bars and that steel's weight added to the concrete.
     ''' </summary>
     <Fact>
     Public Sub La_masse_d_une_predalle_compte_ses_barres_HA()
@@ -73,8 +76,8 @@ Public Class TremiesTests
                     End Function
         Dim avec = masse()
         With General.PlanCont(0)
-            .Prefa_h += .LitInf.Sum(Function(l) l.nbar * l.Lacier1 * Math.PI * l.φHA ^ 2 / 4 * 7850) / 2100 / .Prefa_Lx(0) / .Prefa_Ly(0)
-            For Each l In .LitInf : l.nbar = 0 : Next
+            .Prefa_h += .LitInf.Sum(Function(l) 19 * l.Lacier1 * Math.PI * l.φHA ^ 2 / 4 * 7850) / 2100 / .Prefa_Lx(0) / .Prefa_Ly(0)
+            For Each l In .LitInf : l.φHA = 0 : Next
         End With
         Assert.Equal(masse(), avec)
         Programme.Arreter()
