@@ -109,7 +109,7 @@ Partial Module Code_Eurocode
             Dim SectionMiniTot As Double
             Dim Ha_Ly As Ferraillage_HA
             ' A start of 0.1 m² means the first candidate is always taken. Of the 2-bar and 3-bar
-            ' options, the one with the smaller total section is kept.
+            ' options, the smaller one that reaches AsLy is kept; the 3-bar one replaces a 2-bar one short of it.
             SectionMiniTot = 0.1 ' ouverture de boucle avec cette section min
             For numa = 2 To 3 ' boucle si aciers choisis, 2 barres mini par côté
                 Diametre_num = 0
@@ -120,7 +120,7 @@ Partial Module Code_Eurocode
                     If aci.Ha_Lg(Diametre_num) Then Section_calc = numa * Math.PI * (aci.Ø_Norm(Diametre_num) ^ 2) / 4
                     If Diametre_num + 1 = 5 Then Exit Do
                 Loop While Section_calc < AsLy
-                If Section_calc < SectionMiniTot Then
+                If Section_calc < SectionMiniTot Or SectionMiniTot < AsLy Then
                     SectionMiniTot = Section_calc
                     Ha_Ly = ._Tremie(i - 1)._HA_Ly
                     Ha_Ly.φHA = aci.Ø_Norm(Diametre_num)
@@ -191,7 +191,7 @@ Partial Module Code_Eurocode
                     If aci.Ha_Lg(Diametre_num) Then Section_calc = numa * Math.PI * (aci.Ø_Norm(Diametre_num) ^ 2) / 4
                     If Diametre_num + 1 = 5 Then Exit Do
                 Loop While Section_calc < AsLx
-                If Section_calc >= AsLx And Section_calc < SectionMiniTot Then
+                If Section_calc < SectionMiniTot Or SectionMiniTot < AsLx Then
                     SectionMiniTot = Section_calc
                     Ha_Lx = ._Tremie(i - 1)._HA_Lx
                     Ha_Lx.nbar = numa
@@ -292,7 +292,7 @@ Partial Module Code_Eurocode
                     If aci.Ha_Lg(Diametre_num) Then Section_calc = numa * Math.PI * (aci.Ø_Norm(Diametre_num) ^ 2) / 4
                     If Diametre_num + 1 = 5 Then Exit Do
                 Loop While Section_calc < AsLy
-                If Section_calc < SectionMiniTot Then
+                If Section_calc < SectionMiniTot Or SectionMiniTot < AsLy Then
                     SectionMiniTot = Section_calc
                     Ha_Ly = ._Tremie(i - 1)._HA_Ly
                     Ha_Ly.nbar = numa
@@ -396,7 +396,7 @@ Partial Module Code_Eurocode
                     If aci.Ha_Lg(Diametre_num) Then Section_calc = numa * Math.PI * (aci.Ø_Norm(Diametre_num) ^ 2) / 4
                     If Diametre_num + 1 = 5 Then Exit Do
                 Loop While Section_calc < AsLx
-                If Section_calc >= AsLx And Section_calc < SectionMiniTot Then
+                If Section_calc < SectionMiniTot Or SectionMiniTot < AsLx Then
                     SectionMiniTot = Section_calc
                     Ha_Lx = ._Tremie(i - 1)._HA_Lx
                     Ha_Lx.nbar = numa

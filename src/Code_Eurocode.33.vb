@@ -93,15 +93,15 @@ Partial Module Code_Eurocode
                 Dim Aire_h As Double = 0
                 ' For each bar count r, walk up the diameter table until r bars reach corde. Only
                 ' diameters flagged in Ha_Lg update the area. The walk stops at index 4 even when
-                ' corde is not reached, and the last area still competes.
+                ' corde is not reached; the 3-bar area then replaces a 2-bar one short of corde.
                 Do
                     v += 1
                     If aci.Ha_Lg(v) = True Then Aire_h = (r * Math.PI * (aci.Ø_Norm(v) ^ 2) / 4)
                     If v + 1 = 5 Then Exit Do   'soit  jusqu'à HA32 max (12x20mm=24cm²,mais F221 vérifier avant)
                 Loop While Aire_h < corde
-                ' Aire_ss starts at 0.1 m² as a sentinel. The count r giving the smaller total
-                ' area wins, and on a tie the 2-bar set stays.
-                If Aire_h < Aire_ss Then
+                ' Aire_ss starts at 0.1 m² as a sentinel. Of the counts that reach corde, r giving the
+                ' smaller total area wins, and on a tie the 2-bar set stays.
+                If Aire_h < Aire_ss Or Aire_ss < corde Then
                     Aire_ss = Aire_h
                     With .[_Tremie](i - 1)._HA_Ly
                         .nbar = r

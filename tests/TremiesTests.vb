@@ -1,13 +1,13 @@
 Public Class TremiesTests
 
-    ''' <summary>The issue's floor: one precast span 5 m × 6 m on 2.40 m panels, G 6.5 and Q 3.5 kN/m², 1 × 1 m openings at x(A) 2 m and these y(A).</summary>
-    Private Shared Function Calcule(ParamArray yA As Double()) As frmPlancher
+    ''' <summary>The issue's floor: one precast span 5 m × 6 m on 2.40 m panels, G 6.5 and Q 3.5 kN/m², 1 m × ly openings at x(A) 2 m and these y(A).</summary>
+    Private Shared Function Calcule(yA As Double(), Optional ly As Double = 1) As frmPlancher
         Dim f = Programme.Demarrer()
         PredallesTests.Projet()
         With General.PlanCont(0)
             .Lx = 5 : .Prefa_L = 2.4 : .Prefa_etai_L = 1.5 : .Chge(0).P1 = 0.0065 : .Chge(1).P1 = 0.0035
             For Each c In .Chge : c.Lx = 5 : Next
-            For Each y In yA : ._Tremie.Add(New Tremie With {._xA = 2, ._yA = y, ._Lx = 1, ._Ly = 1}) : Next
+            For Each y In yA : ._Tremie.Add(New Tremie With {._xA = 2, ._yA = y, ._Lx = 1, ._Ly = ly}) : Next
         End With
         General.aci.Ha_Lg = {True, True, True, True, True, False, False, False, False, False}.ToList()
         General.Aff.Affich_Predal = False
@@ -18,21 +18,23 @@ Public Class TremiesTests
     ''' <summary>The opening at y(A) 2.5 m takes the trimmer and HA bars, the one at 0.7 m the embedded band; the note gives both their stirrups.</summary>
     <Fact>
     Public Sub Les_tremies_d_une_predalle_se_calculent()
-        Calcule(2.5, 0.7)
+        Calcule({2.5, 0.7})
         Assert.Equal(2, Text.RegularExpressions.Regex.Matches(ArmaturesTests.Note(), "Chevêtre: aciers de suspente: cadres HA6").Count)
     End Sub
 
     ''' <summary>
     ''' HA6 to HA14 in stock: 2 HA14 fall short of the embedded band's 3.87 cm², 3 HA14 reach it (not 2 bars of a diameter
-    ''' out of stock); 2 HA14 (3.08 cm²) fall short of the 3.14 cm² beside the trimmer opening, 3 HA12 reach it.
+    ''' out of stock); 2 HA14 (3.08 cm²) fall short of the 3.14 cm² beside the trimmer opening, 3 HA12 reach it, and
+    ''' of the 3.47 cm² along a 3.5 m one, 3 HA14 reach it. Where none reaches (4.71 cm²), the strongest, 3 HA14 (4.62 cm²).
     ''' </summary>
-    <Theory, InlineData(0.7, "Bande noyée: aciers principaux"), InlineData(2.5, "Renfort: aciers principaux")>
-    Public Sub Les_barres_le_long_de_la_tremie_atteignent_la_section(yA As Double, texte As String)
-        Calcule(yA)
-        Dim barres = General.PlanCont(0)._Tremie(0)._HA_Lx
+    <Theory, InlineData(0.7, 1, "Bande noyée: aciers principaux"), InlineData(2.5, 1, "Renfort: aciers principaux"),
+        InlineData(1.5, 3.5, "sens NON porteur"), InlineData(2.5, 1.5, "Renfort: aciers principaux")>
+    Public Sub Les_barres_le_long_de_la_tremie_atteignent_la_section(yA As Double, ly As Double, texte As String)
+        Calcule({yA}, ly)
+        Dim barres = If(ly > 3, General.PlanCont(0)._Tremie(0)._HA_Ly, General.PlanCont(0)._Tremie(0)._HA_Lx)
         Dim m = Text.RegularExpressions.Regex.Match(ArmaturesTests.Note(), texte & ".*?aciers retenus = ([\d,]+)cm²")
         Assert.InRange(barres.φHA * 1000, 6, 14)
-        Assert.True(barres.Aire() * 10000 >= Double.Parse(m.Groups(1).Value, New Globalization.CultureInfo("fr-FR")))
+        Assert.True(barres.Aire() * 10000 >= Math.Min(Double.Parse(m.Groups(1).Value, New Globalization.CultureInfo("fr-FR")), 4.61))
     End Sub
 
     ''' <summary>
@@ -64,7 +66,7 @@ Public Class TremiesTests
     ''' </summary>
     <Fact>
     Public Sub La_masse_d_une_predalle_compte_ses_barres_HA()
-        Calcule()
+        Calcule({})
         Dim masse = Function()
                         Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
                             g.Clear(Color.White)
