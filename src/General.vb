@@ -2578,7 +2578,19 @@ Module General
             DeSerializeSysKeys(Aff.msgData & "\" & fichier_sauv_Combinaisons & ".xml", Combinaisons, 4)
             DeSerializeSysKeys(Aff.msgData & "\" & fichier_sauv_Affaire & ".xml", Aff, 5)
         End If
+        Geometrie_Travees()
 
+    End Sub
+
+    ''' <summary>
+    ''' Runs each span's Geometrie (a1, a2, Lcx, Lcy, I …, which the project files do not hold), end
+    ''' spans numbered as RdM_Poutre numbers them: 1 for the first, 2 for the last.
+    ''' </summary>
+    Public Sub Geometrie_Travees()
+        For Each p As Plancher In PlanCont
+            Dim k As Integer = PlanCont.IndexOf(p)
+            p.Geometrie(If(k = 0, 1, If(k = PlanCont.Count - 1, 2, 0)))
+        Next
     End Sub
 
     ''' <summary>

@@ -51,11 +51,9 @@ Partial Public Class frmGeodalle
 
         General.Aff.Affich_Predal = ChkbAffichePredal.Checked
         For Each p As Plancher In General.PlanCont
-            Dim k As Integer = General.PlanCont.IndexOf(p)
             p.modele_calcul = If(Rbtn2sens.Checked, 2, 1)
-            ' End spans as RdM_Poutre numbers them: 1 for the first, 2 for the last.
-            p.Geometrie(If(k = 0, 1, If(k = General.PlanCont.Count - 1, 2, 0)))
         Next
+        General.Geometrie_Travees()
         For Each f As frmDonnees In Application.OpenForms.OfType(Of frmDonnees)().ToList()
             f.Affichage_Données()
             f.Pb1.Refresh()

@@ -50,4 +50,21 @@ Public Class FichiersTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>A plate saved, then opened in a new session and calculated: its deflection limit is L/250 of its own Lcx.</summary>
+    <Fact>
+    Public Sub Une_plaque_rouverte_a_sa_propre_fleche_limite()
+        Dim f = Programme.Plaque()
+        ' 16 cm thick: the slenderness check calls for the deflection table.
+        General.PlanCont(0).H = 0.16
+        Dim copie = Path.Combine(Directory.GetCurrentDirectory(), "Data", "Plaque.txt")
+        General.Aff.FileName = copie
+        f.btnSaveProjetExistant.PerformClick()
+        f = Programme.Demarrer()
+        Programme.Ouvrir(f, copie)
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())
+        Assert.Contains("L/250 (= 16,6 mm)", note)
+        Programme.Arreter()
+    End Sub
+
 End Class
