@@ -378,7 +378,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                 End Select
 
                 'Colonne - 4 - valeurs
-                txt = If(.Type_Acier_Travée = 1, .TS_trav(recherche_ref - 1).nbrePanneaux, .LitInf(recherche_ref - 1).nbar).ToString
+                txt = If(.Type_Acier_Travée = 1, .TS_trav(recherche_ref - 1).nbrePanneaux, Math.Ceiling(.Prefa_Ly(NumPredal - 1) / .LitInf(recherche_ref - 1).Scourant)).ToString
                 Txtsize = g.MeasureString(txt, myFont)
                 X = CSng(largeur_c1 + largeur_c2 + largeur_c3 + largeur_c4 + largeur_c5 / 2 - Txtsize.Width / 2)
                 g.DrawString(txt, myFont, myBrush, X, CSng(Y - Txtsize.Height / 2))

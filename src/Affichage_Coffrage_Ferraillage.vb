@@ -130,7 +130,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                     g.FillRectangle(hachebrush1, aR1, CSng(aR2 - EchXmax * PlanCont(i).LappB),
                                                 CSng(EchXmax * (PlanCont(i).Lx + PlanCont(i).LappD)), CSng(EchXmax * PlanCont(i).LappB))
             End Select
-            Select Case PlanCont(i).AppuiD
+            Select Case PlanCont(i - 1).AppuiD
                 Case 1
                     g.FillRectangle(hachebrush, CSng(aR1 - EchXmax * PlanCont(i - 1).LappD), EchY,
                                                 CSng(EchXmax * PlanCont(i - 1).LappD),

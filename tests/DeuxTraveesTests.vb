@@ -52,4 +52,26 @@ Public Class DeuxTraveesTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>
+    ''' The plan's middle support is span 1's right support: with span 2's far support in concrete, it keeps span 1's
+    ''' masonry hatch (dark red bricks across the plan's middle rows).
+    ''' </summary>
+    <Fact>
+    Public Sub L_appui_intermediaire_du_plan_a_la_hachure_de_la_travee_1()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        CalculTests.Calculer(f)
+        Dim briques = Function()
+                          Using bmp As New Bitmap(1250, 890), g = Graphics.FromImage(bmp)
+                              Affichage_Coffrage_Ferraillage.Affichage_Dalle_Pleine(g, 2, 2, bmp.Width, bmp.Height)
+                              Return (From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(441, 8) Where bmp.GetPixel(x, y).ToArgb() = Color.DarkRed.ToArgb()).Count()
+                          End Using
+                      End Function
+        General.PlanCont(1).AppuiD = 1
+        Dim avec = briques()
+        General.PlanCont(0).AppuiD = 1
+        Assert.True(avec > briques(), CStr(avec))
+        Programme.Arreter()
+    End Sub
+
 End Class

@@ -60,28 +60,30 @@ Public Class TremiesTests
     End Sub
 
     ''' <summary>
-    ''' The issue's floor without opening: panel 11's plan (1400 × 900, text from x 950) ends on its mass,
-    ''' concrete at 2100 kg/m³ plus the HA bars of its 2.40 m width (19 of the span's 48 HA10 at s = 12.7 cm, × length
-    ''' × 7850 kg/m³ × section); the same mass drawn with no bars and that steel's weight added to the concrete.
+    ''' The issue's floor without opening: panel 11's plan (1400 × 900, text from x 950) counts the HA bars of its
+    ''' own 2.40 m width (19 of the span's 48 HA10 at s = 12.7 cm) and ends on its mass, concrete at 2100 kg/m³
+    ''' plus those bars (× length × 7850 kg/m³ × section); the same mass drawn with no bars and that steel's
+    ''' weight added to the concrete.
     ''' </summary>
     <Fact>
-    Public Sub La_masse_d_une_predalle_compte_ses_barres_HA()
+    Public Sub La_predalle_compte_et_pese_ses_barres_HA()
         Calcule({})
-        Dim masse = Function()
-                        Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
-                            g.Clear(Color.White)
-                            Affichage_Coffrage_Ferraillage.Predalle(g, 1, bmp.Width, bmp.Height, 1, 1, "")
-                            Dim noir = Function(x As Integer, y As Integer) bmp.GetPixel(x, y).R < 128
-                            Dim bas = Enumerable.Range(0, 900).Last(Function(y) Enumerable.Range(950, 450).Any(Function(x) noir(x, y)))
-                            Return String.Concat(From y In Enumerable.Range(bas - 11, 12) From x In Enumerable.Range(950, 450) Select If(noir(x, y), "1", "0"))
-                        End Using
-                    End Function
-        Dim avec = masse()
+        Dim dessin = Function()
+                         Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
+                             g.Clear(Color.White)
+                             Affichage_Coffrage_Ferraillage.Predalle(g, 1, bmp.Width, bmp.Height, 1, 1, "")
+                             Return String.Concat(From y In Enumerable.Range(0, 900) From x In Enumerable.Range(950, 450) Select If(bmp.GetPixel(x, y).R < 128, "1", "0")).TrimEnd("0"c)
+                         End Using
+                     End Function
+        Dim avec = dessin()
+        General.PlanCont(0).LitInf.Single().nbar = 19
+        Assert.Equal(avec, dessin())
         With General.PlanCont(0)
             .Prefa_h += .LitInf.Sum(Function(l) 19 * l.Lacier1 * Math.PI * l.φHA ^ 2 / 4 * 7850) / 2100 / .Prefa_Lx(0) / .Prefa_Ly(0)
             For Each l In .LitInf : l.φHA = 0 : Next
         End With
-        Assert.Equal(masse(), avec)
+        ' The last twelve rows: the mass line.
+        Assert.EndsWith(avec.Substring(avec.Length - 12 * 450), dessin())
         Programme.Arreter()
     End Sub
 
