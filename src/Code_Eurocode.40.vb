@@ -128,8 +128,8 @@ Partial Module Code_Eurocode
                                 As_1(2) = aci.As_long(list(1).indTS) * .Lx
                             End If
                             For k = 1 To list.Count
-                                x1_Act(k) = list(k - 1).X1acier
-                                x1_ActLS(k) = list(k - 1).X1acierLS
+                                x1_Act(k) = list(k - 1).X2acier
+                                x1_ActLS(k) = list(k - 1).X2acierLS
                                 x2_Act(k) = 0.0#
                                 x2_ActLS(k) = 0.0#
                             Next

@@ -22,9 +22,11 @@ Namespace Editeur
         Public Sub Affichage_frmEdit(fichier As String)
             Dim rtf As String = IO.File.ReadAllText(fichier)
             If Type.GetType("Mono.Runtime") IsNot Nothing Then
-                ' Mono's RichTextBox reads at most one picture and runs table cells together: there
-                ' the note is shown with a mark in place of each picture and a tab after each cell.
+                ' Mono's RichTextBox reads at most one picture, runs table cells together and throws
+                ' laying out \uN? escapes below 256: there the note is shown with a mark in place of
+                ' each picture, a tab after each cell and those characters as cp1252 escapes \'hh.
                 rtf = System.Text.RegularExpressions.Regex.Replace(rtf, "\{\\pict[^}]*\}", "[figure]").Replace("\cell ", "\cell\tab ")
+                rtf = System.Text.RegularExpressions.Regex.Replace(rtf, "\\u(\d+)\?", Function(m) If(CInt(m.Groups(1).Value) < 256, "\'" & CInt(m.Groups(1).Value).ToString("x2"), m.Value))
             End If
             Rtb.LoadFile(New IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes(rtf)), RichTextBoxStreamType.RichText)
             Text = "Note de calcul - " & IO.Path.GetFileName(fichier)
