@@ -62,9 +62,7 @@ Public Class FichiersTests
         f = Programme.Demarrer()
         Programme.Ouvrir(f, copie)
         Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
-        Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())
-        Assert.Contains("L/250 (= 16,6 mm)", note)
-        Programme.Arreter()
+        Assert.Contains("L/250 (= 16,6 mm)", ArmaturesTests.Note())
     End Sub
 
 End Class
