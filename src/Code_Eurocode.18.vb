@@ -650,6 +650,7 @@ Partial Module Code_Eurocode
                     If PlanCont.Count = 1 Then
                         Lappui(2) = .LappD - .enrLat
                         CotΘ(2) = (Lappui(2) + z * Cotgt(.Θ_Tr)) / (2 * z)
+                        VEd(2) = Math.Max(System.Math.Abs(.VMaxELU(xAppui)), System.Math.Abs(.VminELU(xAppui)))
                         FE(2) = Math.Abs(VEd(2)) * CotΘ(2)
                     Else
 

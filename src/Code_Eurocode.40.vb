@@ -456,7 +456,7 @@ Partial Module Code_Eurocode
                     End If
 
                     '-----> Appuis haut et bas
-                    Select Case .Type_Acier_Appui_Droit
+                    Select Case .Type_Acier_Travée
                         Case 1
                             ' The top and bottom supports get identical abscissae, so the table's
                             ' single top/bottom section applies to both.

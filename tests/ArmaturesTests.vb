@@ -60,4 +60,18 @@ Public Class ArmaturesTests
         Assert.True(Nombre(m, 3) >= Nombre(m, 1))
     End Sub
 
+    <Fact>
+    Public Sub Une_travee_seule_ancre_sur_son_appui_droit_l_effort_tranchant_au_nu()
+        ' The example's 4 m span alone, on two 20 cm supports and uniform loads: both faces take
+        ' the same shear.
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        General.PlanCont.RemoveAt(1)
+        General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
+        Dim m = Text.RegularExpressions.Regex.Match(Note(f), "Appui gauche\W+Θ'.*?\|Ved\|\W+kN\s+([\d,]+).*?Appui droit\W+Θ'.*?\|Ved\|\W+kN\s+([\d,]+)", Text.RegularExpressions.RegexOptions.Singleline)
+        Assert.True(m.Success)
+        Assert.True(Nombre(m, 1) > 0)
+        Assert.Equal(Nombre(m, 1), Nombre(m, 2))
+    End Sub
+
 End Class

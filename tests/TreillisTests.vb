@@ -32,17 +32,14 @@ Public Class TreillisTests
 
     <Fact>
     Public Sub Les_treillis_des_appuis_haut_et_bas_vont_a_0_2_Lx_dans_l_epure()
-        ' Lx 4,00: the row gives 0,80 for the anchorage's start and end abscissae.
-        Calculer(Programme.Plaque(), 1, 1)
-        Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())
-        Assert.Matches("appui haut ou bas = identique[^}]*?(intbl m\\cell \\pard\\intbl 0,80\\cell [^}]*?){2}", note)
-        Programme.Arreter()
-    End Sub
-
-    <Fact>
-    Public Sub La_plaque_HA_en_travee_et_TS_sur_appuis_se_calcule()
-        Calculer(Programme.Plaque(), 2, 1)
-        Programme.Arreter()
+        ' Lx 4,00: the row gives 0,80 for the anchorage's start and end abscissae. The top and
+        ' bottom edges take the span's steel: TS, then HA bars beside TS supports.
+        For Each travee In {1, 2}
+            Calculer(Programme.Plaque(), travee, 1)
+            Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())
+            Assert.Matches("appui haut ou bas = identique[^}]*?(intbl m\\cell \\pard\\intbl 0,80\\cell [^}]*?){2}", note)
+            Programme.Arreter()
+        Next
     End Sub
 
     <Fact>
