@@ -604,8 +604,8 @@ Partial Module Affichage_Coffrage_Ferraillage
                 Case 1
                     ' TS_trav(0) must exist. A second mesh is added only when there are exactly
                     ' two entries. Portfolio meshes and trimmer bars are not part of this total.
-                    acier_tot = aci.Poids_TS(.TS_trav(0).indTS) * .Prefa_Lx(NumPredal - 1) * .TS_trav(0).Lacier2
-                    If .TS_trav.Count = 2 Then acier_tot += aci.Poids_TS(.TS_trav(1).indTS) * .Prefa_Lx(NumPredal - 1) * .TS_trav(1).Lacier2
+                    acier_tot = aci.Poids_TS(.TS_trav(0).indTS) * .Prefa_Ly(NumPredal - 1) * .TS_trav(0).Lacier2
+                    If .TS_trav.Count = 2 Then acier_tot += aci.Poids_TS(.TS_trav(1).indTS) * .Prefa_Ly(NumPredal - 1) * .TS_trav(1).Lacier2
                 Case 2
                     acier_tot = .LitInf.Sum(Function(l) Math.Ceiling(.Prefa_Ly(NumPredal - 1) / l.Scourant) * l.Lacier1 * Math.PI * l.φHA ^ 2 / 4 * 7850)
             End Select

@@ -32,6 +32,9 @@ Partial Public Class frmFerraillage
         End If
 
         ' This point is reached only when every step that ran left OK True.
+        For Each f As frmDonnees In Application.OpenForms.OfType(Of frmDonnees)().ToList()
+            f.Affichage_Données()
+        Next
         Me.Dispose()
         Me.Close()
 

@@ -9,6 +9,9 @@ Public Class frmMateriaux
         If Verif = False Then
             MessageBox.Show("Erreur d'entrée de données")
         Else
+            For Each f As frmDonnees In Application.OpenForms.OfType(Of frmDonnees)().ToList()
+                f.Affichage_Données()
+            Next
             Me.Dispose()
             Me.Close()
         End If

@@ -36,6 +36,29 @@ Public Class DonneesTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>Ferraillage OK with TS and Matériaux OK with C30/37 show at once in the open data window.</summary>
+    <Fact>
+    Public Sub Ferraillage_et_Materiaux_OK_redessinent_la_fenetre_de_donnees()
+        Dim f = Programme.Demarrer()
+        General.PlanCont.Add(New Plancher With {.Nom = "T1", .Lx = 4, .Ly = 5, .H = 0.2, .modele_calcul = 1})
+        Dim d = f.MdiChildren.OfType(Of frmDonnees)().Single()
+        d.Affichage_Données()
+        Assert.Contains("Armatures non choisies", Textes(d.TvDonnees.Nodes))
+
+        f.mnuFerraillage.PerformClick()
+        Dim fer = Global.Plancher_BA_EC2.My.MyProject.Forms.frmFerraillage
+        fer.RbtnTS.Checked = True
+        Assert.Empty(Programme.Messages(Sub() fer.BtnOK.PerformClick()))
+        Assert.Contains("Armatures treillis soudé", Textes(d.TvDonnees.Nodes))
+
+        f.mnuMateriaux.PerformClick()
+        Dim mat = Global.Plancher_BA_EC2.My.MyProject.Forms.frmMateriaux
+        mat.CbBeton.SelectedIndex = 4
+        Assert.Empty(Programme.Messages(Sub() mat.BtnOK.PerformClick()))
+        Assert.Contains("béton - fck = 30 MPa", Textes(d.TvDonnees.Nodes))
+        Programme.Arreter()
+    End Sub
+
     Private Shared Function Textes(n As TreeNodeCollection) As String
         Return String.Join("|", n.Cast(Of TreeNode)().Select(Function(t) t.Text & "|" & Textes(t.Nodes)))
     End Function

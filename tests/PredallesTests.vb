@@ -104,4 +104,35 @@ Public Class PredallesTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>
+    ''' The precast span with TS in the span on 2.40 m panels: the drawings of panels 11-12 (2.40 m wide) and 13
+    ''' (1.18 m) drawn into a bitmap as frmDessin does each show " - Acier:" as the mesh's weight per m² × the
+    ''' panel's width × the mesh's length, found by matching that line drawn in the same font.
+    ''' </summary>
+    <Fact>
+    Public Sub Le_treillis_d_une_predalle_pese_selon_sa_largeur()
+        Dim f = Programme.Demarrer()
+        Projet()
+        General.PlanCont(0).Prefa_L = 2.4 : General.PlanCont(0).Type_Acier_Travée = 1
+        Calcul(f, Sub(d) d.BtnOK.PerformClick())
+        Programme.Messages(Sub() f.PrédallesToolStripMenuItem.PerformClick())
+        Dim police As New Font("Times New Roman", 10, FontStyle.Regular)
+        For Each largeur In {2.4, 1.18}
+            With General.PlanCont(0)
+                Assert.Equal(largeur, .Prefa_Ly(f.NumPredal1 - 1), 6)
+                Dim ligne = " - Acier: " & (.TS_trav.Sum(Function(t) General.aci.Poids_TS(t.indTS) * t.Lacier2) * largeur).ToString("#,##0.0") & " kg."
+                Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp), modele As New Bitmap(300, 30), gm = Graphics.FromImage(modele)
+                    g.Clear(Color.White) : gm.Clear(Color.White)
+                    Affichage_Coffrage_Ferraillage.Predalle(g, 1, bmp.Width, bmp.Height, f.NumTrav1, f.NumPredal1, f.Titre)
+                    gm.DrawString(ligne, police, Brushes.Black, 0, 5)
+                    ' The dark pixels of the line drawn alone, slid down the column where the lists start (x 950).
+                    Dim points = (From x In Enumerable.Range(0, 300) From y In Enumerable.Range(0, 30) Where modele.GetPixel(x, y).R < 128 Select New Point(x, y - 5)).ToList()
+                    Assert.True(Enumerable.Range(0, 880).Any(Function(y) points.Where(Function(p) bmp.GetPixel(950 + p.X, y + p.Y).R < 128).Count() > 0.95 * points.Count), ligne)
+                End Using
+            End With
+            f.btnPredalSuivant.PerformClick()
+        Next
+        Programme.Arreter()
+    End Sub
+
 End Class
