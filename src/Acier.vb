@@ -65,10 +65,10 @@ Public Class Acier
     <Xml.Serialization.XmlIgnore()> Public ReadOnly Property Esp_Long As New List(Of Double) From {0.2, 0.15, 0.15, 0.1, 0.1, 0.1, 0.1, 0.2, 0.15, 0.15, 0.1, 0.1, 0.1}
     <Xml.Serialization.XmlIgnore()> Public ReadOnly Property As_long As New List(Of Double) From {0.000119, 0.000189, 0.000257, 0.000283, 0.000385, 0.000503, 0.000636, 0.000142, 0.000257, 0.000257, 0.000385, 0.000503, 0.000636}
     <Xml.Serialization.XmlIgnore()> Public ReadOnly Property As_trans As New List(Of Double) From {0.000119, 0.000128, 0.000128, 0.000128, 0.000128, 0.000168, 0.000252, 0.000142, 0.000257, 0.000257, 0.000385, 0.000503, 0.000636}
-    <Xml.Serialization.XmlIgnore()> Public ReadOnly Property Esp_trans As New List(Of Double) From {0.2, 0.3, 0.3, 0.3, 0.3, 0.3, 0.25, 0.2, 0.15, 0.15, 0.1, 0.1, 0.1}
+    <Xml.Serialization.XmlIgnore()> Public ReadOnly Property Esp_trans As New List(Of Double) From {0.2, 0.3, 0.3, 0.3, 0.3, 0.3, 0.2, 0.2, 0.15, 0.15, 0.1, 0.1, 0.1}
     <Xml.Serialization.XmlIgnore()> Public ReadOnly Property Øtrans As New List(Of Double) From {0.0055, 0.007, 0.007, 0.007, 0.007, 0.008, 0.008, 0.006, 0.007, 0.007, 0.007, 0.008, 0.009}
     <Xml.Serialization.XmlIgnore()> Public ReadOnly Property nbre_fils_N As New List(Of Integer) From {12, 16, 16, 24, 24, 24, 24, 12, 16, 16, 24, 24, 24}
-    <Xml.Serialization.XmlIgnore()> Public ReadOnly Property nbre_fils_ntrans As New List(Of Integer) From {24, 20, 20, 20, 20, 20, 24, 20, 40, 20, 60, 60, 60}
+    <Xml.Serialization.XmlIgnore()> Public ReadOnly Property nbre_fils_ntrans As New List(Of Integer) From {24, 20, 20, 20, 20, 20, 30, 20, 40, 20, 60, 60, 60}
 
     <Xml.Serialization.XmlIgnore()> Public ReadOnly Property nomTS As New List(Of String) From {"ST 10", "ST 20", "ST 25", "ST 30", "ST 35", "ST 50", "ST 60", "ST 15C", "ST 25C", "ST 25CS", "ST 40C", "ST 50C", "ST 65C"}
     <Xml.Serialization.XmlIgnore()> Public ReadOnly Property Poids_TS As New List(Of Double) From {1.87, 2.487, 3.02, 3.226, 4.026, 5.267, 6.986, 2.22, 4.026, 4.026, 6.04, 7.9, 9.98}
