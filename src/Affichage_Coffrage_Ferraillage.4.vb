@@ -115,9 +115,9 @@ Partial Module Affichage_Coffrage_Ferraillage
             ' Leaves before PlanCont(i + 1) would be read past the last span.
             If i = PlanCont.Count - 1 Then Exit For
             ' The next span starts from the right end of the previous panels: the previous span's
-            ' LappD is added, then the next span's ReposG is taken back.
-            X1 = X2 + red * (PlanCont(i).LappD - PlanCont(i + 1).Prefa_ReposG)
-            X2 = X1 + red * (PlanCont(i + 1).Lx + PlanCont(i + 1).Prefa_ReposD)
+            ' ReposD is taken back and its LappD is added, then the next span's ReposG is taken back.
+            X1 = X2 + red * (PlanCont(i).LappD - PlanCont(i).Prefa_ReposD - PlanCont(i + 1).Prefa_ReposG)
+            X2 = X1 + red * (PlanCont(i + 1).Prefa_ReposG + PlanCont(i + 1).Lx + PlanCont(i + 1).Prefa_ReposD)
         Next
 
         'tableau récapitulatif des prédalles
@@ -344,7 +344,7 @@ Partial Module Affichage_Coffrage_Ferraillage
             Y = oriY + H_lig1 + (i_tot - 1) * H_Lig2 + H_Lig2 / 2
             X = oriX + L_col1 + L_col2 + L_col3 + L_col4 / 2 - SizeText.Width / 2
             Y = Y - SizeText.Height / 2
-            g.DrawString(txt, myFont, myBrush, X, Y - SizeText.Height / 2)
+            g.DrawString(txt, myFont, myBrush, X, Y)
 
             ' trait bas
             Y = oriY + H_lig1 + i_tot * H_Lig2
