@@ -67,7 +67,7 @@ Partial Module Affichage_Coffrage_Ferraillage
         Total_trav = General.PlanCont(NumTrav - 1).LappG + General.PlanCont(NumTrav - 1).Lx + General.PlanCont(NumTrav - 1).LappD
 
         Dim Ly_max As Double = 0
-        For i = 1 To General.PlanCont(0).Prefa_nb
+        For i = 1 To General.PlanCont(NumTrav - 1).Prefa_nb
             If Ly_max < General.PlanCont(NumTrav - 1).Prefa_Ly(i - 1) Then
                 Ly_max = General.PlanCont(NumTrav - 1).Prefa_Ly(i - 1)
             End If
@@ -119,7 +119,9 @@ Partial Module Affichage_Coffrage_Ferraillage
                 ecart_rep_D = 300
                 ecart_rep_G = 20
 
+                pn1.Dispose()
                 pn1 = New Pen(Color.Black, 1)
+                rouge.Dispose()
                 rouge = New SolidBrush(Color.Black)
 
 
@@ -133,13 +135,16 @@ Partial Module Affichage_Coffrage_Ferraillage
                 ecart_rep_G = 8
 
 
+                pn1.Dispose()
                 pn1 = New Pen(Color.Black, 0.1)
+                rouge.Dispose()
                 rouge = New SolidBrush(Color.Black)
 
         End Select
 
         ' Titre
         nd = 0
+        police.Dispose()
         police = New Font("Times New Roman", 16, FontStyle.Bold)
         sz = g.MeasureString(Msg, police)
         L1 = LargeurAffichageMsg
@@ -162,6 +167,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                 H1 = 30
         End Select
         g.DrawString(Titre, police, rouge, L1, H1)
+        police.Dispose()
         police = New Font("Times New Roman", 9, FontStyle.Regular)
 
         With General.PlanCont(NumTrav - 1)
@@ -293,6 +299,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                             If .L13acier > 0.001 Then
                                 ' The inner With targets the mesh, so the span's bearings are
                                 ' reached through General.PlanCont explicitly.
+                                L1 = LargeurAffichageMsg
                                 L2 = ech * (.L13acier - General.PlanCont(NumTrav - 1).Prefa_ReposG)
                                 H1 = H1 - (3 * ecart_G)
                                 g.DrawLine(pn1, L1 - L2 - ecart_D, H1, L1 + ecart_D, H1)
@@ -319,23 +326,24 @@ Partial Module Affichage_Coffrage_Ferraillage
                     If .LitInf.Count = 2 Then
 
                         If .LitInf(1).L13acier > 0.001 Then
-                            L2 = ech * (.LitInf(0).L13acier - .Prefa_ReposG)
+                            L1 = LargeurAffichageMsg
+                            L2 = ech * (.LitInf(1).L13acier - .Prefa_ReposG)
                             H1 = H1 - (3 * ecart_G)
                             g.DrawLine(pn1, L1 - L2 - ecart_D, H1, L1 + ecart_D, H1)
                             g.DrawLine(pn1, L1 - L2, H1 - ecart_D, L1 - L2, H1 + ecart_D)
                             g.DrawLine(pn1, L1, H1 - ecart_D, L1, H1 + ecart_D)
-                            Msg = ((.LitInf(0).L13acier - .Prefa_ReposG) * 100).ToString("#0.0")
+                            Msg = ((.LitInf(1).L13acier - .Prefa_ReposG) * 100).ToString("#0.0")
                             sz = g.MeasureString(Msg, police)
                             g.DrawString(Msg, police, rouge, L1 + sz.Width, H1 - sz.Height / 2)
                         End If
 
                         If .LitInf(1).L23acier > 0.001 Then
                             L1 = LargeurAffichageMsg + ech * .Prefa_Lx(i)
-                            L2 = ech * (.LitInf(0).L23acier - .Prefa_ReposD)
+                            L2 = ech * (.LitInf(1).L23acier - .Prefa_ReposD)
                             g.DrawLine(pn1, L1 - ecart_D, H1, L1 + L2 + ecart_D, H1)
                             g.DrawLine(pn1, L1, H1 - ecart_D, L1, H1 + ecart_D)
                             g.DrawLine(pn1, L1 + L2, H1 - ecart_D, L1 + L2, H1 + ecart_D)
-                            Msg = ((.LitInf(0).L23acier - .Prefa_ReposD) * 100).ToString("#0.0")
+                            Msg = ((.LitInf(1).L23acier - .Prefa_ReposD) * 100).ToString("#0.0")
                             sz = g.MeasureString(Msg, police)
                             g.DrawString(Msg, police, rouge, L1 - 2 * sz.Width, H1 - sz.Height / 2)
                         End If
@@ -384,9 +392,9 @@ Partial Module Affichage_Coffrage_Ferraillage
                     H1 = HauteurAffichageMsg + (ech * (.Prefa_Ly(i) / 2))
                     If .TS_trav_Portefeuille.Count >= 1 Then
                         ' With a Portefeuille mesh, mesh 1 stops at its X2acier, measured from the
-                        ' left origin. Otherwise it carries on past the panel's right edge (L2
+                        ' left bearing. Otherwise it carries on past the panel's right edge (L2
                         ' from the width dimension) by the right overhang.
-                        L2 = LargeurAffichageMsg + (ech * .TS_trav(0).X2acier)
+                        L2 = LargeurAffichageMsg + (ech * (.Prefa_ReposG + .TS_trav(0).X2acier))
                     Else
                         L2 = L2 + (ech * (-.Prefa_ReposD + .TS_trav(0).L23acier))
                     End If
@@ -523,6 +531,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                 ' The set-back dimension starts the bearing length left of the panel edge.
                 L1 = LargeurAffichageMsg - (ech * .Prefa_ReposG)
                 H1 = HauteurAffichageMsg + (ech * (2 * .Prefa_Ly(i) / 3))
+                Msg = String.Empty
                 Select Case .Type_Acier_Travée
                     Case 1
                         ' For a left anchorage under 2 cm with an X1acier over 1 cm, the set-back
@@ -540,10 +549,12 @@ Partial Module Affichage_Coffrage_Ferraillage
                             Msg = (.LitInf(1).X1acier * 100).ToString("#")
                         End If
                 End Select
-                g.DrawLine(pn1, L1, H1 + H2, L2, H1 + H2)
-                g.DrawLine(pn1, L2, H1 + H2 + (H2 / 2), L2, H1 + H2 - (H2 / 2))
-                sz = g.MeasureString(Msg, police)
-                g.DrawString(Msg, police, rouge, (L1 + L2) / 2 - sz.Width / 2, H1 + H2 - sz.Height - 1)
+                If Msg <> String.Empty Then
+                    g.DrawLine(pn1, L1, H1 + H2, L2, H1 + H2)
+                    g.DrawLine(pn1, L2, H1 + H2 + (H2 / 2), L2, H1 + H2 - (H2 / 2))
+                    sz = g.MeasureString(Msg, police)
+                    g.DrawString(Msg, police, rouge, (L1 + L2) / 2 - sz.Width / 2, H1 + H2 - sz.Height - 1)
+                End If
             End If
 
             '---------------------------------
@@ -566,8 +577,8 @@ Partial Module Affichage_Coffrage_Ferraillage
                 End Select
                 H1 = HauteurAffichageMsg + ech * (.Prefa_Ly(i) / 2) + ecart_G
                 L1 = LargeurAffichageMsg + ech * (.Prefa_ReposG + .TS_trav_Portefeuille(0).X1acier)
-                ' Its end is Lx plus its right anchorage, measured from the left origin.
-                L2 = LargeurAffichageMsg + ech * (.Lx + .TS_trav_Portefeuille(0).L23acier)
+                ' Its end is Lx plus its right anchorage, measured from the left bearing.
+                L2 = LargeurAffichageMsg + ech * (.Prefa_ReposG + .Lx + .TS_trav_Portefeuille(0).L23acier)
 
                 g.DrawLine(pn3, L1, H1, L2, H1)
                 ' The label axis is set three offsets left of the span end, near the right
@@ -629,7 +640,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                 ' Ly_prec is the summed width of the panels before this one, each followed by the
                 ' joint Prefa_esp. For panel 3 with widths of 1.20 and a joint of 0.02, it is 2 *
                 ' 1.22 = 2.44.
-                For j = 1 To NumPredal - 1
+                For j = 1 To i
                     Ly_prec = Ly_prec + .Prefa_Ly(j - 1) + .Prefa_esp
                 Next j
 
@@ -639,19 +650,19 @@ Partial Module Affichage_Coffrage_Ferraillage
                     ' Only openings whose start yA lies strictly inside this panel's width are
                     ' drawn here. An opening starting exactly on a panel edge, or in an earlier
                     ' panel, is not drawn on this one.
-                    If ._Tremie(j - 1)._yA > Ly_prec And ._Tremie(j - 1)._yA < Ly_prec + .Prefa_Ly(NumPredal - 1) Then
+                    If ._Tremie(j - 1)._yA > Ly_prec And ._Tremie(j - 1)._yA < Ly_prec + .Prefa_Ly(i) Then
 
                         ' Together with the next line this gives the distance from this panel's
                         ' lower edge to the opening start, that is yA - Ly_prec. For example, with
                         ' Ly_prec 2.44, panel width 1.20 and yA 2.90: first 3.64 - 2.90 = 0.74,
                         ' then 1.20 - 0.74 = 0.46.
-                        Ly_conserv = Ly_prec + .Prefa_Ly(NumPredal - 1) - ._Tremie(j - 1)._yA ' Ly_conserv = Ly de la prédalle - Longueur évidée
-                        Ly_conserv = .Prefa_Ly(NumPredal - 1) - Ly_conserv
+                        Ly_conserv = Ly_prec + .Prefa_Ly(i) - ._Tremie(j - 1)._yA ' Ly_conserv = Ly de la prédalle - Longueur évidée
+                        Ly_conserv = .Prefa_Ly(i) - Ly_conserv
 
 
                         Dessin_Tremie_Predalle(g, Support, pn1, rouge, police, ech, LargeurAffichageMsg, HauteurAffichageMsg, _
                                                NumTrav, j, ._Tremie(j - 1)._xA, Ly_conserv, ._Tremie(j - 1)._Lx, ._Tremie(j - 1)._Ly, _
-                                               .Prefa_Lx(NumPredal - 1), .Prefa_Ly(NumPredal - 1), .Prefa_ReposG, ._Tremie(j - 1)._type_chevetre, _
+                                               .Prefa_Lx(i), .Prefa_Ly(i), .Prefa_ReposG, ._Tremie(j - 1)._type_chevetre, _
                                                ._Tremie(j - 1)._HA_Lx.nbar, ._Tremie(j - 1)._HA_Lx.L13acier, ._Tremie(j - 1)._HA_Lx.Lacier1, _
                                                ._Tremie(j - 1)._HA_Ly.nbar, ._Tremie(j - 1)._HA_Ly.L13acier, ._Tremie(j - 1)._HA_Ly.Lacier1)
                     End If
@@ -659,8 +670,14 @@ Partial Module Affichage_Coffrage_Ferraillage
             End If
 
             ' The steel list is drawn last, on the same Graphics, after every shape of the panel.
-            Affichage_Nomenclature_Acier_Dans_Predalle(g, Support, largeur, Hauteur, NumTrav, NumPredal)
+            Affichage_Nomenclature_Acier_Dans_Predalle(g, Support, largeur, Hauteur, NumTrav, i + 1)
         End With
+
+        pn1.Dispose()
+        pn2.Dispose()
+        pn3.Dispose()
+        police.Dispose()
+        rouge.Dispose()
 
     End Sub
 
