@@ -39,8 +39,8 @@ Module Affichage_Courbes_Dessin
                 coeffHauteur = 0.1 * Hauteur / PlanCont(i_trav - 1).H
                 Marge_L = 15
                 Marge_H = 5
-                myfont = New Font("Times New Roman", 8, FontStyle.Regular)
-                mygpen1 = New Pen(Color.Black, 1)
+                myfont.Dispose() : myfont = New Font("Times New Roman", 8, FontStyle.Regular)
+                mygpen1.Dispose() : mygpen1 = New Pen(Color.Black, 1)
             Case 3
         End Select
 
@@ -51,7 +51,7 @@ Module Affichage_Courbes_Dessin
         j = 1
         ' Outlines use a 2 px pen. The pen is replaced with a 1 px dashed one before the bars are
         ' drawn.
-        mygpen1 = New Pen(Color.Black, 2)
+        mygpen1.Dispose() : mygpen1 = New Pen(Color.Black, 2)
         ' The order of the cases matters. Case 1 must come before "Is < PlanCont.Count", which 1
         ' would also match. A single-span slab (Count = 1) is handled entirely inside Case 1
         ' through its Else branch.
@@ -221,7 +221,7 @@ Module Affichage_Courbes_Dessin
                 End If
         End Select
         'Tracé des armatures
-        mygpen1 = New Pen(Color.Black, 1)
+        mygpen1.Dispose() : mygpen1 = New Pen(Color.Black, 1)
         mygpen1.DashStyle = DashStyle.DashDotDot
         'ligne pointillee a 1/2 lapp gauche si trav>1
         If i_trav > 1 Then
@@ -240,7 +240,7 @@ Module Affichage_Courbes_Dessin
             g.DrawLine(mygpen1, x_Deb, 5, x_Deb, Hauteur - 15)
         End If
 
-        mygpen1 = New Pen(Color.Blue, 1)
+        mygpen1.Dispose() : mygpen1 = New Pen(Color.Blue, 1)
         mygpen1.DashStyle = DashStyle.Solid
         'trace les courbes de M et A
         For j = 1 To 3 Step 1
@@ -323,12 +323,13 @@ Module Affichage_Courbes_Dessin
                     ' message and stops after the outline and bars, and coeffM is never divided by
                     ' zero.
                     If fmax = 0 Then
-                        myfont = New Font("Times New Roman", 12, FontStyle.Bold)
+                        myfont.Dispose() : myfont = New Font("Times New Roman", 12, FontStyle.Bold)
                         coordonnee_texte1 = "Aucune combinaison n'a été renseignée !!!"
                         y_Deb = CSng(Hauteur / 2)
                         RealSize = g.MeasureString(coordonnee_texte1, myfont)
                         x_Deb = (largeur - RealSize.Width) / 2
                         g.DrawString(coordonnee_texte1, myfont, mybrush, x_Deb, y_Deb)
+                        mygpen1.Dispose() : mygpen2.Dispose() : mygpen3.Dispose() : myfont.Dispose() : mybrush.Dispose()
                         Exit Sub
                     End If
                     ' The largest of the three resisting lines at entry 4 can raise fmax, so the
@@ -354,7 +355,7 @@ Module Affichage_Courbes_Dessin
             End Select
         End With 'PlanCont(i_trav - 1)
         'trace valeur axe horizontal 0
-        mygpen1 = New Pen(Color.Black, 1)
+        mygpen1.Dispose() : mygpen1 = New Pen(Color.Black, 1)
         ' From here on, Marge_H is no longer a top margin. It is the y of the moment zero axis,
         ' pushed below the slab outline and its 0.2 extension. Every later y is measured from it.
         Marge_H = CSng(Marge_H + coeffHauteur * (PlanCont(i_trav - 1).H + 0.2))
@@ -427,7 +428,7 @@ Module Affichage_Courbes_Dessin
                         coordonnee_texte1 = Unitee1 & " kN.m"
                         ' Once this label switches to an 8 pt font, later labels in this call keep
                         ' it.
-                        myfont = New Font("Times New Roman", 8, FontStyle.Regular)
+                        myfont.Dispose() : myfont = New Font("Times New Roman", 8, FontStyle.Regular)
                         RealSize = g.MeasureString(coordonnee_texte1, myfont)
                         x_Deb = CSng(Marge_L + gcoeffM * .Lx / 2)
                         y_Deb = CSng(Marge_H + (Mmax(ELU_ELS, i_trav, x1MAX(ELU_ELS, i_trav))) * coeffM)
@@ -496,7 +497,7 @@ Module Affichage_Courbes_Dessin
                     'trace cmax[0<=Lx<=Lapp_G]
                     Unitee1 = Format(Mmax(ELU_ELS, i_trav, x1MAX(ELU_ELS, i_trav)) * 1000, "####0.00")
                     coordonnee_texte1 = Unitee1 & " kN.m"
-                    myfont = New Font("Times New Roman", 8, FontStyle.Regular)
+                    myfont.Dispose() : myfont = New Font("Times New Roman", 8, FontStyle.Regular)
                     k = x1MAX(ELU_ELS, i_trav)
                     RealSize = g.MeasureString(coordonnee_texte1, myfont)
                     x_Deb = CSng(Marge_L + gcoeffM * .Lx / 2)
@@ -504,10 +505,10 @@ Module Affichage_Courbes_Dessin
                     g.DrawLine(mygpen1, x_Deb + 2, y_Deb, x_Deb - 2, y_Deb)
                     g.DrawString(coordonnee_texte1, myfont, mybrush, x_Deb + 5, y_Deb + 5)
                     'trace trait x1
-                    k = x1MAX(ELU_ELS, i_trav)
+                    k = CInt(x1MAX(ELU_ELS, i_trav) - .a1 * 100)
                     x_Deb = CSng(Marge_L + gcoeffM * k / 100)
                     g.DrawLine(mygpen1, x_Deb, Marge_H + 2, x_Deb, Marge_H - 2)
-                    Unitee3 = Format(x1MAX(ELU_ELS, i_trav), "")
+                    Unitee3 = Format(x1MAX(ELU_ELS, i_trav) - .a1 * 100, "##0")
                     coordonnee_texte1 = Unitee3 & " cm"
                     g.DrawString(coordonnee_texte1, myfont, mybrush, x_Deb, Marge_H)
 
@@ -578,7 +579,7 @@ Module Affichage_Courbes_Dessin
                         'trace cmax[0<=Lx<=Lapp_G]
                         Unitee1 = Format(Mmax(ELU_ELS, i_trav, x1MAX(ELU_ELS, i_trav)) * 1000, "####0.00")
                         coordonnee_texte1 = Unitee1 & " kN.m"
-                        myfont = New Font("Times New Roman", 8, FontStyle.Regular)
+                        myfont.Dispose() : myfont = New Font("Times New Roman", 8, FontStyle.Regular)
                         k = x1MAX(ELU_ELS, i_trav)
                         RealSize = g.MeasureString(coordonnee_texte1, myfont)
                         x_Deb = CSng(Marge_L + gcoeffM * .Lx / 2)
@@ -586,10 +587,10 @@ Module Affichage_Courbes_Dessin
                         g.DrawLine(mygpen1, x_Deb + 2, y_Deb, x_Deb - 2, y_Deb)
                         g.DrawString(coordonnee_texte1, myfont, mybrush, x_Deb + 5, y_Deb + 5)
                         'trace trait x1
-                        k = x1MAX(ELU_ELS, i_trav)
+                        k = CInt(x1MAX(ELU_ELS, i_trav) - .a1 * 100)
                         x_Deb = CSng(Marge_L + (gcoeffM * k) / 100)
                         g.DrawLine(mygpen1, x_Deb, Marge_H + 2, x_Deb, Marge_H - 2)
-                        Unitee3 = Format(x1MAX(ELU_ELS, i_trav), "")
+                        Unitee3 = Format(x1MAX(ELU_ELS, i_trav) - .a1 * 100, "##0")
                         coordonnee_texte1 = Unitee3 & " cm"
                         g.DrawString(coordonnee_texte1, myfont, mybrush, x_Deb, Marge_H)
                         'trace Moment x=0
@@ -636,9 +637,9 @@ Module Affichage_Courbes_Dessin
         End Select 'fin traces moments 1/2 lapp cmax...
 
         'trace cmin et cmax
-        mygpen1 = New Pen(Color.Red, 1)
-        mygpen2 = New Pen(Color.Green, 1)
-        mygpen3 = New Pen(Color.Chocolate, 1)
+        mygpen1.Dispose() : mygpen1 = New Pen(Color.Red, 1)
+        mygpen2.Dispose() : mygpen2 = New Pen(Color.Green, 1)
+        mygpen3.Dispose() : mygpen3 = New Pen(Color.Chocolate, 1)
         ' Curves are sampled every 2 cm from k = 0 to Truncate(Lcx*100) - 2, one segment k to k +
         ' 2. The arrays must hold entries up to Truncate(Lcx*100). With an odd count, the last
         ' centimetre is not drawn. The abscissa origin sits a1 to the left of the drawn span
@@ -709,7 +710,7 @@ Module Affichage_Courbes_Dessin
                 'trace moment delimite intervalle i_trav
                 If i_comb >= 1 Then
                     'trace moment d'une combinaison
-                    mygpen1 = New Pen(Color.SkyBlue, 1)
+                    mygpen1.Dispose() : mygpen1 = New Pen(Color.SkyBlue, 1)
                     ' One combination's curve uses the same 2 cm grid and a1 shift as the
                     ' envelopes, so the curves line up.
                     For k = 0 To CInt(Truncate(PlanCont(i_trav - 1).Lcx * 100)) - 2 Step 2
@@ -727,7 +728,7 @@ Module Affichage_Courbes_Dessin
         'fin trace moment delimitee
 
         'trace les lignes Mur
-        mygpen2 = New Pen(Color.Blue, 1)
+        mygpen2.Dispose() : mygpen2 = New Pen(Color.Blue, 1)
         With PlanCont(i_trav - 1)
             For j = 1 To 3 Step 1 'pour toutes les lignes
                 Select Case j
@@ -983,9 +984,9 @@ Module Affichage_Courbes_Dessin
         x_Fin = 0
         i = 1
         'cas general avec lappages
+        mygpen1.Dispose() : mygpen1 = New Pen(Color.Black, 1)
         Do While x_Fin < PlanCont(i_trav - 1).Lx
             x_Fin = CSng(x_Fin + 0.1)
-            mygpen1 = New Pen(Color.Black, 1)
             x_Deb = CSng(Marge_L + x_Fin * gcoeffM)
             ' x_Fin gains 0.1 m per pass in Single precision and drifts slightly. Rounding to
             ' whole centimetres first lets 0.99999994 or 1.0000001 both count as 1 m. i holds the
@@ -1001,6 +1002,7 @@ Module Affichage_Courbes_Dessin
             End If
             g.DrawLine(mygpen1, x_Deb, y_Deb, x_Deb, y_Fin)
         Loop
+        mygpen1.Dispose() : mygpen2.Dispose() : mygpen3.Dispose() : myfont.Dispose() : mybrush.Dispose()
     End Sub
 
 End Module
