@@ -25,6 +25,7 @@ Partial Module Code_Eurocode
         ' Spans are 1-based here, so row 0 is never written. Columns 0, 1 and 2 hold midspan, left
         ' support and right support.
         Dim Ac_ELS(General.PlanCont.Count, 2) As Double
+        Dim n_ELS(General.PlanCont.Count, 2) As Double
         Dim Yns, Ifs, σbc, n, nAs, m1, m2, maxAc, Ac_reel, inclinaison, Yrq, Ac_ELU As Double
         Dim Ecm_eff, x(3) As Double
         Dim Mmax_ELS(3, General.PlanCont.Count, 2), x1Maxbis(3, General.PlanCont.Count) As Integer
@@ -137,10 +138,10 @@ Partial Module Code_Eurocode
                                     ' m1 from combination nombre_combinaisons and m2 from
                                     ' combination 4 at the same section. Example: Yrq = 2, m2/m1 =
                                     ' 0.6, Ecm = 33000 gives inclinaison = 1.2, Ecm_eff = 15000
-                                    ' and n = 13.33. If m1 is zero, the Double division does not
-                                    ' throw, and n becomes infinite or NaN.
+                                    ' and n = 13.33. When m1 is zero the ratio is undefined, so the
+                                    ' full coefficient Yrq is used.
                                     Calcul_Coef_Fluage(General.Aff.t0, General.Aff.RH, General.Aff.tinf, Yrq, rtf)
-                                    inclinaison = Yrq * (m2 / m1)
+                                    inclinaison = If(m1 = 0, Yrq, Yrq * (m2 / m1))
                                     Ecm_eff = General.bet.Ecm / (1 + inclinaison)
                                     ' 200000 is the steel modulus in MPa, so n is only a plain
                                     ' ratio if Ecm is also in MPa.
@@ -162,6 +163,7 @@ Partial Module Code_Eurocode
 
                             End Select
                         End If
+                        n_ELS(i, j - 1) = n
                         'vérification des contraintes de flexion en travée
                         '-------------------------------------------------
                         Call Verification_armature_flexion_ELS(i, j, m1, n, Yns, Ifs, σbc, nAs, Ac_reel, Chaine, 0, 0, 1, False)
@@ -385,7 +387,7 @@ Partial Module Code_Eurocode
                         Case 3
                             ' Writes the span heading here because case 1 was skipped by the jump
                             ' on j.
-                            If i = 1 And .LappG <= 0.05 Then
+                            If i = 1 And .LappG < 0.05 Then
                                 rtf.BeginRow(70, 70, 70, 70, 70)
                                 rtf.DeclareCell(8750, System.Drawing.Color.Black.ToArgb, CType(0, To_Rtf.RtfAnsiTextWriter.VerticalAlign), 10, 10, 10, 10)
                                 rtf.BeginCell(True)
@@ -456,7 +458,7 @@ Partial Module Code_Eurocode
 
                         ' Unlike the first pass, no message string is passed, so this call only
                         ' refreshes Yns, Ifs, σbc and Ac_reel for the table.
-                        Call Verification_armature_flexion_ELS(i, j, m1, n, Yns, Ifs, σbc, nAs, Ac_reel, "", 0, 0, 1, section_non_fissuree)
+                        Call Verification_armature_flexion_ELS(i, j, m1, n_ELS(i, j - 1), Yns, Ifs, σbc, nAs, Ac_reel, "", 0, 0, 1, section_non_fissuree)
 
                         Select Case j
                             Case 1
