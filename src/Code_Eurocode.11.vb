@@ -163,7 +163,7 @@ Partial Module Code_Eurocode
                         ' Bar area is divided by Ly to give an area per unit of Ly, comparable
                         ' with the mesh values.
                         As1 = .LitInf(0).Aire / .Ly 'initialisation des variables
-                        As2 = 0
+                        If .LitInf.Count = 2 Then As2 = .LitInf(1).Aire / .Ly
                         nombre_rangée = .LitInf.Count
                     End If
                 Case 2                                                                                                          'sur appui gauche
@@ -172,7 +172,7 @@ Partial Module Code_Eurocode
                         If .TS_AppG.Count = 2 Then As2 = aci.As_long(.TS_AppG(1).indTS)
                         nombre_rangée = .TS_AppG.Count
                     Else
-                        As1 = .LitSupG(0).Aire / .Ly : As2 = 0
+                        As1 = .LitSupG(0).Aire / .Ly : If .LitSupG.Count = 2 Then As2 = .LitSupG(1).Aire / .Ly
                         nombre_rangée = .LitSupG.Count
                     End If
                 Case 3                                                                                                          'sur appui droit
@@ -181,7 +181,7 @@ Partial Module Code_Eurocode
                         If .TS_AppD.Count = 2 Then As2 = aci.As_long(.TS_AppD(1).indTS)
                         nombre_rangée = .TS_AppD.Count
                     Else
-                        As1 = .LitSupD(0).Aire / .Ly : As2 = 0
+                        As1 = .LitSupD(0).Aire / .Ly : If .LitSupD.Count = 2 Then As2 = .LitSupD(1).Aire / .Ly
                         nombre_rangée = .LitSupD.Count
                     End If
             End Select
@@ -189,11 +189,10 @@ Partial Module Code_Eurocode
 
         'calcul section acier et moment résistant
         If Math.Abs(Mu) < 0.000001 Then                                                                                             'si moment faible --> positionnement facultatif section acier
-            As1 = 0 : As2 = 0
             With PlanCont(i1 - 1)
                 Select Case j
                     Case 1
-                        For nombre_rangée = 1 To 4 : MuR(1, i1, j, nombre_rangée) = 0 : Next
+                        MuR(1, i1, j, 1) = 0 : MuR(1, i1, j, 2) = 0 : MuR(1, i1, j, 3) = 0 : MuR(1, i1, j, 4) = 0
                         h1 = .H - .dInf
                     Case 2
                         h1 = .H - .dSupG
@@ -267,7 +266,7 @@ Partial Module Code_Eurocode
                     ' steel strain is recomputed from α; below it the steel stays at its ultimate
                     ' strain.
                     If α > 0.135 Then 'el : β(εs_inf)
-                        ss = εs_sup * (d - Csup) / (a - d)
+                        ss = εs_sup * (d - Csup) / d
                         εs_inf = εs_sup * (1 - α) / α
                     Else
                         ss = εs_inf * (d - Csup) / (a - d)
@@ -280,7 +279,7 @@ Partial Module Code_Eurocode
                 Case 2 'palier plastique horizontal
                     εs_inf = 0.045
                     If α > 0.072 Then 'el : β(εs_inf)
-                        ss = εs_sup * (d - Csup) / (a - d)
+                        ss = εs_sup * (d - Csup) / d
                         εs_inf = εs_sup * (1 - α) / α
                     Else
                         ss = εs_inf * (d - Csup) / (a - d)
@@ -290,7 +289,7 @@ Partial Module Code_Eurocode
                 Case 3 'palier plastique horizontal
                     εs_inf = 0.0675
                     If α > 0.0493 Then 'el : β(εs_inf)
-                        ss = εs_sup * (d - Csup) / (a - d)
+                        ss = εs_sup * (d - Csup) / d
                     Else
                         ss = εs_inf * (d - Csup) / (a - d)
                     End If
@@ -313,7 +312,7 @@ Partial Module Code_Eurocode
                     Case 3 : msgdivers = "Vérification etaiement - travée n°" & i1.ToString & " : calcul du moment résistant - sortie de l'algorithme à 100 itération car précision non atteinte -  Δ = " & (ajuste * 100).ToString("#0.00") & "%." & Environment.NewLine & _
                         "   - meilleure précision atteinte :  Δ = " & (coefd * 100).ToString("#0.00") & "%." & Environment.NewLine & "   -  Y (axe neutre) = " & (ssp * 100).ToString("#0.0") & " cm." & vbNewLine & "   -  Mt résistant ELU = " & (t * 1000).ToString("#0.00") & " kN.m."
                 End Select
-                Aff.msg_Avertiss.Add(msgdivers)
+                If msgdivers <> String.Empty Then Aff.msg_Avertiss.Add(msgdivers)
                 Exit Do
             End If
         Loop Until ajuste < 0.01
@@ -513,9 +512,9 @@ Partial Module Code_Eurocode
                     y1 = y1 / (1 * .H + n * (As2 + As1)) 'équadiff
                     Izz = 1 * .H ^ 3 / 12 + 1 * .H * (.H / 2 - y1) ^ 2 + n * (As2 * (y1 - Cn) ^ 2 + As1 * (d1 - y1) ^ 2) 'équadiff
                     σfl = Mu / (Izz / (.H - y1)) 'ajout 28/07/2022
-                    ' The flexural tensile strength is raised by (1.6 − H / 1000) but is never
+                    ' The flexural tensile strength is raised by (1.6 − H), with H in metres, but is never
                     ' taken below fctm.
-                    fctmfl = Math.Max((1.6 - .H / 1000) * bet.fctm, bet.fctm) 'ajout 28/07/2022 - majoration résistance en traction
+                    fctmfl = Math.Max((1.6 - .H) * bet.fctm, bet.fctm) 'ajout 28/07/2022 - majoration résistance en traction
                     ' If the tensile stress exceeds this strength, the section is treated as
                     ' cracked and Y = 1 sends it to the cracked calculation below.
                     If σfl > fctmfl Then
