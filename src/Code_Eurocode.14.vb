@@ -425,7 +425,7 @@ Partial Module Code_Eurocode
             rtf.EndCell()
             rtf.EndRow()
 
-        ElseIf p.TS_trav.Count > 1 Then
+        ElseIf p.TS_trav.Count > 1 AndAlso agl < aci.As_long(p.TS_trav(0).indTS) + aci.As_long(p.TS_trav(1).indTS) Then
             If agl < aci.As_long(p.TS_trav(0).indTS) + aci.As_long(p.TS_trav(1).indTS) Then '-------- UN SEUL LIT NON ANCRE
                 Ancrage_lit(appui, i1, 1, Lappui(appui), 1, ELU_ELS, fyd, 0, L1, False)
                 rtf.BeginRow(70, 70, 70, 70, 70)
@@ -549,7 +549,7 @@ Partial Module Code_Eurocode
             rtf.EndCell()
             rtf.EndRow()
 
-        ElseIf p.LitInf.Count > 1 Then
+        ElseIf p.LitInf.Count > 1 AndAlso agl < p.LitInf(0).Aire() / p.Ly + p.LitInf(1).Aire() / p.Ly Then
             ' With two lits, lit 1 is anchored first at full fyd, then lit 2 for what remains.
             ' This applies only when lit 1 is short but both lits together exceed agl.
             If agl < p.LitInf(0).Aire() / p.Ly + p.LitInf(1).Aire() / p.Ly Then '--------------- UN SEUL LIT NON ANCRE
