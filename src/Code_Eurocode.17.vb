@@ -403,11 +403,13 @@ Partial Module Code_Eurocode
 
 
                     Case PlanCont.Count - 1
-                        ' The support between the last two spans is written only when the last
-                        ' span's right support is under 0.05. Otherwise it is left to the
-                        ' end-support branch of the last span.
+                        ' The support between the last two spans uses the top depth dSupG of the
+                        ' last span when that span's right support is under 0.05, and its bottom
+                        ' depth dInf otherwise.
                         If PlanCont(i1).LappD < 0.05 Then
                             Appui_Intermediaire(i1, .dInf, PlanCont(i1).dSupG, V, rtf)
+                        Else
+                            Appui_Intermediaire(i1, .dInf, PlanCont(i1).dInf, V, rtf)
                         End If
                     Case PlanCont.Count
                         ' The right end support of the last span is written only when it is wider
