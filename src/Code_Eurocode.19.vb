@@ -140,7 +140,7 @@ Partial Module Code_Eurocode
                     End If
                 Next
 
-                Dim VRdi1 As Double = ρ1 * bet.fctk05 / bet.γcd - ρ2 * σn 
+                Dim VRdi1 As Double = ρ1 * bet.fctk05 / bet.γcd + ρ2 * σn 
                 VRdi = 0
                 ' VRdi stays 0 when the concrete alone suffices. The table prints its As row only
                 ' under the same comparison.
@@ -272,6 +272,8 @@ Msg_Bord_libre:
         ' branch runs.
         If VEdi > VRdi Then
             rtf.WriteString(" VEdi > Vrdi -> nécessité armature de couture sur surface de reprise")
+            rtf.EndCell()
+            rtf.EndRow()
             rtf.BeginRow(70, 70, 70, 70, 70)
             rtf.DeclareCell(1200, , , 10, 10, 10, 10) : rtf.BeginCell(True) : rtf.WriteString("As") : rtf.EndCell()
             rtf.DeclareCell(600, , , 10, 10, 10, 10) : rtf.BeginCell(True) : rtf.WriteString("cm²/m²") : rtf.EndCell()
@@ -281,9 +283,9 @@ Msg_Bord_libre:
             rtf.EndRow()
         Else
             rtf.WriteString(" VEdi ≤ Vrdi -> Plancher sans armature de couture à la surface de reprise")
+            rtf.EndCell()
+            rtf.EndRow()
         End If
-        rtf.EndCell()
-        rtf.EndRow()
         rtf.WriteEndGroup()
     End Sub
     ''' <summary>
