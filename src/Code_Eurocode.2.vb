@@ -221,7 +221,7 @@ Partial Module Code_Eurocode
                 ' Y is the steel strain with the concrete at 3.5‰; below εyd the tension steel has
                 ' not yielded. Ainf is already stored, and execution still reaches the maximum
                 ' check.
-                If Y < ecartY Then
+                If Y < ecartY OrElse Double.IsNaN(Y) Then
                     message = 21
                     MessageBox.Show("Le plancher nécessite des armatures comprimés." + Environment.NewLine + "Calcul arrêté !", "EC2 - module calcul flexion simple ELU:", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     verif = False
@@ -241,12 +241,12 @@ Partial Module Code_Eurocode
             End If
 
             '--------------Vérification section maximale acier---------------------
-            If Ainf(1, i1, j) > 0.04 * (1 * .H) Then
+            If Ainf(ELU_ELS, i1, j) > 0.04 * (1 * .H) Then
                 ' The limit is 4% of the gross section of a 1 m strip: H=0.20 gives 0.008 m²,
                 ' shown as 80 cm². The area is capped at that value.
-                Dim msgAvertiss As String = "Vérification section maximale acier: La section d'acier demandée (" + (Ainf(1, i1, j) * 10000).ToString("#,##0.00") + " cm²) pour la travée " + i1.ToString + Environment.NewLine + "est beaucoup trop importante ! Modifiez la largeur ou la hauteur de la dalle."
+                Dim msgAvertiss As String = "Vérification section maximale acier: La section d'acier demandée (" + (Ainf(ELU_ELS, i1, j) * 10000).ToString("#,##0.00") + " cm²) pour la travée " + i1.ToString + Environment.NewLine + "est beaucoup trop importante ! Modifiez la largeur ou la hauteur de la dalle."
                 Aff.msg_Avertiss.Add(msgAvertiss)
-                Ainf(1, i1, j) = 0.04 * (1 * .H)
+                Ainf(ELU_ELS, i1, j) = 0.04 * (1 * .H)
             End If
             '--------------Vérification section maximale acier---------------------
 
