@@ -69,6 +69,7 @@ Partial Module Code_Eurocode
                             rtf.WriteEndGroup()
                             Prefa_Fissuration = False
                             ' Any later sections are left unchecked once one fails.
+                            rtf.WriteEndGroup()
                             Exit Sub
                         Else
                             rtf.WriteString("σfl (= " & Sigmafl_QP.ToString("#0.00") & "MPa) < fctmfl (= " & fctmfl.ToString("#0.00") & "MPa) - OK")
@@ -78,11 +79,15 @@ Partial Module Code_Eurocode
                             rtf.WriteString("Fibre comprimé béton: σbc (= " & Sigmabc_QP.ToString("#0.00") & "MPa - Traction sur armature: " & Sigmas_QP.ToString("#0.00") & "MPa")
                             rtf.NewLine()
                             Prefa_Fissuration = True
+                            rtf.WriteEndGroup()
                         End If
 
                     Case 2
                         ' The first span has no left support to check.
-                        If General.PlanCont.IndexOf(dalle) = 0 Then Exit Select
+                        If General.PlanCont.IndexOf(dalle) = 0 Then
+                            rtf.WriteEndGroup()
+                            Exit Select
+                        End If
                         rtf.WriteString("Sur appui gauche:")
                         rtf.NewLine()
                         M = -m2d(i, General.PlanCont.IndexOf(dalle) + 1, 0)
@@ -97,6 +102,7 @@ Partial Module Code_Eurocode
                             rtf.NewLine()
                             rtf.WriteEndGroup()
                             Prefa_Fissuration = False
+                            rtf.WriteEndGroup()
                             Exit Sub
                         Else
                             rtf.WriteString("σfl (= " & Sigmafl_QP.ToString("#0.00") & "MPa) < fctmfl (= " & fctmfl.ToString("#0.00") & "MPa) - OK")
@@ -106,6 +112,7 @@ Partial Module Code_Eurocode
                             rtf.WriteString("Fibre comprimé béton: σbc (= " & Sigmabc_QP.ToString("#0.00") & "MPa - Traction sur armature: " & Sigmas_QP.ToString("#0.00") & "MPa")
                             rtf.NewLine()
                             Prefa_Fissuration = True
+                            rtf.WriteEndGroup()
                         End If
 
                     Case 3
@@ -129,6 +136,7 @@ Partial Module Code_Eurocode
                             rtf.NewLine()
                             rtf.WriteEndGroup()
                             Prefa_Fissuration = False
+                            rtf.WriteEndGroup()
                             Exit Sub
                         Else
                             rtf.WriteString("σfl (= " & Sigmafl_QP.ToString("#0.00") & "MPa) < fctmfl (= " & fctmfl.ToString("#0.00") & "MPa) - OK")
@@ -138,10 +146,12 @@ Partial Module Code_Eurocode
                             rtf.WriteString("Fibre comprimé béton: σbc (= " & Sigmabc_QP.ToString("#0.00") & "MPa - Traction sur armature: " & Sigmas_QP.ToString("#0.00") & "MPa")
                             rtf.NewLine()
                             Prefa_Fissuration = True
+                            rtf.WriteEndGroup()
                         End If
                 End Select
             Next
         End With
+        rtf.WriteEndGroup()
     End Sub
 
 #End Region
