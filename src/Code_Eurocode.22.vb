@@ -59,6 +59,7 @@ Partial Module Code_Eurocode
 
         ' H is in metres, so 0.2 is the 200 mm threshold. At or below it, σs is the steel's fyk
         ' and no table lookup is done.
+        Dim Calcul_σs As Action = Sub()
         If pcour.H <= 0.2 Then
             'Condition ANF épaisseur planche < 200mm
             σs = General.aci.fyk
@@ -387,6 +388,7 @@ Partial Module Code_Eurocode
                     σs = Math.Max(tbdm(indi), tbdm(kflag))
             End Select
         End If
+        End Sub
 
         ' Every row written below sits inside this group, which is closed once by WriteEndGroup at
         ' the end; the two calls must stay paired.
@@ -442,6 +444,9 @@ Partial Module Code_Eurocode
 
         ' indmax selects the zone: 1 is the span, 2 the left support, 3 the right support.
         indmax = 1
+        ' Set before the zones; any zone that fails clears it, so after the loop it holds True
+        ' only when every zone checked passed.
+        Maitrise_Fissuration = True
         Do
             'zone supplémentaire en paillasse intermédiaire palier
             If i1 = 1 And pcour.LappG <= 0.05 Then indmax = 3
@@ -453,6 +458,7 @@ Partial Module Code_Eurocode
             If i1 = General.PlanCont.Count And pcour.LappD <= 0.05 Then indmax = 2
             ' The last slab never checks its right support.
             If i1 = General.PlanCont.Count And indmax = 3 Then Exit Do
+            Calcul_σs()
 
             'Calcul de Asmin
             kc = 0.4
@@ -692,9 +698,6 @@ Partial Module Code_Eurocode
                 rtf.WriteString("As ELU > Asmin -> Vérification sans calcul direct admis - OK")
                 rtf.EndCell()
                 rtf.EndRow()
-                ' Overwritten for every zone, so after the loop it holds the result of the last
-                ' zone checked.
-                Maitrise_Fissuration = True
             Else
                 'vérification non validée
                 rtf.DeclareCell(5700, -16777216, RtfAnsiTextWriter.VerticalAlign.Top, 10, 10, 10, 10)
