@@ -387,7 +387,7 @@ Partial Module Code_Eurocode
             Øs_ρpeff = kc * Enrobage_Min + (k1t * k2v * k4 * Øs) / (ρpeff)
             ' At or below the spacing threshold 5*(c + Ø/2), eq. 7.11 is used alone. Above it,
             ' the larger of eq. 7.11 and eq. 7.14 is kept.
-            If Espc < Seuil_q1 Then
+            If Espc <= Seuil_q1 Then
                 Srmax = Øs_ρpeff
             ElseIf Espc > Seuil_q1 Then
                 If Øs_ρpeff > Srmax714 Then
