@@ -82,7 +82,7 @@ Partial Module Code_Eurocode
         rtf.EndCell()
 
 
-        If esp < espMax Then
+        If esp <= espMax Then
             Compar_esp = "esp < esp Max -> utilisation de l'eq. 7.11 pour le calcul de Srmax"
         Else
             Compar_esp = "esp > esp Max -> Application eq. 7.14 ou 7.11 suivant ANF"
@@ -316,7 +316,7 @@ Partial Module Code_Eurocode
         ' Metres to mm. For example, Srmax = 0.2345 gives "234.50".
         rtf.WriteString((Srmax * 1000).ToString("#0.00"))
         rtf.EndCell()
-        If esp < espMax Then
+        If esp <= espMax Then
             rtf.DeclareCell(5500, -16777216, RtfAnsiTextWriter.VerticalAlign.Top, 10, 10, 10, 10)
             rtf.BeginCell(True)
             rtf.WriteString("Espacement maximal des fissures - eq. 7.11")
