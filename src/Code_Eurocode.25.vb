@@ -345,7 +345,7 @@ Partial Module Code_Eurocode
             ' leaves l_d = c·K·(11 + 1.5·5·1) = 18.5·c·K.
             If p <= ρ Then
                 'Equation 7.17
-                l_d = c * K * ((11 + 1.5 * bet.fck ^ 0.5 * ρ / pζ + 3.2 * bet.fck ^ 0.5 * (ρ / pζ - 1) ^ 1.5))
+                l_d = c * K * ((11 + 1.5 * bet.fck ^ 0.5 * ρ / pζ + 3.2 * bet.fck ^ 0.5 * Math.Max(ρ / pζ - 1, 0) ^ 1.5))
             Else
                 'Equation 7.16
                 l_d = c * K * (11 + 1.5 * bet.fck ^ 0.5 * ρ / pζ)
@@ -611,7 +611,7 @@ Partial Module Code_Eurocode
                 ElseIf ρ >= 0.015 Then
                     Interpolation_K = 1.79
                 Else
-                    Interpolation_K = 1.5 + 0.29 * (ρ - 0.005)
+                    Interpolation_K = 1.5 + 0.29 * (ρ - 0.005) / 0.01
                 End If
 
             Case 2
@@ -620,7 +620,7 @@ Partial Module Code_Eurocode
                 ElseIf ρ >= 0.015 Then
                     Interpolation_K = 2.14
                 Else
-                    Interpolation_K = 1.75 + 0.39 * (ρ - 0.005)
+                    Interpolation_K = 1.75 + 0.39 * (ρ - 0.005) / 0.01
                 End If
 
             Case 3
@@ -629,7 +629,7 @@ Partial Module Code_Eurocode
                 ElseIf ρ >= 0.015 Then
                     Interpolation_K = 2.5
                 Else
-                    Interpolation_K = 2 + 0.5 * (ρ - 0.005)
+                    Interpolation_K = 2 + 0.5 * (ρ - 0.005) / 0.01
                 End If
 
             Case 4
@@ -638,7 +638,7 @@ Partial Module Code_Eurocode
                 ElseIf ρ >= 0.015 Then
                     Interpolation_K = 0.71
                 Else
-                    Interpolation_K = 0.6 + 0.11 * (ρ - 0.005)
+                    Interpolation_K = 0.6 + 0.11 * (ρ - 0.005) / 0.01
                 End If
 
 
