@@ -915,7 +915,7 @@ Partial Module Code_Eurocode
             '-------------------------------------------------------------------------------
             '
             If j = 1 Or
-               (j = 2 Or j = 3 And General.Aff.HA_Trans_Appui) Then
+               ((j = 2 Or j = 3) And General.Aff.HA_Trans_Appui) Then
                 ' The enclosing test leaves its Then part empty, so the transverse rows are
                 ' skipped at the two end supports that carry the 0.15·Mt moment: the left support
                 ' of the first span and the right support of the last span.
