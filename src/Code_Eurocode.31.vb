@@ -358,7 +358,7 @@ Partial Module Code_Eurocode
 
                ElseIf (._Tremie(i - 1)._Ly <= .Lcx / 3 And ._Tremie(i - 1)._Lx <= .Lcx / 3) And Eloignement_Rive = False Then
                   Verification_Positionnement_Predalle(pl, i, Rive, Chevauchant, Bout_Predal)
-                  If Bout_Predal = False Then
+                  If Bout_Predal = False And Chevauchant = False And Rive = False Then
 
                      If ._Tremie(i - 1)._Ly <= ._Tremie(i - 1)._Lx Then
                         e1 = 1 'Largeur bande du chevêtre en m
@@ -607,6 +607,7 @@ Partial Module Code_Eurocode
                ' Takes the larger of the two slab widths on either side of the opening along x;
                ' half of it is carried onto the trimmer.
                d = Math.Max(._Tremie(i - 1)._xA, .Lx - ._Tremie(i - 1)._Lx - ._Tremie(i - 1)._xA)
+               Dim Q_surf As Double = Q
                Q = Q * d / 2 'Ramené à 1 ml'
                MM2 = Q * ._Tremie(i - 1)._Ly ^ 2 / 8 'section ramené à 1 ml'
 
@@ -641,7 +642,7 @@ Partial Module Code_Eurocode
                ' Aciers de suspente seule'
                ' e1 = min(ad/3 , bd/3, d/3) d= côté trémie et a,b bon côtés'
                If chev_bool = True Then
-                  Ari_suspente = Q / (5.6548667764616275E-05 * fyd)
+                  Ari_suspente = (5.6548667764616275E-05 * fyd) / Q
                   ' At most 20/100, printed as a spacing of at most 20 cm.
                   If Ari_suspente > 20 / 100 Then Ari_suspente = 20 / 100 'si Ari impliquant un espacement des cadres > 20 cm'
 
@@ -657,13 +658,13 @@ Partial Module Code_Eurocode
                '----------
 
                d = ._Tremie(i - 1)._Lx + ._Tremie(i - 1)._xA
-               Q = Q * (.Lx - ._Tremie(i - 1)._Lx - ._Tremie(i - 1)._xA) / 2
+               Q = Q_surf * (.Lx - ._Tremie(i - 1)._Lx - ._Tremie(i - 1)._xA) / 2
                V1 = Q * ._Tremie(i - 1)._Ly / 2 'R/2'
                ' Moment of the point load V1 at distance d on a simple span Lx, e.g. V1 0.01, d 2
                ' and Lx 5 give 0.012.
                MM1 = V1 * d * ((.Lx - d) / .Lx) 'M/2'
                'aciers de répartition sur prédalle'
-               yC_inf = Q * ._Tremie(i - 1)._xA / 2 * ._Tremie(i - 1)._Ly 'Zone triangulaire'
+               yC_inf = Q_surf * ._Tremie(i - 1)._xA / 2 * ._Tremie(i - 1)._Ly 'Zone triangulaire'
                Dim PivotC As Double = yC_inf / 2
                V2 = PivotC * ._Tremie(i - 1)._xA * ((.Lx - ._Tremie(i - 1)._xA) / .Lx) 'R/2 triangulaire'
                Q = V2 + MM1 'R/2 zone équillibré par Fc2 en sous face'
