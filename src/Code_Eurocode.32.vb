@@ -8,8 +8,8 @@ Partial Module Code_Eurocode
     Private Sub Verification_Positionnement_dalle(ByVal dalle As Plancher, ByVal i_tremie As Integer, ByRef Rive As Boolean, ByRef Chevauchant As Boolean, ByRef Bout_dal As Boolean)
         With dalle
             If ._Tremie(i_tremie - 1)._xA < 0.3 Or ._Tremie(i_tremie - 1)._xA + ._Tremie(i_tremie - 1)._Lx > .Lx - 0.3 Then Bout_dal = True
-            If ._Tremie(i_tremie - 1)._yA + ._Tremie(i_tremie - 1)._Ly >= .Ly Then Chevauchant = True
-            If ._Tremie(i_tremie - 1)._xA + ._Tremie(i_tremie - 1)._Lx >= .Lx Then Chevauchant = True
+            If ._Tremie(i_tremie - 1)._yA <= 0 Or ._Tremie(i_tremie - 1)._yA + ._Tremie(i_tremie - 1)._Ly >= .Ly Then Chevauchant = True
+            If ._Tremie(i_tremie - 1)._xA <= 0 Or ._Tremie(i_tremie - 1)._xA + ._Tremie(i_tremie - 1)._Lx >= .Lx Then Chevauchant = True
             If ._Tremie(i_tremie - 1)._yA + ._Tremie(i_tremie - 1)._Ly >= .Ly - 0.3 Then Rive = True
             If ._Tremie(i_tremie - 1)._yA <= 0.3 Then Rive = True
         End With
