@@ -451,7 +451,7 @@ Partial Module Code_Eurocode
                     Dim nb_App As Integer = .TS_AppB.Count
                     For i = 1 To nb_App
                         .TS_AppB(i - 1).LacierY.Clear()
-                        If .TS_AppB(0).indTS = 0 Then
+                        If .TS_AppB(i - 1).indTS = 0 Then
                             Larg = aci.Long_TS(.TS_AppB(i - 1).indTS)
                         Else
                             Larg = aci.Larg_TS(.TS_AppB(i - 1).indTS)
