@@ -201,6 +201,7 @@ Partial Module Code_Eurocode
                         rtf.NewLine()
                         rtf.WriteEndGroup()
                     ElseIf .XC2 Or .XC3 Or .XC4 Then
+                        ponc1 = False
                         ' One load with Nature 2 or 3 is enough to skip the crack calculation for
                         ' the whole span, with a limit of 0.30 mm.
                         For Each c As Charge In .Chge
@@ -233,7 +234,6 @@ Partial Module Code_Eurocode
                             rtf.NewLine()
                             rtf.WriteString("Travée n°" & (PlanCont.IndexOf(p) + 1).ToString & ":")
                             rtf.NewLine()
-                            rtf.WriteEndGroup()
                             If ch = 1 Then
                                 rtf.WriteString("Détermination de la fissuration par application du schéma suivant:")
                                 rtf.NewLine()
@@ -338,6 +338,7 @@ Partial Module Code_Eurocode
                     rtf.WriteString("Aucune combinaison ELS quasi-permanente de charges n'a été renseignée - La verification vis à vis de la flèche n'est pas établie.")
                     rtf.NewLine()
                     rtf.NewLine()
+                    rtf.WriteEndGroup()
                     rtf.WriteEndGroup()
                 Else
                     rtf.WriteEndGroup()
@@ -540,11 +541,13 @@ Partial Module Code_Eurocode
         rtf.NewLine()
         rtf.WriteEndGroup()
         rtf.WriteStartGroup()
+        Dim scheme As Image = Nothing
+        Dim g As Graphics = Nothing
         Try
             ' Each read of My.Resources.Test1250_890 gives a new Image, so the second plan is
             ' drawn on a fresh blank template and not over the first one.
-            Dim scheme As Image = My.Resources.Test1250_890
-            Dim g As Graphics = Graphics.FromImage(scheme)
+            scheme = My.Resources.Test1250_890
+            g = Graphics.FromImage(scheme)
             Affichage_Dalle_Pleine(g, 2, 1, 1250, 890)
 
             ' Both plans are saved to the same file in the working directory. The second save
@@ -573,6 +576,9 @@ Partial Module Code_Eurocode
             ' not read, so the report goes on without plans and the group is still closed below.
             nom_pb_section = "Le logiciel n'a pas pu charger l'image correspondante." & vbCrLf & "Erreur: " & ex.Message & ex.StackTrace & vbCrLf & "Note de calcul sans image"
             MessageBox.Show(nom_pb_section, "Plancher BA EC2", MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Warning)
+        Finally
+            If g IsNot Nothing Then g.Dispose()
+            If scheme IsNot Nothing Then scheme.Dispose()
         End Try
         ' Sits outside the Try, so the group is closed whether or not the images were inserted.
         rtf.WriteEndGroup()
