@@ -115,8 +115,8 @@ Partial Module Code_Eurocode
 
                                     ' The loop count comes from Mx_Interval_min but the moments
                                     ' come from Mx_Interval_Max, so the Max list needs at least as
-                                    ' many entries. Each pass overwrites Afinf, so after the loop
-                                    ' Afinf holds the last interval's section. Each interval gets
+                                    ' many entries. Afinf keeps the largest section over the
+                                    ' intervals. Each interval gets
                                     ' its own table.
                                     For m = 1 To .ELU_Str_Env.Mx_Interval_min.Count
 
@@ -132,9 +132,9 @@ Partial Module Code_Eurocode
                                             ' (3.b) Stockage de la section max
                                             ' --------------------------------
                                             If AinfC = -1000 Then
-                                                Afinf = flu(i1, j)
+                                                Afinf = If(m = 1, flu(i1, j), Max(Afinf, flu(i1, j)))
                                             Else
-                                                Afinf = AinfC 'OK
+                                                Afinf = If(m = 1, AinfC, Max(Afinf, AinfC)) 'OK
                                             End If
 
                                             ' (1.b) Affichage Tableau récapitulatif
@@ -188,7 +188,7 @@ Partial Module Code_Eurocode
                                 Case 2 '-> 2 "Forfaitaire"
                                     ' Same pairing as above: the count comes from My_Interval_min
                                     ' and the values from My_Interval_Max. Afsup ends holding the
-                                    ' last interval's section.
+                                    ' largest section over the intervals.
                                     For m = 1 To .ELU_Str_Env.My_Interval_min.Count
 
                                         With .ELU_Str_Env.My_Interval_Max(m - 1)
@@ -203,9 +203,9 @@ Partial Module Code_Eurocode
                                             ' (3.a) Stockage de la section max
                                             ' --------------------------------
                                             If AinfC = -1000 Then
-                                                Afsup = flu(i1, j)
+                                                Afsup = If(m = 1, flu(i1, j), Max(Afsup, flu(i1, j)))
                                             Else
-                                                Afsup = AinfC 'OK
+                                                Afsup = If(m = 1, AinfC, Max(Afsup, AinfC)) 'OK
                                             End If
 
                                             ' (2.b) Affichage Tableau récapitulatif
@@ -900,7 +900,7 @@ Partial Module Code_Eurocode
                 ' εs = εcu(1 − α)/α; for example, α = 0.2 and εcu 3.5 give εs = 14. Below εyd the
                 ' tension steel alone cannot balance the section. The user is warned, verif goes
                 ' False, and every caller shown then stops the whole report.
-                If εs < εyd Then
+                If εs < εyd OrElse Double.IsNaN(εs) Then
                     message = 21
                     MessageBox.Show("Le plancher nécessite des armatures comprimés." & Environment.NewLine & "Calcul arrêté !", "EC2 - module calcul flexion simple ELU:", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     verif = False
