@@ -71,11 +71,11 @@ Partial Module Code_Eurocode
         ' layer-count choice below.
         If Act1(1) < AcX Or As_Trans1 < AcY Then
 
-            If j = 1 And Pl.MaxnbLitTravee = 1 Or (j = 2 Or j = 3) And Pl.MaxnbLitAppui = 1 Then
+            If j = 1 And Pl.MaxnbLitTravee = 1 Or (j = 2 Or j = 3 Or j = 4) And Pl.MaxnbLitAppui = 1 Then
                 Dim Msg As String = "Vous avez spécifié une solution à 1 lit, or, aprés calcul, 2 lits de TS sont nécessaires. Calcul effectué avec 2 lits. "
                 General.Aff.msg_Avertiss.Add(Msg)
                 If j = 1 Then Pl.MaxnbLitTravee = 2
-                If j = 2 Or j = 3 Then Pl.MaxnbLitAppui = 2
+                If j = 2 Or j = 3 Or j = 4 Then Pl.MaxnbLitAppui = 2
             End If
 
             TS_trav.indTS = -1
@@ -90,7 +90,7 @@ Partial Module Code_Eurocode
 
         ' The two-layer search runs whenever two layers are allowed, even if one mesh fits, so
         ' both can be compared on total longitudinal area.
-        If j = 1 And Pl.MaxnbLitTravee = 2 Or (j = 2 Or j = 3) And Pl.MaxnbLitAppui = 2 Then
+        If j = 1 And Pl.MaxnbLitTravee = 2 Or (j = 2 Or j = 3 Or j = 4) And Pl.MaxnbLitAppui = 2 Then
             'Il est necessaire de vérifié si une section double lit est moins coûteuse que la section d'un lit
 
             ind = 0
@@ -114,14 +114,14 @@ Partial Module Code_Eurocode
                 Do
                     i3 = i3 + 1
 
-                    If General.aci.TS(ind) Then
+                    If General.aci.TS(i3) Then
                         AsL2 = General.aci.As_long(i3)
                         As_Trans2 = General.aci.As_trans(i3)
                     End If
 
-                Loop Until AsL1 + AsL2 > AcX And As_Trans_Lit1 + As_Trans2 > AcY Or i3 = ind
+                Loop Until General.aci.TS(ind) And General.aci.TS(i3) And AsL1 + AsL2 > AcX And As_Trans_Lit1 + As_Trans2 > AcY Or i3 = ind
 
-                If AsL1 + AsL2 > AcX And As_Trans_Lit1 + As_Trans2 > AcY Then
+                If General.aci.TS(ind) And General.aci.TS(i3) And AsL1 + AsL2 > AcX And As_Trans_Lit1 + As_Trans2 > AcY Then
                     Verif_As_Trans = True
                     If AsL1 + AsL2 < Act1(2) Then
                         Act1(2) = AsL1 + AsL2
@@ -347,7 +347,7 @@ Partial Module Code_Eurocode
 
                 End If
 
-                If ind + 1 >= 10 Then Continue For
+                If ind + 1 >= General.aci.Ø_Norm.Count And Longueur < AcX * Lg Then Continue For
 
             Loop Until Longueur >= AcX * Lg
 
@@ -501,6 +501,13 @@ Partial Module Code_Eurocode
             End If
 
         Next
+
+        If j = 1 And Ss2 = 0.1 Then
+            Msg = "Section transversale " & (AcY * 10000.0#).ToString("#,##0.0") & " cm2 impossible à satisfaire avec des barres de diamètre inférieur à " & (Acier.φHA * 1000.0#).ToString("#") & " mm." & Environment.NewLine & "Cliquez sur la touche OK"
+            MessageBox.Show(Msg, "Plancher BA : module de calcul", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            verif = False
+            Exit Sub
+        End If
 
         Select Case j
 
