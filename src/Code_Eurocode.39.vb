@@ -436,7 +436,7 @@ Partial Module Code_Eurocode
                                 'Suivant Y
                                 rtf.WriteString("Transversal NON porteur (suivant Y): " & _
                                                 "Lit n°2: " & .LitSupG_Y(0).nbar.ToString & " HA" & (.LitSupG_Y(0).φHA * 1000.0).ToString("#") & "/ - ")
-                                section = .LitSupG_Y(0).Aire()
+                                section = .LitSupG_Y(0).Aire() / .Lx
                                 rtf.WriteString(" soit Aire totale = " & (.LitSupG_Y(0).Aire() * 10000.0).ToString("#0.00") & " cm² et Aire répartie = " & _
                                                 (section * 10000.0).ToString("#,##0.00") & " cm²/ml.")
                                 rtf.NewLine()
@@ -452,8 +452,10 @@ Partial Module Code_Eurocode
                             section_y = aci.As_trans(.TS_AppD(0).indTS)
 
                             rtf.WriteString("Lit n°1: TS " & aci.nomTS(.TS_AppD(0).indTS))
+                            rtf.NewLine()
                             If .TS_AppD.Count = 2 Then
                                 rtf.WriteString("Lit n°2: TS " & aci.nomTS(.TS_AppD(1).indTS))
+                                rtf.NewLine()
                                 section += aci.As_long(.TS_AppD(1).indTS)
                                 section_y += aci.As_trans(.TS_AppD(1).indTS)
                             End If
@@ -479,7 +481,7 @@ Partial Module Code_Eurocode
                                 'Suivant Y
                                 rtf.WriteString("Transversal NON porteur (suivant Y): " & _
                                                 "Lit n°2: " & .LitSupD_Y(0).nbar.ToString & " HA" & (.LitSupD_Y(0).φHA * 1000.0).ToString("#") & " - ")
-                                section = .LitSupD_Y(0).Aire()
+                                section = .LitSupD_Y(0).Aire() / .Lx
                                 rtf.WriteString(" soit Aire totale = " & (.LitSupD_Y(0).Aire() * 10000.0).ToString("#0.00") & " cm² et Aire répartie = " & _
                                                 (section * 10000.0).ToString("#,##0.00") & " cm²/ml.")
                                 rtf.NewLine()
