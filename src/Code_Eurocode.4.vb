@@ -199,7 +199,6 @@ Partial Module Code_Eurocode
         ' shifted by L''.
         With General.PlanCont(i1 - 1)
             Dim x1 As Double
-            Dim reponse As Integer
             Dim msg As String
             Dim n As Integer
             Dim indice_acier As Integer
@@ -326,8 +325,7 @@ Partial Module Code_Eurocode
                                         Else
                                             msg = "Problème de courbe de moment dans module Epure_lit_acier_appui_gauche" & Environment.NewLine &
                                              "Revoir programmation - Les dimensions aciers fausses!"
-                                            reponse = MsgBox(msg, 65, "Sub Epure_lit_acier_appui_gauche")
-                                            Stop
+                                            Aff.msg_Avertiss.Add(msg)
                                         End If
                                         ' courbe_moment is ByVal, so setting it to 6 stays local,
                                         ' but it lasts for the rest of the loop. It skips the
@@ -388,7 +386,6 @@ Partial Module Code_Eurocode
         ' Mesh counterpart of the left-support bar routine, writing stop positions into TS_AppG.
         With General.PlanCont(i1 - 1)
             Dim x1 As Double
-            Dim reponse As Integer
             Dim msg As String
             Dim n As Integer
             Dim x2 As Double
@@ -441,8 +438,7 @@ Partial Module Code_Eurocode
                                 Else
                                     msg = "Problème de courbe de moment dans module Epure_lit_acier_appui_gauche" & Environment.NewLine &
                                      "Revoir programmation - Les dimensions aciers fausses!"
-                                    reponse = MsgBox(msg, 65, "Sub Epure_lit_acier_appui_gauche")
-                                    Stop
+                                    Aff.msg_Avertiss.Add(msg)
                                 End If
                                 ' As in the bar version, courbe_moment = 6 skips the shift below
                                 ' for layer one and is carried into the intersection search for
@@ -500,7 +496,6 @@ Partial Module Code_Eurocode
 
         With General.PlanCont(i1 - 1)
             Dim x1 As Double
-            Dim reponse As Integer
             Dim msg As String
             Dim n As Integer
             Dim indice_acier As Integer
@@ -613,23 +608,21 @@ Partial Module Code_Eurocode
                                     ' cas d'une console de -0.as à la moitié de la longueur
                                     ' La Lit des barres continus s'ancre à Lx/2 - Lscel 
                                     .LitSupD(0).X1acier =
-                                        CInt(Math.Truncate((x1min(ELU_ELS, i1) - 100 * .al) * 100)) / 100
+                                        CInt(Math.Truncate(x1min(ELU_ELS, i1) - 100 * .al)) / 100
                                     If .LitSupD(0).X1acier < 0 Then .LitSupD(0).X1acier = 0
                                 Case Else
                                     ' cas d'une mis en charge sur travée
                                     .LitSupD(0).X1acier =
-                                        CInt(Math.Truncate((x0(ELU_ELS, i1, 2) - -100 * .al) * 100)) / 100
+                                        CInt(Math.Truncate(x0(ELU_ELS, i1, 2) - 100 * .al)) / 100
                                     ' Test si les barres arrêter le lit supérieur
                                     If .LitSupD(0).X1acier < 0 Then
                                         indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
                                         If i1 = 1 Then ' recalculer l'ancrage mur1 flexion composée
-                                            MsgBox("voir ligne 1391 - Eurocode")
-                                            Stop
+                                            Aff.msg_Avertiss.Add("Travée n°" & i1.ToString & " - Epure lit acier appui droit: Problème de courbe de moment dans module Epure_lit_acier_appui_droit")
                                         Else
                                             msg = "Problème de courbe de moment dans module Epure_lit_acier_appui_droit" & Environment.NewLine &
                                              "Revoir programmation - Les dimensions aciers fausses!"
-                                            reponse = MsgBox(msg, 65, "Sub Epure_lit_acier_appui_droit")
-                                            Stop
+                                            Aff.msg_Avertiss.Add(msg)
                                         End If
                                         courbe_moment = 6
                                     End If
