@@ -305,7 +305,6 @@ Partial Module Code_Eurocode
                 Else
                     Str = (Plan.LitInf.Item(0).Aire() * 100 ^ 2).ToString("#0.00")
                 End If
-                rtf.WriteString(Str)
                 ' A negative force leaves nothing to anchor, so zero area is shown and passed to
                 ' the anchorage check.
                 As_hz = 0
