@@ -65,7 +65,7 @@ Partial Module Code_Eurocode
                 rtf.WriteString("Agl < As1  -> Lit n°1 totalement ancré")
                 rtf.EndCell()
                 rtf.EndRow()
-            ElseIf nbrAs > 1 Then
+            ElseIf nbrAs > 1 AndAlso agl < As1 + As2 Then
                 If agl < As1 + As2 Then
                     Ancrage_lit_4appuis(appui, i1, 1, Lappui(appui), 1, 1, fyd, Ls1)
                     rtf.BeginRow(70, 70, 70, 70, 70)
@@ -155,8 +155,8 @@ Partial Module Code_Eurocode
                                     End If
                                     arg = " Agl > As1 et 1 seul lit d'armature dimensionné! "
                                 Case 2
-                                    If appui = 1 Then
-                                        Ls1 = Math.Truncate(Lappui(1) * 50) / 100
+                                    If appui = 3 Then
+                                        Ls1 = Math.Truncate(Lappui(3) * 50) / 100
                                         For i = 0 To 1
                                             .LitInf_Y(i).X1acier = 0
                                             .LitInf_Y(i).X1acierLS = 0
@@ -165,10 +165,10 @@ Partial Module Code_Eurocode
                                             .LitInf_Y(i).L11acier = 0
                                         Next
                                     Else
-                                        Ls1 = Math.Truncate(Lappui(2) * 50) / 100
+                                        Ls1 = Math.Truncate(Lappui(4) * 50) / 100
                                         For i = 0 To 1
-                                            .LitInf_Y(i).X2acier = General.PlanCont(i1 - 1).Lx
-                                            .LitInf_Y(i).X2acierLS = General.PlanCont(i1 - 1).Lx
+                                            .LitInf_Y(i).X2acier = General.PlanCont(i1 - 1).Ly
+                                            .LitInf_Y(i).X2acierLS = General.PlanCont(i1 - 1).Ly
                                             .LitInf_Y(i).L23acier = Ls1
                                             .LitInf_Y(i).L22acier = 0
                                             .LitInf_Y(i).L21acier = 0
