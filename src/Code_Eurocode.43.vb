@@ -66,9 +66,9 @@ Partial Module Code_Eurocode
                             ' characteristic moment, and the effective modulus gives the modular
                             ' ratio against a steel modulus of 200000 MPa. Example: Φ = 2.0 and
                             ' Mu_/Mu = 0.6 give n = 1.2; with Ecm = 33000 MPa, Ecm_ = 33000/2.2 =
-                            ' 15000 MPa and i = 200000/15000 = 13.33. In floating point, Mu = 0
-                            ' makes this ratio Infinity or NaN.
-                            n = Φ * (Mu_ / Mu)
+                            ' 15000 MPa and i = 200000/15000 = 13.33. When Mu = 0 the ratio is
+                            ' undefined, so the full coefficient Φ is used.
+                            n = If(Mu = 0, Φ, Φ * (Mu_ / Mu))
                             Ecm_ = bet.Ecm / (1 + n)
                             i = 200000 / Ecm_
                         Case True 'n forcé par utilisateur
