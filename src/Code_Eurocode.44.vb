@@ -643,7 +643,7 @@ Partial Module Code_Eurocode
                     Aff.msg_Avertiss.Add(Message)
                     Exit Do
                 End If
-            Loop While Dim_Section > ny
+            Loop While Dim_Section < 1
             With .HATr
                 .st_Long = ny
                 .st_Trans = St_xmax
