@@ -12,7 +12,6 @@ Partial Module Code_Eurocode
 		  ELU_ELS = 1
 		Dim Ls As Double
 		Dim Long_min_Liais_Att As Double
-		Dim a As Integer
 		Dim X1 As Integer
 
 		Dim L11g As Double
@@ -134,19 +133,17 @@ Partial Module Code_Eurocode
 								End If
 							Case Else
 								'courbe_moment =2 c'est à dire valeur à x= -100al non calculable donc faire tpmax - X = incription X à la sortie de appui droit
-								.TS_AppD(0).X1acier = CInt((Math.Truncate(x0(ELU_ELS, i1, 2) - (-100 * .al)))) / 100 'c'est à dire la valeur de x0 (ELU_ELS,I1,2) Soit -100al
+								.TS_AppD(0).X1acier = CInt((Math.Truncate(x0(ELU_ELS, i1, 2) - 100 * .al))) / 100 'c'est à dire la valeur de x0 (ELU_ELS,I1,2) Soit -100al
 
 								If .TS_AppD(0).X1acier < 0 Then
 									If i1 = 1 Then
-										MsgBox("voir ligne 1391 - Eurocode")
-										Stop
+										Aff.msg_Avertiss.Add("Travée n°" & i1.ToString & " - Epure lit acier appui droit: Problème de courbe de moment dans module Epure_lit_acier_appui_droit")
 
 
 									Else
 										Dim msg As String
 										msg = "Problème de courbe de moment dans module Epure_lit_acier_appui_droit" & System.Environment.NewLine & "Revoir programmation - Les dimensions aciers fausses!"
-										a = MsgBox(msg, MsgBoxStyle.Information + MsgBoxStyle.OkCancel, "Sub Epure_lit_acier_appui_droit")
-										Stop
+										Aff.msg_Avertiss.Add(msg)
 
 									End If
 
