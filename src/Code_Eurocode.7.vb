@@ -307,7 +307,7 @@ Partial Module Code_Eurocode
                         'Acier Supérieur gauche transversal
                         If p.LitSupG_Y.Count >= 1 Then
                             rtf.WriteString("Transversal NON porteur (suivant Y): Lit n°2: " & p.LitSupG_Y(0).nbar.ToString & " HA" & (p.LitSupG_Y(0).φHA * 1000).ToString("#") & "/ - ")
-                            Aser = p.LitSupG_Y(0).Aire()
+                            Aser = p.LitSupG_Y(0).Aire / p.Lx
                             rtf.WriteString(" soit Aire totale = " & (p.LitSupG_Y(0).Aire * 10000).ToString("#0.00") & " cm² et Aire répartie = " & (Aser * 10000).ToString("#,##0.00") & " cm²/ml.")
                             rtf.NewLine()
                         End If
@@ -351,7 +351,7 @@ Partial Module Code_Eurocode
                         'Acier Supérieur droit transversal
                         If p.LitSupD_Y.Count >= 1 Then
                             rtf.WriteString("Transversal NON porteur (suivant Y): Lit n°2: " & p.LitSupD_Y(0).nbar.ToString & " HA" & (p.LitSupD_Y(0).φHA * 1000).ToString("#") & " - ")
-                            Aser = p.LitSupD_Y(0).Aire()
+                            Aser = p.LitSupD_Y(0).Aire / p.Lx
                             rtf.WriteString(" soit Aire totale = " & (p.LitSupD_Y(0).Aire * 10000).ToString("#0.00") & " cm² et Aire répartie = " & (Aser * 10000).ToString("#,##0.00") & " cm²/ml.")
                             rtf.NewLine()
                         End If
@@ -369,6 +369,7 @@ Partial Module Code_Eurocode
                         rtf.WriteString("Lit appui haut: TS " & ACI.nomTS(p.TS_AppH(0).indTS) & " - section = " & (Aser * 10000).ToString("#,##0.00") & " cm²/ml.")
                         rtf.NewLine()
                         'Acier Supérieur bas
+                        Aser = aci.As_long(p.TS_AppB(0).indTS)
                         rtf.WriteString("Lit appui bas: TS " & ACI.nomTS(p.TS_AppB(0).indTS) & " - section = " & (Aser * 10000).ToString("#,##0.00") & " cm²/ml.")
                         rtf.NewLine()
 
