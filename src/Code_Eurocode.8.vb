@@ -254,17 +254,17 @@ Partial Module Code_Eurocode
                     rtf.WriteString(X1AlerrLS(2).ToString("#0.00") & text)
                     rtf.EndCell()
                 End If
-            ' Left support values come from the X2 arrays, which the loading step sets to 0 for j
-            ' = 2.
+            ' Left support values are held in the X1 arrays, which the loading step fills from the
+            ' item's second point for j = 2.
             Case 2
                 rtf.DeclareCell(1000, &HFF000000, 0, 10, 10, 10, 10)
                 rtf.BeginCell(True)
-                rtf.WriteString(X2AcierLS(1).ToString("#0.00") & text)
+                rtf.WriteString(X1AlerrLS(1).ToString("#0.00") & text)
                 rtf.EndCell()
                 If nba > 1 Then
                     rtf.DeclareCell(1000, &HFF000000, 0, 10, 10, 10, 10)
                     rtf.BeginCell(True)
-                    rtf.WriteString(X2AcierLS(2).ToString("#0.00") & text)
+                    rtf.WriteString(X1AlerrLS(2).ToString("#0.00") & text)
                     rtf.EndCell()
                 End If
         End Select
@@ -294,12 +294,12 @@ Partial Module Code_Eurocode
             Case 2
                 rtf.DeclareCell(1000, &HFF000000, 0, 10, 10, 10, 10)
                 rtf.BeginCell(True)
-                rtf.WriteString(X2Acier(1).ToString("#0.00"))
+                rtf.WriteString(X1Acier(1).ToString("#0.00"))
                 rtf.EndCell()
                 If nba > 1 Then
                     rtf.DeclareCell(1000, &HFF000000, 0, 10, 10, 10, 10)
                     rtf.BeginCell(True)
-                    rtf.WriteString(X2Acier(2).ToString("#0.00"))
+                    rtf.WriteString(X1Acier(2).ToString("#0.00"))
                     rtf.EndCell()
                 End If
         End Select
