@@ -421,6 +421,7 @@ Partial Module Code_Eurocode
                             If pl.Prefa Then
                                 Fissuration_Predalle(pl, Mmax, Mmin, m1d, m2d, m3d, rtf, Prefa)
                             End If
+                            rtf.WriteStartGroup()
                             'Calcul de la fissuration suivant art. 7.3.2(2)
                             '----------------------------------------------
                             If ind_Travée = 1 And Not Prefa Then
@@ -957,10 +958,9 @@ Partial Module Code_Eurocode
         ' Any failure while drawing ends the drawing part. Images already inserted stay in the
         ' report. Whichever button is chosen in the message, the routine continues, and the group
         ' is still closed after the Catch.
+        Dim newBmp As Drawing.Image = Nothing
+        Dim g As Drawing.Graphics = Nothing
         Try        'Au cas ou le chargement de l'image pose problème
-
-            Dim newBmp As Drawing.Image
-            Dim g As Drawing.Graphics
 
             If General.PlanCont(0).Prefa Then 'Cas des prédalles
                 ' The template is read again for each drawing because the previous one has already
@@ -1072,6 +1072,9 @@ Partial Module Code_Eurocode
                             "Plancher BA EC2", _
                             MessageBoxButtons.AbortRetryIgnore, MessageBoxIcon.Warning)
 
+        Finally
+            If g IsNot Nothing Then g.Dispose()
+            If newBmp IsNot Nothing Then newBmp.Dispose()
         End Try
 
         rtf.WriteEndGroup()
