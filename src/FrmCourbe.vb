@@ -121,6 +121,7 @@ Public Class FrmCourbe
         Dim debE() As Integer
         ReDim debE(3)
         Dim Iu As Integer
+        CBoxAffichage.Items.Clear()
         ' One entry per fundamental combination, numbered from 1 to match i_comb.
         For Iu = 1 To General.Aff.ELU Step 1
             CBoxAffichage.Items.Add("Combinaison ELU Fondamental - N°" & Iu)
@@ -151,7 +152,7 @@ Public Class FrmCourbe
 
     Private Sub RbtnELUFond_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RbtnELUFond.CheckedChanged
         Dim Iu As Integer
-        If RbtnELUAccid.Checked = True Then
+        If RbtnELUFond.Checked = True Then
             CBoxAffichage.Items.Clear()
             For Iu = 1 To General.Aff.ELU
                 CBoxAffichage.Items.Add("Combinaison ELU Fondamental - N°" & Iu)
