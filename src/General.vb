@@ -116,10 +116,10 @@ Module General
 
         keyAscii = Asc(ee.KeyChar)
 
-        ' A full selection is cleared before the key is handled, so typing replaces it. An empty
+        ' A full selection is cleared before an accepted key is handled, so typing replaces it. An empty
         ' box also matches (0 = 0), so Test_select is True for the first key of any entry.
         If text1.SelectionLength = text1.Text.Length Then
-            text1.Clear()
+            If keyAscii <> 44 AndAlso (checkAscii(keyAscii, positif) <> 0 OrElse "&é""'(-è_çà".IndexOf(ee.KeyChar) >= 0) Then text1.Clear()
             Test_select = True
         End If
 
@@ -2264,9 +2264,9 @@ Module General
         ' Writes one line for combination i: for each span, the factored loads that combination
         ' applies, followed by a sketch of the spans and their supports.
         Dim El As String = String.Empty       ' cell temporaire
-        ' Tableau and numen are indexed by span number from 1, so at most 10 spans fit.
-        Dim Tableau(10) As String   ' Variable contenant les données lues
-        Dim numen(10) As Integer    ' Variable contenant le numéro des colonnes des chaines lues
+        ' Tableau and numen are indexed by span number from 1, sized to the number of spans.
+        Dim Tableau(PlanCont.Count) As String   ' Variable contenant les données lues
+        Dim numen(PlanCont.Count) As Integer    ' Variable contenant le numéro des colonnes des chaines lues
 
         Dim j As Integer            ' Compteur des colonnes
         ' *******************************************
@@ -2437,6 +2437,7 @@ Module General
             fichTexte.Flush()
         Catch e As Exception
             MessageBox.Show("Le fichier de sauvegarde ne peut être crée." & Environment.NewLine & "SVP, verifiez que le nom du fichier est correct, et que vouz avez la permission de lire ou d'écrire dans le répertoire indiqué." & Environment.NewLine & Environment.NewLine & "Erreur: " & e.Message, "Sauvegarde des données", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         Finally
             If fichTexte IsNot Nothing Then
                 fichTexte.Close()
@@ -2524,8 +2525,8 @@ Module General
         ' Si ce n'est pas le cas on sort immédiatement 
         ' de façon à lier ce fichier.
         Try
-            ' If the index cannot be read, a message is shown and the loads below still run with
-            ' whatever names were read so far.
+            ' If the index cannot be read, a message is shown, Verif is set False and nothing is
+            ' loaded.
             fichier = System.IO.File.OpenText(Aff.FileName)
 
             ' Lecture des données. A la sortie de la procèdure, la ligne de lecture est placée sur celle qui suit la dernière ligne de données.
@@ -2556,6 +2557,8 @@ Module General
 
         Catch e As Exception
             MessageBox.Show("Le fichier de sauvegarde ne peut être lu." & Environment.NewLine & "SVP, verifiez que le nom du fichier est correct, et que vouz avez la permission de lire ou d'écrire dans le répertoire indiqué." & Environment.NewLine & Environment.NewLine & "Erreur: " & e.Message, "Lecture des données", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Verif = False
+            Exit Sub
         Finally
             If fichier IsNot Nothing Then
                 fichier.Close()
@@ -2751,6 +2754,7 @@ Module General
                     ' 1.22, 4 planks (4.88) and 0.12 left. Prefa_L + Prefa_esp must be positive:
                     ' with zero the quotient is infinite and CInt throws.
                     Largeur_residu = .Ly - nb_Prefa * (.Prefa_L + .Prefa_esp)
+                    num = (PlanCont.IndexOf(pp_Plancont) + 1) * 10
 
                     ' On prend en compte un découpage régulier
                     ' The plank lists of an earlier calculation are emptied first, or the planks

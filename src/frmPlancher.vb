@@ -179,6 +179,7 @@ Partial Public Class frmPlancher
                     Lecture_chaine(nomf, Racine, vrai)
                     If vrai Then
                         DeSerializeData(Racine, vrai)
+                        If Not vrai Then Text = "Plancher en béton armé : [aucun fichier chargé ]" : Exit Sub
                         Text = "Plancher en béton armé : [" & nomf & " ]"
                         For Each f In Me.MdiChildren.OfType(Of frmDonnees)()
                             f.Affichage_Données()
