@@ -56,6 +56,7 @@ Module RdM_Plaque
         ' 5 - 1 - Valeurs des moments suivant X et Y et des efforts tranchant pour chaque combinaisons
         ' 4 - 2 Initialisation de la progression
         Dim ProgBar As New frmTaskProgress
+        Try
         ProgBar.Show()
         ProgBar.Refresh()
         With ProgBar.ProgressIndicator
@@ -218,7 +219,7 @@ Module RdM_Plaque
                 ProgBar.ProgressIndicator.Value += 1
             Next Cb
 
-            ' Collects the 1-based positions of points with y = 0, one per x column, because each
+            ' Collects the 0-based positions of points with y = 0, one per x column, because each
             ' column is emitted from y = 0 upward. Slot 0 of ii_MxMin is never filled. The grid is
             ' read from the first ELU result, so every plate needs at least one type 1 combination
             ' that carries a load, or ELU_Str(0) fails.
@@ -228,7 +229,7 @@ Module RdM_Plaque
                 If Pl.ELU_Str(0).Mx(ii - 1).y = 0 Then
                     nbr_MxMin += 1
                     ReDim Preserve ii_MxMin(nbr_MxMin)
-                    ii_MxMin(nbr_MxMin) = ii
+                    ii_MxMin(nbr_MxMin) = ii - 1
                 End If
             Next
 
@@ -768,8 +769,10 @@ Module RdM_Plaque
                 Next
             End With
         Next
+        Finally
         ProgBar.Hide()
         ProgBar.Dispose()
+        End Try
 
         ' 5 - Affichage
         Ecriture_Resultats(KPsi, rtf)
