@@ -28,6 +28,8 @@ Public Class frmConfig
 
                 RbtnWord.Visible = False
 
+            Else
+                oVerifExistWord.Close()
             End If
 
             'Ajuste les valeurs par défaut dans le formulaire
@@ -129,6 +131,7 @@ Public Class frmConfig
                     ' A custom path equal to the software's Data folder is recorded as the default
                     ' choice (1) rather than as a custom one.
                     If LblData.Text = (Directory.GetCurrentDirectory.ToString & "\Data") Then
+                        AFF.msgData = LblData.Text
                         AFF.i_data = 1
                     Else
                         AFF.msgData = LblData.Text
@@ -154,6 +157,7 @@ Public Class frmConfig
                     ' A custom path equal to the software's Note_de_calcul folder is recorded as
                     ' the default choice (1), as for the data folder.
                     If lblResult.Text = (Directory.GetCurrentDirectory.ToString & "\Note_de_calcul") Then
+                        AFF.msgResult = lblResult.Text
                         AFF.i_result = 1
                     Else
                         AFF.msgResult = lblResult.Text
