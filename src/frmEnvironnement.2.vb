@@ -291,11 +291,12 @@ Partial Public Class frmEnvironnement
             Lecture_Onglet_Feu(i, Verif)
 
         Catch ex As Exception
+            Verif = False
             MessageBox.Show("Module Lecture" & Environment.NewLine & "Erreur: " & Environment.NewLine & ex.Message,
                                 "Formulaire Modélisation", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
         End Try
 
-        If Verif = False Then
+        If str_message <> String.Empty Then
             MessageBox.Show(str_message, "Modélisation - Onglets ELU/ELS", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
@@ -616,7 +617,7 @@ Partial Public Class frmEnvironnement
             End If
         End If
 
-        If Verif = False Then
+        If str_message <> String.Empty Then
             MessageBox.Show(str_message, "Modélisation - Onglet Durabilité", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
@@ -733,7 +734,7 @@ Partial Public Class frmEnvironnement
 
         End If 'Feu
 
-        If Verif = False Then
+        If str_message <> String.Empty Then
             MessageBox.Show(str_message, "Modélisation - Onglet Feu", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
