@@ -237,6 +237,8 @@ Partial Public Class frmEnvironnement
             RbtnXa3.Checked = False
             GBExposition.Enabled = False
         Else
+            ChkbEnrobage.Checked = False
+            Initialisation_Onglet_Environnement()
             GBExposition.Enabled = True
             With PlanCont(i - 1)
                 ' Checking X0 raises its handler, which clears every class and disables the class
@@ -578,6 +580,7 @@ Partial Public Class frmEnvironnement
                                 "Lecture Classes d'exposition CERIB abandonnée.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
+            testFileReader.Close()
             Dim p As String
             p = My.Application.Info.DirectoryPath
             Dim Path As New System.Diagnostics.ProcessStartInfo("AcroRd32.exe")
