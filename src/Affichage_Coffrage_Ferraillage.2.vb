@@ -77,9 +77,9 @@ Partial Module Affichage_Coffrage_Ferraillage
             If n_pan = PlanCont.Count - 1 Then Exit For
 
             ' The next span's line starts after this span's right support (LappD), pulled back by
-            ' the next span's left bearing.
-            YA = YB + red * (PlanCont(n_pan).LappD - PlanCont(n_pan + 1).Prefa_ReposG)
-            YB = YA + red * (PlanCont(n_pan + 1).Lx + PlanCont(n_pan + 1).Prefa_ReposD)
+            ' this span's right bearing and the next span's left bearing.
+            YA = YB + red * (PlanCont(n_pan).LappD - PlanCont(n_pan).Prefa_ReposD - PlanCont(n_pan + 1).Prefa_ReposG)
+            YB = YA + red * (PlanCont(n_pan + 1).Prefa_ReposG + PlanCont(n_pan + 1).Lx + PlanCont(n_pan + 1).Prefa_ReposD)
 
         Next
 
