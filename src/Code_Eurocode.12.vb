@@ -366,15 +366,15 @@ Partial Module Code_Eurocode
                 ' just before it in the catalogue.
                 Do
                     j1 = j1 + 1
-                    If General.aci.TS(i) Then
+                    If General.aci.TS(j1) Then
                         Hi = General.aci.As_long(j1)
                         Asi_r = General.aci.As_trans(j1)
                     End If
-                Loop Until Hs + Hi > As_r And Asi_trans + Asi_r > As_long_min Or j1 = i
+                Loop Until General.aci.TS(i) And General.aci.TS(j1) And Hs + Hi > As_r And Asi_trans + Asi_r > As_long_min Or j1 = i
                 ' A pair is kept only if the upper sheet alone exceeds the flexural minimum and
                 ' its own transverse area exceeds As_long_min. Among kept pairs, the smallest
                 ' total wins.
-                If Hs + Hi > As_r And Hs > As_PF_Min And Asi_trans > As_long_min Then
+                If General.aci.TS(i) And General.aci.TS(j1) And Hs + Hi > As_r And Hs > As_PF_Min And Asi_trans > As_long_min Then
                     one_more_lit_possible = True
                     If Hs + Hi < As_r_l(2) Then
                         As_r_l(2) = Hs + Hi
