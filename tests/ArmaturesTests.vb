@@ -74,4 +74,13 @@ Public Class ArmaturesTests
         Assert.Equal(Nombre(m, 1), Nombre(m, 2))
     End Sub
 
+    <Fact>
+    Public Sub L_epure_de_l_appui_gauche_donne_ses_abscisses()
+        ' Span 2's left support bars stop where the shifted moment curve meets their resistance,
+        ' inside the span.
+        Dim m = Text.RegularExpressions.Regex.Match(NoteExemple(), "Section sur appui gauche.*?Abscisse origine de l'ancrage\W+m\W+([\d,]+)", Text.RegularExpressions.RegexOptions.Singleline)
+        Assert.True(m.Success)
+        Assert.True(Nombre(m, 1) > 0)
+    End Sub
+
 End Class

@@ -46,4 +46,17 @@ Public Class CalculTests
         Programme.Arreter()
     End Sub
 
+    <Fact>
+    Public Sub Un_moment_reduit_au_dela_de_0_5_arrete_le_calcul()
+        ' The example's 4 m span alone under G 80 kN/m²: μ about 0.6 needs compression steel, so the
+        ' calculation says so and stops.
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        General.PlanCont.RemoveAt(1)
+        General.Combinaisons.RemoveAll(Function(c) c.Trav = 2)
+        General.PlanCont(0).Chge(0).P1 = 0.08
+        Assert.Contains(Calculer(f), Function(t) t.Contains("nécessite des armatures comprimés"))
+        Programme.Arreter()
+    End Sub
+
 End Class

@@ -135,4 +135,22 @@ Public Class PredallesTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>
+    ''' The precast span under G 11 kN/m². The interface resistance adds the normal stress term
+    ''' μ σn to the cohesion (eq. 6.25), so it covers the interface shear; with the stresses checked
+    ''' on the uncracked section, the flexural tensile strength is (1.6 − H) fctm = 1.4 × 2.6 MPa,
+    ''' H in metres.
+    ''' </summary>
+    <Fact>
+    Public Sub Reprise_et_traction_par_flexion_de_la_predalle()
+        Dim f = Programme.Demarrer()
+        Projet()
+        General.PlanCont(0).Chge(0).P1 = 0.011
+        General.PlanCont(0).Prefa_Contrainte = True
+        Calcul(f, Sub(d) d.BtnOK.PerformClick())
+        Dim note = ArmaturesTests.Note()
+        Assert.Contains("VEdi ≤ Vrdi", note)
+        Assert.Contains("fctmfl (= 3,64MPa)", note)
+    End Sub
+
 End Class
