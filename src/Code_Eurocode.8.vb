@@ -12,7 +12,7 @@ Partial Module Code_Eurocode
         ' layers 1 and 2, so the "Lit n°3" column gets no data cells.
         Dim Aire(3) As Double
         Dim X1Acier(3) As Double
-        Dim X1AlerrLS(3) As Double
+        Dim X1AcierLS(3) As Double
         Dim X2AcierLS(3) As Double
         Dim X2Acier(3) As Double
         Dim text As String
@@ -31,7 +31,7 @@ Partial Module Code_Eurocode
                                 If .Count = 2 Then Aire(2) = aci.As_long(.Item(1).indTS) * PlanCont(i1 - 1).Ly
                                 For i = 1 To .Count
                                     X1Acier(i) = .Item(i - 1).X1acier
-                                    X1AlerrLS(i) = .Item(i - 1).X1acierLS
+                                    X1AcierLS(i) = .Item(i - 1).X1acierLS
                                     X2Acier(i) = .Item(i - 1).X2acier
                                     X2AcierLS(i) = .Item(i - 1).X2acierLS
                                 Next
@@ -42,7 +42,7 @@ Partial Module Code_Eurocode
                                 For i = 1 To .Count
                                     Aire(i) = .Item(i - 1).Aire
                                     X1Acier(i) = .Item(i - 1).X1acier
-                                    X1AlerrLS(i) = .Item(i - 1).X1acierLS
+                                    X1AcierLS(i) = .Item(i - 1).X1acierLS
                                     X2Acier(i) = .Item(i - 1).X2acier
                                     X2AcierLS(i) = .Item(i - 1).X2acierLS
                                 Next
@@ -62,7 +62,7 @@ Partial Module Code_Eurocode
                                     ' only cut-off point. The X2 slots are zeroed because a
                                     ' support section has a single point.
                                     X1Acier(i) = .Item(i - 1).X2acier
-                                    X1AlerrLS(i) = .Item(i - 1).X2acierLS
+                                    X1AcierLS(i) = .Item(i - 1).X2acierLS
                                     X2Acier(i) = 0
                                     X2AcierLS(i) = 0
                                 Next
@@ -73,7 +73,7 @@ Partial Module Code_Eurocode
                                 For i = 1 To .Count
                                     Aire(i) = .Item(i - 1).Aire
                                     X1Acier(i) = .Item(i - 1).X2acier
-                                    X1AlerrLS(i) = .Item(i - 1).X2acierLS
+                                    X1AcierLS(i) = .Item(i - 1).X2acierLS
                                     X2Acier(i) = 0
                                     X2AcierLS(i) = 0
                                 Next
@@ -90,7 +90,7 @@ Partial Module Code_Eurocode
                                     ' Right support bars keep the item's first point (X1), unlike
                                     ' the left support.
                                     X1Acier(i) = .Item(i - 1).X1acier
-                                    X1AlerrLS(i) = .Item(i - 1).X1acierLS
+                                    X1AcierLS(i) = .Item(i - 1).X1acierLS
                                     X2Acier(i) = 0
                                     X2AcierLS(i) = 0
                                 Next
@@ -101,7 +101,7 @@ Partial Module Code_Eurocode
                                 For i = 1 To .Count
                                     Aire(i) = .Item(i - 1).Aire
                                     X1Acier(i) = .Item(i - 1).X1acier
-                                    X1AlerrLS(i) = .Item(i - 1).X1acierLS
+                                    X1AcierLS(i) = .Item(i - 1).X1acierLS
                                     X2Acier(i) = 0
                                     X2AcierLS(i) = 0
                                 Next
@@ -245,13 +245,13 @@ Partial Module Code_Eurocode
                 If j = 1 Then text = " *" Else text = ""
                 rtf.DeclareCell(1000, &HFF000000, 0, 10, 10, 10, 10)
                 rtf.BeginCell(True)
-                rtf.WriteString(X1AlerrLS(1).ToString("#0.00") & text)
+                rtf.WriteString(X1AcierLS(1).ToString("#0.00") & text)
                 rtf.EndCell()
                 If nba > 1 Then
-                    If X1AlerrLS(2) = 0 And j = 1 Then text = " *" Else text = ""
+                    If X1AcierLS(2) = 0 And j = 1 Then text = " *" Else text = ""
                     rtf.DeclareCell(1000, &HFF000000, 0, 10, 10, 10, 10)
                     rtf.BeginCell(True)
-                    rtf.WriteString(X1AlerrLS(2).ToString("#0.00") & text)
+                    rtf.WriteString(X1AcierLS(2).ToString("#0.00") & text)
                     rtf.EndCell()
                 End If
             ' Left support values are held in the X1 arrays, which the loading step fills from the
@@ -259,12 +259,12 @@ Partial Module Code_Eurocode
             Case 2
                 rtf.DeclareCell(1000, &HFF000000, 0, 10, 10, 10, 10)
                 rtf.BeginCell(True)
-                rtf.WriteString(X1AlerrLS(1).ToString("#0.00") & text)
+                rtf.WriteString(X1AcierLS(1).ToString("#0.00") & text)
                 rtf.EndCell()
                 If nba > 1 Then
                     rtf.DeclareCell(1000, &HFF000000, 0, 10, 10, 10, 10)
                     rtf.BeginCell(True)
-                    rtf.WriteString(X1AlerrLS(2).ToString("#0.00") & text)
+                    rtf.WriteString(X1AcierLS(2).ToString("#0.00") & text)
                     rtf.EndCell()
                 End If
         End Select
