@@ -219,9 +219,9 @@ Partial Module Affichage_Coffrage_Ferraillage
         Dim Txtsize As SizeF
         Dim nbr_acier As Integer
         Dim recherche_ref As Integer
-        Dim twb4_portefeuille As Integer
+        Dim i_portefeuille As Integer
         Dim Lac As Double
-        Dim Lzco As Double
+        Dim Lbarre As Double
         Dim rs As Double
 
         ' largeur_c1 is the left x of the table, which leaves a 20 px right margin. Example for
@@ -395,11 +395,11 @@ Partial Module Affichage_Coffrage_Ferraillage
             ' When the mesh loop ends, recherche_ref equals nbr_acier + 1 (or 1 if there are no
             ' meshes). The decrement above brings it back to nbr_acier, so portfolio rows follow
             ' straight on and are numbered nbr_acier + k.
-            For twb4_portefeuille = 1 To .TS_trav_Portefeuille.Count
+            For i_portefeuille = 1 To .TS_trav_Portefeuille.Count
 
                 'Colonne - 1  -valeurs
-                txt = (nbr_acier + twb4_portefeuille).ToString("#")
-                Y = CSng(position + Haut_first + (recherche_ref + twb4_portefeuille - 1) * ecart + ecart / 2)
+                txt = (nbr_acier + i_portefeuille).ToString("#")
+                Y = CSng(position + Haut_first + (recherche_ref + i_portefeuille - 1) * ecart + ecart / 2)
                 Txtsize = g.MeasureString(txt, myFont)
                 X = CSng(largeur_c1 + largeur_c2 / 2 - Txtsize.Width / 2)
                 Y = CSng(Y - Txtsize.Height / 2)
@@ -408,10 +408,10 @@ Partial Module Affichage_Coffrage_Ferraillage
                 'Colonne - 2 - Valeurs
                 Select Case .Type_Acier_Travée
                     Case 1
-                        txt = " TS " & aci.nomTS(.TS_trav_Portefeuille(twb4_portefeuille - 1).indTS) & " - Largeur: " & (.TS_trav_Portefeuille(twb4_portefeuille - 1).LacierY(NumPredal - 1) * 100).ToString("#0.0") & " - Longueur: " & (.TS_trav_Portefeuille(twb4_portefeuille - 1).Lacier2 * 100).ToString("#0.0")
+                        txt = " TS " & aci.nomTS(.TS_trav_Portefeuille(i_portefeuille - 1).indTS) & " - Largeur: " & (.TS_trav_Portefeuille(i_portefeuille - 1).LacierY(NumPredal - 1) * 100).ToString("#0.0") & " - Longueur: " & (.TS_trav_Portefeuille(i_portefeuille - 1).Lacier2 * 100).ToString("#0.0")
                     Case 2
                 End Select
-                Y = CSng(position + Haut_first + (recherche_ref + twb4_portefeuille - 1) * ecart + ecart / 2)
+                Y = CSng(position + Haut_first + (recherche_ref + i_portefeuille - 1) * ecart + ecart / 2)
                 Txtsize = g.MeasureString(txt, myFont)
                 X = CSng(largeur_c1 + largeur_c2 + 2)
                 Y = CSng(Y - Txtsize.Height / 2)
@@ -419,23 +419,23 @@ Partial Module Affichage_Coffrage_Ferraillage
 
                 'Colonne - 3 - Valeurs
                 X = CSng(largeur_c1 + largeur_c2 + largeur_c3 + largeur_c4 / 2)
-                Y = CSng(position + Haut_first + (recherche_ref + twb4_portefeuille - 1) * ecart + ecart / 2)
+                Y = CSng(position + Haut_first + (recherche_ref + i_portefeuille - 1) * ecart + ecart / 2)
                 Select Case .Type_Acier_Travée
                     Case 1
-                        Lac = .TS_trav_Portefeuille(twb4_portefeuille - 1).Lacier2 - .TS_trav_Portefeuille(twb4_portefeuille - 1).L13acier + .Prefa_ReposG - .TS_trav_Portefeuille(twb4_portefeuille - 1).L23acier + .Prefa_ReposD
-                        Figure8(g, Support, Pen6, myBrush, myFont, .TS_trav_Portefeuille(twb4_portefeuille - 1).Lacier2, X, Y, 1, 1, .TS_trav_Portefeuille(twb4_portefeuille - 1).L13acier - .Prefa_ReposG, _
-                                .TS_trav_Portefeuille(twb4_portefeuille - 1).L23acier - .Prefa_ReposD, Lac)
+                        Lac = .TS_trav_Portefeuille(i_portefeuille - 1).Lacier2 - .TS_trav_Portefeuille(i_portefeuille - 1).L13acier + .Prefa_ReposG - .TS_trav_Portefeuille(i_portefeuille - 1).L23acier + .Prefa_ReposD
+                        Figure8(g, Support, Pen6, myBrush, myFont, .TS_trav_Portefeuille(i_portefeuille - 1).Lacier2, X, Y, 1, 1, .TS_trav_Portefeuille(i_portefeuille - 1).L13acier - .Prefa_ReposG, _
+                                .TS_trav_Portefeuille(i_portefeuille - 1).L23acier - .Prefa_ReposD, Lac)
                     Case 2
                 End Select
 
                 'Colonne - 4 - valeurs
-                txt = .TS_trav_Portefeuille(twb4_portefeuille - 1).nbrePanneaux.ToString
+                txt = .TS_trav_Portefeuille(i_portefeuille - 1).nbrePanneaux.ToString
                 Txtsize = g.MeasureString(txt, myFont)
                 X = CSng(largeur_c1 + largeur_c2 + largeur_c3 + largeur_c4 + largeur_c5 / 2 - Txtsize.Width / 2)
                 g.DrawString(txt, myFont, myBrush, X, CSng(Y - Txtsize.Height / 2))
 
                 'Ligne horizontale
-                Y = CSng(position + Haut_first + (recherche_ref + twb4_portefeuille) * ecart)
+                Y = CSng(position + Haut_first + (recherche_ref + i_portefeuille) * ecart)
                 g.DrawLine(Pen6, largeur_c1, Y, largeur_c1 + largeur_c2 + largeur_c3 + largeur_c4 + largeur_c5, Y)
             Next
 
@@ -489,11 +489,11 @@ Partial Module Affichage_Coffrage_Ferraillage
                         'colonne 3 - Cadres
                         X = CSng(largeur_c1 + largeur_c2 + largeur_c3 + largeur_c4 / 2)
                         Y = CSng(position + Haut_first + (recherche_ref - 1) * ecart + ecart / 2)
-                        Lzco = ._Tremie(i_tremie - 1)._HA_Lx.Lacier1
+                        Lbarre = ._Tremie(i_tremie - 1)._HA_Lx.Lacier1
                         ' The bar overhangs the opening equally on both sides. Example: Lacier1
                         ' 1.60 with _Lx 0.80 gives rs = 0.40 at each end.
                         rs = (._Tremie(i_tremie - 1)._HA_Lx.Lacier1 - ._Tremie(i_tremie - 1)._Lx) / 2
-                        Figure8(g, Support, Pen6, myBrush, myFont, Lzco, X, Y, 1, 1, rs, rs, ._Tremie(i_tremie - 1)._Lx)
+                        Figure8(g, Support, Pen6, myBrush, myFont, Lbarre, X, Y, 1, 1, rs, rs, ._Tremie(i_tremie - 1)._Lx)
 
 
                         'colonne 4 - Nombre de panneaux
@@ -531,9 +531,9 @@ Partial Module Affichage_Coffrage_Ferraillage
                         'colonne 3 - Cadres
                         X = CSng(largeur_c1 + largeur_c2 + largeur_c3 + largeur_c4 / 2)
                         Y = CSng(position + Haut_first + (recherche_ref - 1) * ecart + ecart / 2)
-                        Lzco = ._Tremie(i_tremie - 1)._HA_Ly.Lacier1
+                        Lbarre = ._Tremie(i_tremie - 1)._HA_Ly.Lacier1
                         rs = (._Tremie(i_tremie - 1)._HA_Ly.Lacier1 - ._Tremie(i_tremie - 1)._Ly) / 2
-                        Figure8(g, Support, Pen6, myBrush, myFont, Lzco, X, Y, 1, 1, rs, rs, ._Tremie(i_tremie - 1)._Ly)
+                        Figure8(g, Support, Pen6, myBrush, myFont, Lbarre, X, Y, 1, 1, rs, rs, ._Tremie(i_tremie - 1)._Ly)
 
                         'colonne 4 - Nombre de panneaux
                         txt = "2"

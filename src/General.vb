@@ -2483,8 +2483,7 @@ Module General
         '  Global save of the data
         ' ------------------------------------------
 
-        Dim type As Type = Objet.GetType
-        Dim Souris As New Xml.Serialization.XmlSerializer(type)
+        Dim serialiseur As New Xml.Serialization.XmlSerializer(Objet.GetType)
         Dim finfo As New IO.FileInfo(Path)
         ' Creates the data folder on the first save.
         If Not finfo.Directory.Exists Then
@@ -2492,7 +2491,7 @@ Module General
         End If
         ' FileMode.Create truncates an existing file of the same name.
         Using stream As New IO.FileStream(Path, IO.FileMode.Create, IO.FileAccess.Write)
-            Souris.Serialize(stream, Objet)
+            serialiseur.Serialize(stream, Objet)
             ' Bien penser à fermer le stream
             stream.Close()
         End Using
@@ -2637,15 +2636,14 @@ Module General
         '  Global load of the data
         ' ------------------------------------------
 
-        Dim type As Type = Objet.GetType
-        Dim Souris As New Xml.Serialization.XmlSerializer(type)
+        Dim serialiseur As New Xml.Serialization.XmlSerializer(Objet.GetType)
         Dim finfo As New IO.FileInfo(Path)
         If Not finfo.Directory.Exists Then
             IO.Directory.CreateDirectory(finfo.DirectoryName)
         End If
         ' FileMode.Open throws if the XML file does not exist.
         Using stream As New IO.FileStream(Path, IO.FileMode.Open, IO.FileAccess.Read)
-            Objet = Souris.Deserialize(stream)
+            Objet = serialiseur.Deserialize(stream)
             ' Bien penser à fermer le stream
             stream.Close()
         End Using

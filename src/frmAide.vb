@@ -4,7 +4,7 @@ Imports System.IO
 ''' Help window that, on load, shows one local .mht page chosen by General.Aff.FichierAide.
 ''' </summary>
 Public Class frmAide
-    Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAide_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         setupBrowser2()
     End Sub

@@ -476,7 +476,7 @@ Public Class frmConfig
 
     End Sub
 
-    Private Sub Label3_Click(sender As Object, e As EventArgs) Handles lblResult.Click
+    Private Sub lblResult_Click(sender As Object, e As EventArgs) Handles lblResult.Click
 
     End Sub
 End Class

@@ -22,8 +22,7 @@ Partial Public Class frmEnvironnement
     Private Function gestionderreur(ByVal e As TextBox, Optional ByRef Result As Double = 0) As Boolean
         ' TryParse uses the current culture, so the accepted decimal separator is the user's
         ' regional one.
-        Dim NotNothingValue = Double.TryParse(e.Text, Result)
-        If Not NotNothingValue Then
+        If Not Double.TryParse(e.Text, Result) Then
             If String.IsNullOrEmpty(e.Text) Then
                 Me.EP1.SetError(e, "le champ est vide, il n'a pas été renseigné!!")
             Else

@@ -331,7 +331,7 @@ Partial Public Class frmPlancher
 
     End Sub
 
-    Private Sub ExitToolsStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click, QuitterToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click, QuitterToolStripMenuItem.Click
         Me.Close()
     End Sub
 
@@ -1136,8 +1136,8 @@ Partial Public Class frmPlancher
         '' Affichage de la calculette sur les sections d'acier
 
         Try
-            Dim test = New Section_Acier.frmSectionAcier
-            test.Show()
+            Dim calculette = New Section_Acier.frmSectionAcier
+            calculette.Show()
         Catch ex As Exception
             Dim msg As String = "Impossible d'afficher la calculette de section d'armatures!" & Environment.NewLine _
                   & "Exception: " & ex.Message & ex.StackTrace
