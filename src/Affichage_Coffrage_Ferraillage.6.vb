@@ -53,10 +53,10 @@ Partial Module Affichage_Coffrage_Ferraillage
         Xa = CSng(OriX + red * (reposG + trem_xA))
         Ya = CSng(OriY + red * (Trem_Ya))
         Xb = CSng(Xa + red * (trem_Lx))
-        Yb = CSng(Ya)
+        Yb = Ya
         Xc = Xa + CSng(red * trem_Lx / 3)
         Yc = Ya + CSng(red * Trem_Ly / 3)
-        Xd = CSng(Xa)
+        Xd = Xa
         Yd = CSng(OriY + red * (Trem_Ya + Trem_Ly))
 
         ' CInt rounds to the nearest integer, with halves going to the even value, so the filled
@@ -552,7 +552,7 @@ Partial Module Affichage_Coffrage_Ferraillage
             End If
 
             'Fermeture des lignes verticales
-            X = CSng(largeur_c1)
+            X = largeur_c1
             ' Y still holds the last horizontal rule drawn, so the column lines stop at the bottom
             ' of the last row.
             g.DrawLine(Pen6, X, position, X, Y)
@@ -566,7 +566,7 @@ Partial Module Affichage_Coffrage_Ferraillage
             g.DrawLine(Pen6, X, position, X, Y)
 
             'Affichage des deux dimensions de repos des prédalles suivant Lprefa
-            X = CSng(largeur_c1)
+            X = largeur_c1
             ' Vertical gap between the table and the notes below it, scaled to each Support.
             Select Case Support
                 Case 1

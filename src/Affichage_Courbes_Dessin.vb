@@ -70,7 +70,7 @@ Module Affichage_Courbes_Dessin
                     y_Fin = CSng(y_Deb + coeffHauteur * (PlanCont(0).H + 0.2))
                     g.DrawLine(mygpen1, x_Deb, y_Deb, x_Fin, y_Fin)
                     'trait h bas gauche
-                    x_Deb = CSng(Marge_L)
+                    x_Deb = Marge_L
                     y_Deb = CSng(Marge_H + coeffHauteur * PlanCont(0).H)
                     x_Fin = x_Deb
                     y_Fin = CSng(y_Deb + coeffHauteur * 0.2)
@@ -865,7 +865,7 @@ Module Affichage_Courbes_Dessin
                                         ' right support line starts at the span start, not at bar
                                         ' 1's LS point.
                                         If i_trav = 1 And i = 1 And .LappG < 0.01 Then 'dernier i
-                                            x_Deb = CSng(Marge_L)
+                                            x_Deb = Marge_L
                                             x_Fin = CSng(Marge_L + .TS_AppD(i - 1).X1acier * gcoeffM)
                                         Else 'autre travee ou i<>1
                                             'trace Mur
@@ -876,7 +876,7 @@ Module Affichage_Courbes_Dessin
                                         g.DrawLine(mygpen2, x_Deb, y_Deb, x_Fin, y_Deb)
                                     Case 2 'deuxlignes
                                         If i_trav = 1 And i = 1 And .LappG < 0.01 Then 'dernier i
-                                            x_Deb = CSng(Marge_L)
+                                            x_Deb = Marge_L
                                             x_Fin = CSng(Marge_L + .LitSupD(i - 1).X1acier * gcoeffM)
                                         Else 'autre travee ou i<>1
                                             'trace Mur

@@ -552,7 +552,7 @@ Partial Module Code_Eurocode
 
             ' Both plans are saved to the same file in the working directory. The second save
             ' overwrites the first, and the file is deleted once both are inserted.
-            scheme.Save(IO.Path.Combine(System.IO.Directory.GetCurrentDirectory.ToString, "test1.bmp"))
+            scheme.Save(IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "test1.bmp"))
             g.Dispose()
             ' The 1250 × 890 template is turned a quarter turn and goes into the report as 890
             ' wide by 1250 high. test1.bmp is saved before the turn, so the file keeps the 1250 ×
@@ -565,12 +565,12 @@ Partial Module Code_Eurocode
             scheme = My.Resources.Test1250_890
             g = Graphics.FromImage(scheme)
             Affichage_Dalle_Pleine(g, 2, 2, 1250, 890)
-            scheme.Save(IO.Path.Combine(System.IO.Directory.GetCurrentDirectory.ToString, "test1.bmp"))
+            scheme.Save(IO.Path.Combine(System.IO.Directory.GetCurrentDirectory, "test1.bmp"))
             g.Dispose()
             scheme.RotateFlip(RotateFlipType.Rotate90FlipNone)
             rtf.InsertImage(scheme)
 
-            My.Computer.FileSystem.DeleteFile(System.IO.Directory.GetCurrentDirectory.ToString & "\test1.bmp")
+            My.Computer.FileSystem.DeleteFile(System.IO.Directory.GetCurrentDirectory & "\test1.bmp")
         Catch ex As Exception
             ' Any failure while building the plans only shows this message. The button pressed is
             ' not read, so the report goes on without plans and the group is still closed below.

@@ -659,12 +659,12 @@ Partial Module Code_Eurocode
 
                 Affichage_Moment(g, n, 2, 0, 530, 330, 1, M, Mmax, Mmin, m1d, m2d, m3d, Mur, x1Max, ΔM)
                 'enregistrer l'image
-                b.Save(IO.Path.Combine(Directory.GetCurrentDirectory.ToString, "test1.bmp"))
+                b.Save(IO.Path.Combine(Directory.GetCurrentDirectory, "test1.bmp"))
                 ' The Graphics is released before the bitmap goes into the report.
                 g.Dispose()
                 rtf.InsertImage(b)
 
-                My.Computer.FileSystem.DeleteFile(Directory.GetCurrentDirectory.ToString & "\test1.bmp")
+                My.Computer.FileSystem.DeleteFile(Directory.GetCurrentDirectory & "\test1.bmp")
             Catch ex As Exception
                 message = "Le logiciel n'a pas pu chargé l'image correspondante." & Environment.NewLine & _
                 "Erreur: " & ex.Message & ex.StackTrace & Environment.NewLine & "Note de calcul sans image"

@@ -973,7 +973,7 @@ Partial Module Code_Eurocode
                 Affichage_Coffrage_Ferraillage.Affichage_Dalle_Pleine(g, 2, 3, 1250, 890)
                 ' Every drawing overwrites the same test1.bmp in the current directory. The file
                 ' holds the image before rotation.
-                newBmp.Save(IO.Path.Combine(Directory.GetCurrentDirectory.ToString, "test1.bmp"))
+                newBmp.Save(IO.Path.Combine(Directory.GetCurrentDirectory, "test1.bmp"))
 
                 g.Dispose()
                 newBmp.RotateFlip(Drawing.RotateFlipType.Rotate90FlipNone)
@@ -1015,7 +1015,7 @@ Partial Module Code_Eurocode
                         newBmp = My.Resources.Test1250_890
                         g = Graphics.FromImage(newBmp)
                         Affichage_Coffrage_Ferraillage.Predalle(g, 2, 1250, 890, i, NumModel, nomPrédalle)
-                        newBmp.Save(IO.Path.Combine(Directory.GetCurrentDirectory.ToString, "test1.bmp"))
+                        newBmp.Save(IO.Path.Combine(Directory.GetCurrentDirectory, "test1.bmp"))
 
                         g.Dispose()
                         newBmp.RotateFlip(Drawing.RotateFlipType.Rotate90FlipNone)
@@ -1041,7 +1041,7 @@ Partial Module Code_Eurocode
             Else
                 Affichage_Coffrage_Ferraillage.Affichage_Dalle_Pleine(g, 2, 1, 1250, 890)
             End If
-            newBmp.Save(IO.Path.Combine(Directory.GetCurrentDirectory.ToString, "test1.bmp"))
+            newBmp.Save(IO.Path.Combine(Directory.GetCurrentDirectory, "test1.bmp"))
 
             g.Dispose()
             newBmp.RotateFlip(Drawing.RotateFlipType.Rotate90FlipNone)
@@ -1054,7 +1054,7 @@ Partial Module Code_Eurocode
             newBmp = My.Resources.Test1250_890
             g = Graphics.FromImage(newBmp)
             Affichage_Coffrage_Ferraillage.Affichage_Dalle_Pleine(g, 2, 2, 1250, 890)
-            newBmp.Save(IO.Path.Combine(Directory.GetCurrentDirectory.ToString, "test1.bmp"))
+            newBmp.Save(IO.Path.Combine(Directory.GetCurrentDirectory, "test1.bmp"))
 
             g.Dispose()
             newBmp.RotateFlip(Drawing.RotateFlipType.Rotate90FlipNone)
@@ -1063,7 +1063,7 @@ Partial Module Code_Eurocode
 
             ' The temporary file is deleted only when every drawing succeeds. After an exception
             ' it stays in the current directory.
-            My.Computer.FileSystem.DeleteFile(Directory.GetCurrentDirectory.ToString & "\test1.bmp")
+            My.Computer.FileSystem.DeleteFile(Directory.GetCurrentDirectory & "\test1.bmp")
 
         Catch ex As Exception
             sommaire = "Le logiciel n'a pas pu charger l'image correspondante." & Environment.NewLine & _

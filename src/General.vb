@@ -413,8 +413,8 @@ Module General
         With Aff
             ' The default folders depend on the current working directory, not on the program's
             ' folder.
-            .msgData = IO.Directory.GetCurrentDirectory.ToString & "\Data"          ' Répertoire des données par défaut
-            .msgResult = IO.Directory.GetCurrentDirectory.ToString & "\Note_de_calcul"           ' Répertoire des résultats par défaut
+            .msgData = IO.Directory.GetCurrentDirectory & "\Data"          ' Répertoire des données par défaut
+            .msgResult = IO.Directory.GetCurrentDirectory & "\Note_de_calcul"           ' Répertoire des résultats par défaut
             .i_data = 1
             .i_result = 1
             .Redacteur = "GalvoVel_Ingenierie"

@@ -90,7 +90,7 @@ Public Class frmAide
         End Select
         ' The Aide folder is looked up under the current working directory, not the executable's
         ' folder.
-        Dim fichier As New FileInfo(Directory.GetCurrentDirectory.ToString & "\Aide\" & fic)
+        Dim fichier As New FileInfo(Directory.GetCurrentDirectory & "\Aide\" & fic)
         DisplayHTMLDoc(fichier.FullName)
     End Sub
     Private Sub DisplayHTMLDoc(ByVal path As String)

@@ -50,7 +50,7 @@ Public Class frmConfig
         Try
             ' The file goes in the process's current directory, which is not necessarily the
             ' folder holding the executable.
-            filename = My.Computer.FileSystem.CurrentDirectory.ToString & "\cfg_PlancherBA_EC2.ini"
+            filename = My.Computer.FileSystem.CurrentDirectory & "\cfg_PlancherBA_EC2.ini"
 
             'Vérification des saisies, si Verif = False, on ne quitte pas le formulaire
             Call Lecture(Verif)
@@ -119,7 +119,7 @@ Public Class frmConfig
             'Options de stockage des fichiers de données
             If RbtnDatadefaut.Checked = True Then
                 'Répertoire du logiciel
-                AFF.msgData = Directory.GetCurrentDirectory.ToString & "\Data"
+                AFF.msgData = Directory.GetCurrentDirectory & "\Data"
                 AFF.i_data = 1
             Else
                 'Répertoire personnalisé
@@ -130,7 +130,7 @@ Public Class frmConfig
 
                     ' A custom path equal to the software's Data folder is recorded as the default
                     ' choice (1) rather than as a custom one.
-                    If LblData.Text = (Directory.GetCurrentDirectory.ToString & "\Data") Then
+                    If LblData.Text = (Directory.GetCurrentDirectory & "\Data") Then
                         AFF.msgData = LblData.Text
                         AFF.i_data = 1
                     Else
@@ -145,7 +145,7 @@ Public Class frmConfig
 
             If RbtnResultDefaut.Checked = True Then
                 'Répertoire du logiciel
-                AFF.msgResult = Directory.GetCurrentDirectory.ToString & "\Note_de_calcul"
+                AFF.msgResult = Directory.GetCurrentDirectory & "\Note_de_calcul"
                 AFF.i_result = 1
             Else
                 'Répertoire personnalisé
@@ -156,7 +156,7 @@ Public Class frmConfig
                 Else
                     ' A custom path equal to the software's Note_de_calcul folder is recorded as
                     ' the default choice (1), as for the data folder.
-                    If lblResult.Text = (Directory.GetCurrentDirectory.ToString & "\Note_de_calcul") Then
+                    If lblResult.Text = (Directory.GetCurrentDirectory & "\Note_de_calcul") Then
                         AFF.msgResult = lblResult.Text
                         AFF.i_result = 1
                     Else
@@ -360,7 +360,7 @@ Public Class frmConfig
         If RbtnResultDefaut.Checked Then
             BtnResultModif.Enabled = False
             'Le répertoire par défaut de sauvegarde est le sous répertoire du logiciel
-            lblResult.Text = Directory.GetCurrentDirectory.ToString & "\Note_de_calcul"
+            lblResult.Text = Directory.GetCurrentDirectory & "\Note_de_calcul"
         End If
 
     End Sub
@@ -386,7 +386,7 @@ Public Class frmConfig
 
         If RbtnDatadefaut.Checked Then
             BtnDataModif.Enabled = False
-            LblData.Text = Directory.GetCurrentDirectory.ToString & "\Data"
+            LblData.Text = Directory.GetCurrentDirectory & "\Data"
         End If
 
     End Sub

@@ -58,8 +58,8 @@ Partial Public Class frmPlancher
         '' Création d'un nouveau plancher: on positionne
         '' Les variables dans leur état initial
 
-        Dim Ind_Fichier_ini As Boolean = True 'On suppose que le fichier cfg.ini est présent
-        Dim Fichier_cfg As String = String.Empty 'Fichier de configuration cfg.ini
+        Dim Ind_Fichier_ini As Boolean = True 'On suppose que le fichier cfg_PlancherBA_EC2.ini est présent
+        Dim Fichier_cfg As String = String.Empty 'Fichier de configuration cfg_PlancherBA_EC2.ini
         Fichier_NotedeCalcul = String.Empty
 
         '' Initialisation des variables
@@ -90,7 +90,7 @@ Partial Public Class frmPlancher
             Variables_generales()
 
             '' Test de l'existence du fichier de configuration
-            Fichier_cfg = IO.Directory.GetCurrentDirectory.ToString & "\cfg_PlancherBA_EC2.ini"
+            Fichier_cfg = IO.Directory.GetCurrentDirectory & "\cfg_PlancherBA_EC2.ini"
             ' The path is built from the process's current working directory, which need not be
             ' the program's folder.
             If Not IO.File.Exists(Fichier_cfg) Then
@@ -562,8 +562,7 @@ Partial Public Class frmPlancher
         ' even when Verif is False.
         Fichier_NotedeCalcul = Aff.msgResult & "\" & nom_fic_RTF
         writer.Generate()
-        Dim s As String = sw.ToString()
-        IO.File.WriteAllText(Fichier_NotedeCalcul, s)
+        IO.File.WriteAllText(Fichier_NotedeCalcul, sw.ToString())
 
         ' The Prefa flag of the first span alone decides between the precast plan items and the
         ' plain reinforcement plans.
@@ -1460,36 +1459,36 @@ Partial Public Class frmPlancher
     ''' </summary>
     Private Sub FrmPlancher_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Dim Ind_Fichier_ini As Boolean = True ' On suppose que le fichier cfg.ini est présent
+        Dim Ind_Fichier_ini As Boolean = True ' On suppose que le fichier cfg_PlancherBA_EC2.ini est présent
         Me.StatusStrip.Visible = False
         Effacement_Résultats()
         Dim Informations_enregistrées As Boolean = True
-        Dim Fichier_cfg As String = String.Empty 'Fichier de configuration cfg.ini
+        Dim Fichier_cfg As String = String.Empty 'Fichier de configuration cfg_PlancherBA_EC2.ini
         Try
             Me.Text = "Plancher en béton armé : [aucun fichier chargé ]"
             '' - Détermination des répertoires de données et du manuel d'utilisation -- 
             '' Test de l'existence du répertoire Data
-            If Not My.Computer.FileSystem.DirectoryExists(IO.Directory.GetCurrentDirectory.ToString & "\Data") Then
+            If Not My.Computer.FileSystem.DirectoryExists(IO.Directory.GetCurrentDirectory & "\Data") Then
                 '' Le répertoire "Data" n'a pas été trouvé donc, on le créé
-                My.Computer.FileSystem.CreateDirectory(IO.Directory.GetCurrentDirectory.ToString & "\Data")
+                My.Computer.FileSystem.CreateDirectory(IO.Directory.GetCurrentDirectory & "\Data")
             End If
             '' Test de l'existence du répertoire Note_de_Calcul
-            If Not My.Computer.FileSystem.DirectoryExists(IO.Directory.GetCurrentDirectory.ToString & "\Note_de_calcul") Then
+            If Not My.Computer.FileSystem.DirectoryExists(IO.Directory.GetCurrentDirectory & "\Note_de_calcul") Then
                 '' Le répertoire "Note_de_Calcul" n'a pas été trouvé donc, on le créé
-                My.Computer.FileSystem.CreateDirectory(IO.Directory.GetCurrentDirectory.ToString & "\Note_de_calcul")
+                My.Computer.FileSystem.CreateDirectory(IO.Directory.GetCurrentDirectory & "\Note_de_calcul")
             End If
 
             '' Test de l'existence du répertoire Aide
-            If Not My.Computer.FileSystem.DirectoryExists(IO.Directory.GetCurrentDirectory.ToString & "\Aide") Then
+            If Not My.Computer.FileSystem.DirectoryExists(IO.Directory.GetCurrentDirectory & "\Aide") Then
                 '' Le répertoire "Aide" n'a pas été trouvé donc, on le créé en décompressant le fichier zip
                 '' Il doit impérativement se nommer "Aide.zip"
                 Try
                     ' Aide.zip must sit in the current directory. ExtractToDirectory accepts the
                     ' freshly created empty folder, but throws if a file it extracts already
                     ' exists there.
-                    Dim chem_Z = IO.Directory.GetCurrentDirectory.ToString & "\Aide.zip"
-                    My.Computer.FileSystem.CreateDirectory(IO.Directory.GetCurrentDirectory.ToString & "\Aide")
-                    Dim chem_R = IO.Directory.GetCurrentDirectory.ToString & "\Aide"
+                    Dim chem_Z = IO.Directory.GetCurrentDirectory & "\Aide.zip"
+                    My.Computer.FileSystem.CreateDirectory(IO.Directory.GetCurrentDirectory & "\Aide")
+                    Dim chem_R = IO.Directory.GetCurrentDirectory & "\Aide"
                     ZipFile.ExtractToDirectory(chem_Z, chem_R) ' création du répertoire Aide par décompression du fichier zip
                 Catch ex As Exception
                     MessageBox.Show("Problème de décompression du fichier Aide.zip" & Environment.NewLine _
@@ -1499,7 +1498,7 @@ Partial Public Class frmPlancher
             End If
 
             '' Test de l'existence du fichier de configuration
-            Fichier_cfg = IO.Directory.GetCurrentDirectory.ToString & "\cfg_PlancherBA_EC2.ini"
+            Fichier_cfg = IO.Directory.GetCurrentDirectory & "\cfg_PlancherBA_EC2.ini"
             If Not IO.File.Exists(Fichier_cfg) Then
                 '' Le fichier de configuration n'a pas été trouvé donc, on le créé
                 Variables_generales()
