@@ -1,6 +1,6 @@
 Public Class TremiesTests
 
-    ''' <summary>The issue's floor: one precast span 5 m × 6 m on 2.40 m panels, G 6.5 and Q 3.5 kN/m², 1 m × ly openings at x(A) 2 m and these y(A).</summary>
+    ''' <summary>The test floor: one precast span 5 m × 6 m on 2.40 m panels, G 6.5 and Q 3.5 kN/m², 1 m × ly openings at x(A) 2 m and these y(A).</summary>
     Private Shared Function Calcule(yA As Double(), Optional ly As Double = 1) As frmPlancher
         Dim f = Programme.Demarrer()
         PredallesTests.Projet()
@@ -60,7 +60,7 @@ Public Class TremiesTests
     End Sub
 
     ''' <summary>
-    ''' The issue's floor without opening: panel 11's plan (1400 × 900, text from x 950) counts the HA bars of its
+    ''' The same floor without opening: panel 11's plan (1400 × 900, text from x 950) counts the HA bars of its
     ''' own 2.40 m width (19 of the span's 48 HA10 at s = 12.7 cm) and ends on its mass, concrete at 2100 kg/m³
     ''' plus those bars (× length × 7850 kg/m³ × section); the same mass drawn with no bars and that steel's
     ''' weight added to the concrete.
