@@ -9,7 +9,7 @@ Partial Module Code_Eurocode
                                     ByVal M(,,) As Double, ByVal V(,,) As Double, ByRef rtf As To_Rtf.RtfAnsiTextWriter)
 
         Dim Observations As String
-        Dim As_a_mini_traction_appui, z_temp, FdXdX As Double
+        Dim As_a_mini_traction_appui, z_temp, fyd As Double
         Dim FE(2) As Double
         Dim E, lbdd(2) As Double
         Dim Nx(2) As Double
@@ -29,7 +29,7 @@ Partial Module Code_Eurocode
         ' Design steel stress fyd = fyk / γs. FE is printed ×1000 as kN, so it is in MN, and the
         ' area is printed ×10000 as cm², so it is in m². That makes this value MN/m² (MPa).
         ' Example: 500 / 1.15 = 434.78.
-        FdXdX = aci.fyk / γs
+        fyd = aci.fyk / γs
 
         Dim ListAcierTraTS As List(Of Ferraillage_TS) = PlanCont(i1 - 1).TS_trav
 
@@ -293,7 +293,7 @@ Partial Module Code_Eurocode
                 As_a_mini_traction_appui = 0
             Else
                 ' Example: FE = 0.05 MN with fyd = 434.78 MPa gives 1.15e-4 m², shown as 1.15 cm².
-                As_a_mini_traction_appui = FE(imp) / FdXdX
+                As_a_mini_traction_appui = FE(imp) / fyd
                 Observations = (As_a_mini_traction_appui * 10000).ToString("#,##0.00")
             End If
             rtf.DeclareCell(1000, rtf.Black, , 10, 10, 10, 10)
@@ -324,11 +324,11 @@ Partial Module Code_Eurocode
                         ' by enrLat, and the end-support check runs for each support in turn.
                         lbdd(1) = PlanCont(i1 - 1).LappG - PlanCont(i1 - 1).enrLat
                         lbdd(2) = PlanCont(i1 - 1).LappD - PlanCont(i1 - 1).enrLat
-                        Ancrage_appui_About_TS(i1, imp, ELU_ELS, As_a_mini_traction_appui, FdXdX, FE, lbdd, d, rtf)
+                        Ancrage_appui_About_TS(i1, imp, ELU_ELS, As_a_mini_traction_appui, fyd, FE, lbdd, d, rtf)
                     Else
                         If imp = 1 Then
                             lbdd(1) = PlanCont(i1 - 1).LappG - PlanCont(i1 - 1).enrLat
-                            Ancrage_appui_About_TS(i1, imp, ELU_ELS, As_a_mini_traction_appui, FdXdX, FE, lbdd, d, rtf)
+                            Ancrage_appui_About_TS(i1, imp, ELU_ELS, As_a_mini_traction_appui, fyd, FE, lbdd, d, rtf)
                         Else
                             ' Intermediate supports use the full support length. enrLat is
                             ' subtracted only at end supports.
@@ -342,7 +342,7 @@ Partial Module Code_Eurocode
                         Ancrage_appui_Intermediaire(i1, imp, As_a_mini_traction_appui, lbdd, FE, rtf)
                     Else
                         lbdd(2) = PlanCont(i1 - 1).LappD - PlanCont(i1 - 1).enrLat
-                        Ancrage_appui_About_TS(i1, imp, ELU_ELS, As_a_mini_traction_appui, FdXdX, FE, lbdd, d, rtf)
+                        Ancrage_appui_About_TS(i1, imp, ELU_ELS, As_a_mini_traction_appui, fyd, FE, lbdd, d, rtf)
                     End If
                 Case Else
                     lbdd(1) = PlanCont(i1 - 1).LappG

@@ -10,11 +10,11 @@ Partial Module Code_Eurocode
     Private Sub Ancrage_appui_Intermediaire(ByVal i1 As Integer, ByVal appui As Integer, ByVal agl As Double, _
                                            ByVal Lappui() As Double, _
                                            ByVal FE() As Double, ByRef rtf As To_Rtf.RtfAnsiTextWriter)
-        Dim Lp As Double, Fp As Double, Lp1 As Double, ancrage As Double, hance As Double, j As Integer, nbLits As Integer
+        Dim Lp As Double, Fp As Double, Lp1 As Double, ancrage As Double, σsd As Double, j As Integer, nbLits As Integer
         Dim Mens_Avert As String = String.Empty
         ' Default stress fyk/γs; the anchored branches overwrite it with a force-based stress
         ' before passing it on.
-        hance = aci.fyk / aci.γsd
+        σsd = aci.fyk / aci.γsd
 
         rtf.WriteStartGroup()
 
@@ -65,8 +65,8 @@ Partial Module Code_Eurocode
                                     ' Steel stress passed to Ancrage_lit: the support force
                                     ' divided by the first layer's area, replacing the fyk/γs
                                     ' value set at the start.
-                                    hance = FE(appui) / aci.As_long(.TS_trav(0).indTS)
-                                    Ancrage_lit(appui, i1, j + 1, Lappui(appui), 1, 1, hance, 0, Lp1, False)
+                                    σsd = FE(appui) / aci.As_long(.TS_trav(0).indTS)
+                                    Ancrage_lit(appui, i1, j + 1, Lappui(appui), 1, 1, σsd, 0, Lp1, False)
 
                                     'cf03
                                     rtf.BeginRow(70, 70, 70, 70, 70)
@@ -97,8 +97,8 @@ Partial Module Code_Eurocode
                                     rtf.EndCell()
                                     rtf.EndRow()
                                 Else
-                                    hance = FE(appui) / (.LitInf(0).Aire / .Ly)
-                                    Ancrage_lit(appui, i1, j + 1, Lappui(appui), 1, 1, hance, 0, Lp1, False)
+                                    σsd = FE(appui) / (.LitInf(0).Aire / .Ly)
+                                    Ancrage_lit(appui, i1, j + 1, Lappui(appui), 1, 1, σsd, 0, Lp1, False)
 
                                     'cf03
                                     rtf.BeginRow(70, 70, 70, 70, 70)
@@ -132,8 +132,8 @@ Partial Module Code_Eurocode
                                     rtf.EndCell()
                                     rtf.EndRow()
                                 Else
-                                    hance = FE(appui) / aci.As_long(.TS_trav(0).indTS)
-                                    Ancrage_lit(appui, i1, j + 1, Lappui(appui), 1, 1, hance, 0, Lp1, False)
+                                    σsd = FE(appui) / aci.As_long(.TS_trav(0).indTS)
+                                    Ancrage_lit(appui, i1, j + 1, Lappui(appui), 1, 1, σsd, 0, Lp1, False)
 
                                     'cf03
                                     rtf.BeginRow(70, 70, 70, 70, 70)
@@ -163,8 +163,8 @@ Partial Module Code_Eurocode
                                     rtf.EndCell()
                                     rtf.EndRow()
                                 Else
-                                    hance = FE(appui) / (.LitInf(0).Aire / .Ly)
-                                    Ancrage_lit(appui, i1, j + 1, Lappui(appui), 1, 1, hance, 0, Lp1, False)
+                                    σsd = FE(appui) / (.LitInf(0).Aire / .Ly)
+                                    Ancrage_lit(appui, i1, j + 1, Lappui(appui), 1, 1, σsd, 0, Lp1, False)
 
                                     'cf03
                                     rtf.BeginRow(70, 70, 70, 70, 70)

@@ -467,11 +467,11 @@ Partial Module Code_Eurocode
                             Exit For
                         End If
                     Next
-                    Dim A1 As Double = 0.7
+                    Dim nita1 As Double = 0.7
                     Dim fctk05 As Double = bet.fctk05   'Pour les HA
                     If bet.fctk05 > 3.1 Then fctk05 = 3.1
-                    Dim fctd05 As Double = (2.25 * A1 * 1 * fctk05) / bet.γcd
-                    Dim fisr1 As Double = (aci.Ølong(.Prefa_TS_joint.indTS) / 4) * (0.9 * aci.fyk / fctd05)
+                    Dim fbd As Double = (2.25 * nita1 * 1 * fctk05) / bet.γcd
+                    Dim Anc_lb As Double = (aci.Ølong(.Prefa_TS_joint.indTS) / 4) * (0.9 * aci.fyk / fbd)
                     Dim Beta_a As Double = 1
                     Dim Beta_b As Double = 0.7
                     Dim Beta_c As Double = 1
@@ -479,9 +479,9 @@ Partial Module Code_Eurocode
                     Dim Beta_e As Double = 1.5
                     ' The β factors multiply to 0.735, so Lr = 0.735 lb. The minimum below is the
                     ' largest of 0.45 lb, 15 φ and 0.20 m.
-                    Dim Lr As Double = Beta_a * Beta_b * Beta_c * Beta_d * Beta_e * fisr1
+                    Dim Lr As Double = Beta_a * Beta_b * Beta_c * Beta_d * Beta_e * Anc_lb
                     'Minimams
-                    Dim Lbbmin As Double = Math.Max(0.3 * Beta_e * fisr1, Math.Max(15 * aci.Ølong(.Prefa_TS_joint.indTS), 0.2))
+                    Dim Lbbmin As Double = Math.Max(0.3 * Beta_e * Anc_lb, Math.Max(15 * aci.Ølong(.Prefa_TS_joint.indTS), 0.2))
                     If Lr < Lbbmin Then Lr = Lbbmin
                     .Prefa_TS_joint.Lacier1 = Math.Truncate(((2 * Lr) + .Prefa_esp + .Prefa_h + 0.01) * 10 ^ 2) / 10 ^ 2
                     'Solution B: suspente à 10 phi grand vide

@@ -781,11 +781,11 @@ Module RdM_Plaque
     ''' <summary>
     ''' Sums the Navier double series for one rectangular patch load on a plate simply supported on
     ''' all four edges. It fills R with Mx, My, twisting moment, shears Vx and Vy, and deflection at
-    ''' every grid point. U33 and U5 are the patch start and end in x as angles (x·π/Lx), and U4 and
+    ''' every grid point. U3 and U5 are the patch start and end in x as angles (x·π/Lx), and U4 and
     ''' U6 are the same in y. R's lists are cleared first, and the caller keeps the R object itself
     ''' in its combination lists.
     ''' </summary>
-    Private Sub Module_Calcul_Navier(ByVal dalle As Plancher, ByVal P0 As Double, ByVal U33 As Double, ByVal U4 As Double, ByVal U5 As Double, ByVal U6 As Double, ByVal D_pl As Double, ByVal Type As Integer, ByRef R As Result)
+    Private Sub Module_Calcul_Navier(ByVal dalle As Plancher, ByVal P0 As Double, ByVal U3 As Double, ByVal U4 As Double, ByVal U5 As Double, ByVal U6 As Double, ByVal D_pl As Double, ByVal Type As Integer, ByRef R As Result)
         Dim nu As Double
         Dim a As Double, b As Double, c As Double, d As Double, e As Double, g As Double, h As Double, i As Double, j As Double, k As Double, n As Double, o As Double
         Dim Mx(,), My(,) As Double
@@ -843,7 +843,7 @@ Module RdM_Plaque
                             ' the whole plate (α from 0 to π) gives 16·P0/(m·n·π²) for odd m and
                             ' n, and 0 when either is even. All integer terms are summed because
                             ' the patch need not be centred.
-                            Mx(ii, jj) = (4 * P0) / (ii * jj * Math.PI ^ 2) * (Math.Cos(ii * U33) - Math.Cos(ii * U5)) * (Math.Cos(jj * U4) - Math.Cos(jj * U6))
+                            Mx(ii, jj) = (4 * P0) / (ii * jj * Math.PI ^ 2) * (Math.Cos(ii * U3) - Math.Cos(ii * U5)) * (Math.Cos(jj * U4) - Math.Cos(jj * U6))
                             ' g = (m²/Lx² + n²/Ly²)². For example, m = n = 1 on a 4 m × 5 m plate
                             ' gives (0.0625 + 0.04)² ≈ 0.0105.
                             g = (ii ^ 2 / dalle.Lx ^ 2 + jj ^ 2 / dalle.Ly ^ 2) ^ 2
