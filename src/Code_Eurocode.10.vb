@@ -20,13 +20,11 @@ Partial Module Code_Eurocode
         '-----------
         Dim i, j, k, JH, nombre_combinaisons, Ac As Integer
         Dim Chaine As String
-        ' Used only as the True label of the Select Case on n_Forcer_Cont. It must stay True.
-        Dim incli As Boolean = True
         ' Spans are 1-based here, so row 0 is never written. Columns 0, 1 and 2 hold midspan, left
         ' support and right support.
         Dim Ac_ELS(General.PlanCont.Count, 2) As Double
         Dim n_ELS(General.PlanCont.Count, 2) As Double
-        Dim Yns, Ifs, σbc, n, nAs, m1, m2, maxAc, Ac_reel, inclinaison, Yrq, Ac_ELU As Double
+        Dim Yns, Ifs, σbc, n, nAs, m1, m2, maxAc, Ac_reel, inclinaison, φinf, Ac_ELU As Double
         Dim Ecm_eff, x(3) As Double
         Dim Mmax_ELS(3, General.PlanCont.Count, 2), x1Maxbis(3, General.PlanCont.Count) As Integer
         Dim nt As String = String.Empty
@@ -134,23 +132,20 @@ Partial Module Code_Eurocode
 
                                 Case False
 
-                                    ' The effective modulus divides Ecm by 1 + Yrq·(m2/m1), with
+                                    ' The effective modulus divides Ecm by 1 + φinf·(m2/m1), with
                                     ' m1 from combination nombre_combinaisons and m2 from
-                                    ' combination 4 at the same section. Example: Yrq = 2, m2/m1 =
+                                    ' combination 4 at the same section. Example: φinf = 2, m2/m1 =
                                     ' 0.6, Ecm = 33000 gives inclinaison = 1.2, Ecm_eff = 15000
                                     ' and n = 13.33. When m1 is zero the ratio is undefined, so the
-                                    ' full coefficient Yrq is used.
-                                    Calcul_Coef_Fluage(General.Aff.t0, General.Aff.RH, General.Aff.tinf, Yrq, rtf)
-                                    inclinaison = If(m1 = 0, Yrq, Yrq * (m2 / m1))
+                                    ' full coefficient φinf is used.
+                                    Calcul_Coef_Fluage(General.Aff.t0, General.Aff.RH, General.Aff.tinf, φinf, rtf)
+                                    inclinaison = If(m1 = 0, φinf, φinf * (m2 / m1))
                                     Ecm_eff = General.bet.Ecm / (1 + inclinaison)
-                                    ' 200000 is the steel modulus in MPa, so n is only a plain
+                                    ' Es, 200000, is the steel modulus in MPa, so n is only a plain
                                     ' ratio if Ecm is also in MPa.
-                                    n = 200000 / Ecm_eff
+                                    n = General.aci.Es / Ecm_eff
 
-                                ' incli is True and is never reassigned, so this case is the True
-                                ' branch of the Boolean Select. If incli changes, the forced value
-                                ' of n is no longer used.
-                                Case incli
+                                Case True
                                     ' A forced n below 2 counts as not entered. The default of 15
                                     ' is written back to the shared settings, so later spans read
                                     ' 15 and the warning is added only once.

@@ -274,8 +274,8 @@ Partial Module Code_Eurocode
                     ' The 0.00217 threshold equals c / 200000 only when c is about 435 MPa (fyk
                     ' 500 with γs 1.15). Below it the stress is elastic (200000 × strain); above
                     ' it a hardening branch is added to c.
-                    If ss > 0.00217 Then x = c + (ss - 0.00217) * 1111 Else x = 200000 * ss 'si su ou s > s2 : ajout de la longueur plastique
-                    If εs_inf > 0.00217 Then y = c + (εs_inf - 0.00217) * 1111 Else y = 200000 * εs_inf
+                    If ss > 0.00217 Then x = c + (ss - 0.00217) * 1111 Else x = aci.Es * ss 'si su ou s > s2 : ajout de la longueur plastique
+                    If εs_inf > 0.00217 Then y = c + (εs_inf - 0.00217) * 1111 Else y = aci.Es * εs_inf
                 Case 2 'palier plastique horizontal
                     εs_inf = 0.045
                     If α > 0.072 Then 'el : β(εs_inf)
@@ -284,8 +284,8 @@ Partial Module Code_Eurocode
                     Else
                         ss = εs_inf * (d - Csup) / (a - d)
                     End If
-                    If ss > 0.00217 Then x = c + (ss - 0.00217) * 842 Else x = 200000 * ss 'si su ou s > s2 : ajout de la longueur plastique
-                    If εs_inf > 0.00217 Then y = c + (εs_inf - 0.00217) * 1111 Else y = 200000 * εs_inf
+                    If ss > 0.00217 Then x = c + (ss - 0.00217) * 842 Else x = aci.Es * ss 'si su ou s > s2 : ajout de la longueur plastique
+                    If εs_inf > 0.00217 Then y = c + (εs_inf - 0.00217) * 1111 Else y = aci.Es * εs_inf
                 Case 3 'palier plastique horizontal
                     εs_inf = 0.0675
                     If α > 0.0493 Then 'el : β(εs_inf)

@@ -218,10 +218,10 @@ Partial Module Code_Eurocode
                     ' gives kt = 0.4.
                     kt = 0.4 'Combinaison quasi-permanente
                     αe = aci.Es / bet.Ecm
-                    Δεsm = (σs - kt * (fctm / ρ) * (1 + αe * ρ)) / 200000
+                    Δεsm = (σs - kt * (fctm / ρ) * (1 + αe * ρ)) / aci.Es
                     ' Apply the lower bound 0.6*σs/Es. In the example above the bound is
                     ' 7.5e-4, which is higher than the computed value, so the bound wins.
-                    If Δεsm < 0.6 * σs / 200000 Then Δεsm = 0.6 * σs / 200000
+                    If Δεsm < 0.6 * σs / aci.Es Then Δεsm = 0.6 * σs / aci.Es
                     ' Srmax and wmax are both in metres. For example, Srmax = 0.2 with Δεsm =
                     ' 7.5e-4 gives wk = 1.5e-4, which is 0.15 mm and is then compared with
                     ' wmax.

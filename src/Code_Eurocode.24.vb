@@ -473,7 +473,7 @@ Partial Module Code_Eurocode
         ' Steel strain bound with Es taken as 200000 MPa, converted to per mille. For example, σs
         ' = 250 MPa gives 0.6 × 250 / 200000 = 0.00075, shown as 0.750 ‰. Changing Es here would
         ' not change εsm_cm, which is computed elsewhere.
-        rtf.WriteString((0.6 * σs / 200000 * 1000).ToString("#0.000"))
+        rtf.WriteString((0.6 * σs / aci.Es * 1000).ToString("#0.000"))
         rtf.EndCell()
 
         rtf.DeclareCell(5500, -16777216, RtfAnsiTextWriter.VerticalAlign.Top, 10, 10, 10, 10)

@@ -51,53 +51,53 @@ Partial Module Code_Eurocode
                 ' Dans le premier quart de la travée
                 gauche = 1
                 droit = 2
-                indice_acier = Code_Eurocode.Indice_Acier(CType(.Item(1), Ferraillage_HA).φHA)
+                indice_acier = Code_Eurocode.Indice_Acier(.Item(1).φHA)
 
                 ' A nonzero L13acier means the left end already carries an anchorage length, and
                 ' X1acier and X1acierLS are then left as they are.
-                If CType(.Item(1), Ferraillage_HA).L13acier = 0.0 Then
+                If .Item(1).L13acier = 0.0 Then
                     Point_intersection_moment_positif(ELU_ELS, i1, droit, gauche, Mur, M1d, X1)
-                    CType(.Item(1), Ferraillage_HA).X1acier = X1
+                    .Item(1).X1acier = X1
                     ' The full-stress point lies one anchorage length to the right of the left
                     ' stop. Lscel_droit is truncated to hundredths first, so 0.437 adds 0.43.
-                    CType(.Item(1), Ferraillage_HA).X1acierLS = X1 + Math.Truncate(100 * Lscel_droit(1, 1, i1, ELU_ELS, σsd, False)) / 100
+                    .Item(1).X1acierLS = X1 + Math.Truncate(100 * Lscel_droit(1, 1, i1, ELU_ELS, σsd, False)) / 100
                     ' Only lprimeprime from this call is used below. It moves the stop and the
                     ' full-stress point by the same amount, together with a1.
                     Interception(ELU_ELS, i1, droit, gauche, Mur, M1d, lprime, lprimeprime)
-                    CType(.Item(1), Ferraillage_HA).X1acierLS = _
-                        CType(.Item(1), Ferraillage_HA).X1acierLS - lprimeprime / 100 - General.PlanCont(i1 - 1).a1
-                    CType(.Item(1), Ferraillage_HA).X1acier = _
-                        CType(.Item(1), Ferraillage_HA).X1acier - lprimeprime / 100 - General.PlanCont(i1 - 1).a1
+                    .Item(1).X1acierLS = _
+                        .Item(1).X1acierLS - lprimeprime / 100 - General.PlanCont(i1 - 1).a1
+                    .Item(1).X1acier = _
+                        .Item(1).X1acier - lprimeprime / 100 - General.PlanCont(i1 - 1).a1
                     ' These clamps run after the shift, so a left stop never lies before the start
                     ' of the span.
-                    If CType(.Item(1), Ferraillage_HA).X1acierLS < 0 Then
-                        CType(.Item(1), Ferraillage_HA).X1acierLS = 0.0
+                    If .Item(1).X1acierLS < 0 Then
+                        .Item(1).X1acierLS = 0.0
                     End If
-                    If CType(.Item(1), Ferraillage_HA).X1acier < 0 Then
-                        CType(.Item(1), Ferraillage_HA).X1acier = 0.0
+                    If .Item(1).X1acier < 0 Then
+                        .Item(1).X1acier = 0.0
                     End If
                 End If
                 ' droit stays 2; only gauche moves to 2 for the right-hand stop.
                 gauche = 2
-                If CType(.Item(1), Ferraillage_HA).L23acier = 0.0 Then
+                If .Item(1).L23acier = 0.0 Then
                     Point_intersection_moment_positif(ELU_ELS, i1, droit, gauche, Mur, M1d, X1)
-                    CType(.Item(1), Ferraillage_HA).X2acier = X1
+                    .Item(1).X2acier = X1
                     ' The right-hand full-stress point lies one anchorage length to the left of
                     ' the stop, mirroring the left end.
-                    CType(.Item(1), Ferraillage_HA).X2acierLS = X1 - Math.Truncate(100 * Lscel_droit(1, 1, i1, ELU_ELS, σsd, False)) / 100
+                    .Item(1).X2acierLS = X1 - Math.Truncate(100 * Lscel_droit(1, 1, i1, ELU_ELS, σsd, False)) / 100
                     ' This lower clamp applies before the L'' shift, so after the shift the value
                     ' is bounded only above, by Lx.
-                    If CType(.Item(1), Ferraillage_HA).X2acierLS < 0 Then CType(.Item(1), Ferraillage_HA).X2acierLS = 0.0
+                    If .Item(1).X2acierLS < 0 Then .Item(1).X2acierLS = 0.0
                     Interception(ELU_ELS, i1, droit, gauche, Mur, M1d, lprime, lprimeprime)
-                    CType(.Item(1), Ferraillage_HA).X2acierLS = _
-                        CType(.Item(1), Ferraillage_HA).X2acierLS + lprimeprime / 100 - General.PlanCont(i1 - 1).a1
-                    CType(.Item(1), Ferraillage_HA).X2acier = _
-                        CType(.Item(1), Ferraillage_HA).X2acier + lprimeprime / 100 - General.PlanCont(i1 - 1).a1
+                    .Item(1).X2acierLS = _
+                        .Item(1).X2acierLS + lprimeprime / 100 - General.PlanCont(i1 - 1).a1
+                    .Item(1).X2acier = _
+                        .Item(1).X2acier + lprimeprime / 100 - General.PlanCont(i1 - 1).a1
                     ' The upper clamps keep both right-hand positions within the span length Lx.
-                    If CType(.Item(1), Ferraillage_HA).X2acierLS > General.PlanCont(i1 - 1).Lx _
-                      Then CType(.Item(1), Ferraillage_HA).X2acierLS = General.PlanCont(i1 - 1).Lx
-                    If CType(.Item(1), Ferraillage_HA).X2acier > General.PlanCont(i1 - 1).Lx _
-                      Then CType(.Item(1), Ferraillage_HA).X2acier = General.PlanCont(i1 - 1).Lx
+                    If .Item(1).X2acierLS > General.PlanCont(i1 - 1).Lx _
+                      Then .Item(1).X2acierLS = General.PlanCont(i1 - 1).Lx
+                    If .Item(1).X2acier > General.PlanCont(i1 - 1).Lx _
+                      Then .Item(1).X2acier = General.PlanCont(i1 - 1).Lx
                 End If
             End If
         End With
@@ -127,38 +127,38 @@ Partial Module Code_Eurocode
                     gauche = 1
                     droit = 2
 
-                    If CType(.Item(1), Ferraillage_TS).L13acier = 0.0 Then
+                    If .Item(1).L13acier = 0.0 Then
                         Point_intersection_moment_positif(ELU_ELS, i1, droit, gauche, Mur, M1d, X1)
-                        CType(.Item(1), Ferraillage_TS).X1acier = X1
-                        CType(.Item(1), Ferraillage_TS).X1acierLS = X1 + Math.Truncate(100 * Lscel_droit(1, 1, i1, ELU_ELS, σsd, False)) / 100
+                        .Item(1).X1acier = X1
+                        .Item(1).X1acierLS = X1 + Math.Truncate(100 * Lscel_droit(1, 1, i1, ELU_ELS, σsd, False)) / 100
                         Interception(ELU_ELS, i1, droit, gauche, Mur, M1d, lprime, lprimeprime)
-                        CType(.Item(1), Ferraillage_TS).X1acierLS = _
-                            CType(.Item(1), Ferraillage_TS).X1acierLS - lprimeprime / 100 - General.PlanCont(i1 - 1).a1
-                        CType(.Item(1), Ferraillage_TS).X1acier = _
-                            CType(.Item(1), Ferraillage_TS).X1acier - lprimeprime / 100 - General.PlanCont(i1 - 1).a1
-                        If CType(.Item(1), Ferraillage_TS).X1acierLS < 0 Then
-                            CType(.Item(1), Ferraillage_TS).X1acierLS = 0.0
+                        .Item(1).X1acierLS = _
+                            .Item(1).X1acierLS - lprimeprime / 100 - General.PlanCont(i1 - 1).a1
+                        .Item(1).X1acier = _
+                            .Item(1).X1acier - lprimeprime / 100 - General.PlanCont(i1 - 1).a1
+                        If .Item(1).X1acierLS < 0 Then
+                            .Item(1).X1acierLS = 0.0
                         End If
-                        If CType(.Item(1), Ferraillage_TS).X1acier < 0 Then
-                            CType(.Item(1), Ferraillage_TS).X1acier = 0.0
+                        If .Item(1).X1acier < 0 Then
+                            .Item(1).X1acier = 0.0
                         End If
                     End If
                     gauche = 2
-                    If CType(.Item(1), Ferraillage_TS).L23acier = 0.0 Then
+                    If .Item(1).L23acier = 0.0 Then
                         Point_intersection_moment_positif(ELU_ELS, i1, droit, gauche, Mur, M1d, X1)
-                        CType(.Item(1), Ferraillage_TS).X2acier = X1
-                        CType(.Item(1), Ferraillage_TS).X2acierLS =
+                        .Item(1).X2acier = X1
+                        .Item(1).X2acierLS =
                                              X1 - Math.Truncate(100 * Lscel_droit(1, 1, i1, ELU_ELS, σsd, False)) / 100
-                        If CType(.Item(1), Ferraillage_TS).X2acierLS < 0 Then CType(.Item(1), Ferraillage_TS).X2acierLS = 0.0
+                        If .Item(1).X2acierLS < 0 Then .Item(1).X2acierLS = 0.0
                         Interception(ELU_ELS, i1, droit, gauche, Mur, M1d, lprime, lprimeprime)
-                        CType(.Item(1), Ferraillage_TS).X2acierLS =
-                        CType(.Item(1), Ferraillage_TS).X2acierLS + lprimeprime / 100 - General.PlanCont(i1 - 1).a1
-                        CType(.Item(1), Ferraillage_TS).X2acier =
-                       CType(.Item(1), Ferraillage_TS).X2acier + lprimeprime / 100 - General.PlanCont(i1 - 1).a1
-                        If CType(.Item(1), Ferraillage_TS).X2acierLS > General.PlanCont(i1 - 1).Lx _
-                          Then CType(.Item(1), Ferraillage_TS).X2acierLS = General.PlanCont(i1 - 1).Lx
-                        If CType(.Item(1), Ferraillage_TS).X2acier > General.PlanCont(i1 - 1).Lx _
-                          Then CType(.Item(1), Ferraillage_TS).X2acier = General.PlanCont(i1 - 1).Lx
+                        .Item(1).X2acierLS =
+                        .Item(1).X2acierLS + lprimeprime / 100 - General.PlanCont(i1 - 1).a1
+                        .Item(1).X2acier =
+                       .Item(1).X2acier + lprimeprime / 100 - General.PlanCont(i1 - 1).a1
+                        If .Item(1).X2acierLS > General.PlanCont(i1 - 1).Lx _
+                          Then .Item(1).X2acierLS = General.PlanCont(i1 - 1).Lx
+                        If .Item(1).X2acier > General.PlanCont(i1 - 1).Lx _
+                          Then .Item(1).X2acier = General.PlanCont(i1 - 1).Lx
                     End If
                 End With
             End If
@@ -224,7 +224,7 @@ Partial Module Code_Eurocode
                                 '________________________________________________
                                 ' Lit acier supérieur juste au nu
                                 If .LitSupG(0).X2acier > .Lx Then
-                                    indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupG(0), Ferraillage_HA).φHA)
+                                    indice_acier = Code_Eurocode.Indice_Acier(.LitSupG(0).φHA)
                                     ancrage_acier_console(i1, indice_acier, L21, L22, L23)
                                     .LitSupG(0).X2acier = .Lx - .enrLat - L23
                                     .LitSupG(0).X2acierLS = .Lx - .enrLat - L23
@@ -235,7 +235,7 @@ Partial Module Code_Eurocode
                                     ' poursuite de la console
                                     .LitSupG(0).X1acier = 0.0
                                     .LitSupG(0).X1acierLS = 0.0
-                                    indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupG(0), Ferraillage_HA).φHA)
+                                    indice_acier = Code_Eurocode.Indice_Acier(.LitSupG(0).φHA)
                                     ' On rajoute un ancrage de 1/4 de la poutre
                                     If General.Aff.Consol_Equerre = True Then
                                         ancrage_acier_console(i1, indice_acier, L21, L22, L23)
@@ -260,7 +260,7 @@ Partial Module Code_Eurocode
                                 '________________________________________________
                                 ' lit acier plus bas
                                 Point_intersection_moment_negatif(ELU_ELS, i1, 2, n, Mur, courbe_moment, x0, x1min, M2d, x2)
-                                indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupG(n - 1), Ferraillage_HA).φHA)
+                                indice_acier = Code_Eurocode.Indice_Acier(.LitSupG(n - 1).φHA)
                                 '________________________________________________
                                 ' Le BAEL exige que l'effort soit équilibré au droit du premier appui intérieur
                                 '==============================================================================
@@ -525,7 +525,7 @@ Partial Module Code_Eurocode
                             Case 1
                                 ' Lit acier Supérieur juste au nu c'est Forcement le sup de gauche
                                 If .LitSupD(0).X1acier < 0 Then
-                                    indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
+                                    indice_acier = Code_Eurocode.Indice_Acier(.LitSupD(0).φHA)
                                     ancrage_acier_console(i1, indice_acier, L11, L12, L13)
                                     .LitSupD(0).X1acier = .enrLat + L13
                                     .LitSupD(0).X1acierLS = .enrLat + L13
@@ -537,7 +537,7 @@ Partial Module Code_Eurocode
                                     ' poursuite de la console
                                     .LitSupD(0).X2acier = .Lx
                                     .LitSupD(0).X2acierLS = .Lx
-                                    indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
+                                    indice_acier = Code_Eurocode.Indice_Acier(.LitSupD(0).φHA)
                                     ' le BAEL ne prévois pas l'ancrage d'armature à la fin d'une console !!!
                                     If General.Aff.Consol_Equerre = True Then
                                         ancrage_acier_console(i1, indice_acier, L11, L12, L13)
@@ -562,7 +562,7 @@ Partial Module Code_Eurocode
                                 .LitSupD(n - 1).X2acier = .Lx
                                 .LitSupD(n - 1).X2acierLS = .Lx
                                 .LitSupD(n - 1).X1acier = Math.Truncate(x3 * 100) / 100
-                                indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(n - 1), Ferraillage_HA).φHA)
+                                indice_acier = Code_Eurocode.Indice_Acier(.LitSupD(n - 1).φHA)
                                 ' CInt rounds the full-stress point to the nearest hundredth, so
                                 ' 2.347 is stored as 2.35, while the stop itself is truncated.
                                 .LitSupD(n - 1).X1acierLS = x3 + Lscel_droit(n - 1, 3, i1, ELU_ELS, σsd, True)
@@ -616,7 +616,7 @@ Partial Module Code_Eurocode
                                         CInt(Math.Truncate(x0(ELU_ELS, i1, 2) - 100 * .al)) / 100
                                     ' Test si les barres arrêter le lit supérieur
                                     If .LitSupD(0).X1acier < 0 Then
-                                        indice_acier = Code_Eurocode.Indice_Acier(CType(.LitSupD(0), Ferraillage_HA).φHA)
+                                        indice_acier = Code_Eurocode.Indice_Acier(.LitSupD(0).φHA)
                                         If i1 = 1 Then ' recalculer l'ancrage mur1 flexion composée
                                             Aff.msg_Avertiss.Add("Travée n°" & i1.ToString & " - Epure lit acier appui droit: Problème de courbe de moment dans module Epure_lit_acier_appui_droit")
                                         Else

@@ -70,7 +70,7 @@ Partial Module Code_Eurocode
                             ' undefined, so the full coefficient Φ is used.
                             n = If(Mu = 0, Φ, Φ * (Mu_ / Mu))
                             Ecm_ = bet.Ecm / (1 + n)
-                            i = 200000 / Ecm_
+                            i = aci.Es / Ecm_
                         Case True 'n forcé par utilisateur
                             ' A forced value below 2 counts as not entered. Writing 15 back into
                             ' aci.n_Cont means later spans pass this test, so the warning is added
@@ -629,10 +629,10 @@ Partial Module Code_Eurocode
                     Kt = 0.4          'Facteur de durée de chargement
                     αe = aci.Es / bet.Ecm 'Coef équivalence court terme acier/béton
                     'Déf relative moyenne
-                    εm = (ss - Kt * (fct / rhoseff) * (1 + αe * rhoseff)) / 200000
+                    εm = (ss - Kt * (fct / rhoseff) * (1 + αe * rhoseff)) / aci.Es
                     'Déf rélative min
-                    If εm < 0.6 * ss / 200000 Then
-                        εm = 0.6 * ss / 200000
+                    If εm < 0.6 * ss / aci.Es Then
+                        εm = 0.6 * ss / aci.Es
                     End If
                     ' The lines above compute εm = (σs − kt·fct/ρeff·(1 + αe·ρeff)) / 200000 with
                     ' a floor of 0.6·σs/200000. Example: σs = 250, fct = 2.9, ρeff = 0.02, αe =

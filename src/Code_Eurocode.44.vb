@@ -271,7 +271,7 @@ Partial Module Code_Eurocode
 
 
         ' --- Declaration of variables ---
-        Dim γs As Double = Aci.fyk / Aci.γsd
+        Dim fywd As Double = Aci.fyk / Aci.γsd
         Dim coef_CRdc As Double = 0.18 / Bet.γcd
 
         Dim VEdx, VEdy, VEdMax As Double
@@ -287,7 +287,6 @@ Partial Module Code_Eurocode
 
         ' Strength reduction factor ν1 of EC2 6.6N. For example, fck = 30 gives 0.528.
         Dim ν1 As Double = 0.6 * (1 - Bet.fck / 250)
-        Dim ν_Vrdc3 As Double = ν1
         Dim fcd As Double = Bet.fck / (Bet.γcd)
 
         ' Minimum shear steel ratio 0.08√fck/fyk. For example, fck = 25 and fyk = 500 give 0.0008.
@@ -377,7 +376,7 @@ Partial Module Code_Eurocode
 
                 ' EC2 éq(NF) 6.9
 
-                VrdMax = 0.9 * .dInf * ν_Vrdc3 * fcd / (Cotgt(.Θ_Tr) + Math.Tan(.Θ_Tr))
+                VrdMax = 0.9 * .dInf * ν1 * fcd / (Cotgt(.Θ_Tr) + Math.Tan(.Θ_Tr))
 
             End With
 
@@ -399,7 +398,7 @@ Partial Module Code_Eurocode
                 ' MN like VEd, which is why the crushing check above compares them directly.
                 If VEdx * 1000 > Math.Max(Vrdc1, Vmin_Rd) Or VEdy * 1000 > Math.Max(Vrdc1, Vmin_Rd) Then
 
-                    Calcul_Ferraillage_Tranchant_4appuis(n, VEdMax, γs, Ast_Ecart_Max, rtf)
+                    Calcul_Ferraillage_Tranchant_4appuis(n, VEdMax, fywd, Ast_Ecart_Max, rtf)
 
                 End If
             End If
@@ -672,7 +671,7 @@ Partial Module Code_Eurocode
             ' Along x, the count includes both ends (+1); along y it does not. The same n is
             ' printed as the x count in the report.
             n = CInt(Math.Truncate(.Lx / .HATr.st_Long) + 1)
-            ny_Modele = CDec(Math.Truncate(.Ly / .HATr.st_Trans))
+            ny_Modele = Math.Truncate(.Ly / .HATr.st_Trans)
             ny_Modele = CInt(Math.Round(ny_Modele))
             .HATr.nModele = CInt(n * ny_Modele)
 
