@@ -151,13 +151,7 @@ Public Class FrmCourbe
     End Sub
 
     Private Sub RbtnELUFond_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RbtnELUFond.CheckedChanged
-        Dim Iu As Integer
-        If RbtnELUFond.Checked = True Then
-            CBoxAffichage.Items.Clear()
-            For Iu = 1 To General.Aff.ELU
-                CBoxAffichage.Items.Add("Combinaison ELU Fondamental - N°" & Iu)
-            Next
-        End If
+        If RbtnELUFond.Checked = True Then Additems()
     End Sub
 
     Private Sub RbtnELUAccid_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RbtnELUAccid.CheckedChanged
