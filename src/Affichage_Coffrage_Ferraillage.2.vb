@@ -177,8 +177,8 @@ Partial Module Affichage_Coffrage_Ferraillage
         '===================================
         XA = OriX + red * PlanCont(0).LappG
         ' Edge meshes continue from the highest joint-mesh number already used.
-        If numero_pan2 > numero_pan1 Then
-            numero_pan1 = numero_pan2
+        If numero_pan1 > numero_pan2 Then
+            numero_pan2 = numero_pan1
         End If
         For n_pan = 0 To PlanCont.Count - 1
 

@@ -647,10 +647,10 @@ Partial Module Affichage_Coffrage_Ferraillage
                 ' Trèmie de la travée
                 For j = 1 To ._Tremie.Count
 
-                    ' Only openings whose start yA lies strictly inside this panel's width are
-                    ' drawn here. An opening starting exactly on a panel edge, or in an earlier
-                    ' panel, is not drawn on this one.
-                    If ._Tremie(j - 1)._yA > Ly_prec And ._Tremie(j - 1)._yA < Ly_prec + .Prefa_Ly(i) Then
+                    ' Only openings whose start yA lies within this panel's width, its start edge
+                    ' included, are drawn here. An opening starting in an earlier panel is not
+                    ' drawn on this one.
+                    If ._Tremie(j - 1)._yA >= Ly_prec And ._Tremie(j - 1)._yA < Ly_prec + .Prefa_Ly(i) Then
 
                         ' Together with the next line this gives the distance from this panel's
                         ' lower edge to the opening start, that is yA - Ly_prec. For example, with

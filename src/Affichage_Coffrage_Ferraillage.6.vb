@@ -456,11 +456,10 @@ Partial Module Affichage_Coffrage_Ferraillage
 
                 'Affiche des tremies
                 For i_tremie As Integer = 1 To ._Tremie.Count
-                    ' An opening belongs to this panel only if its _yA lies strictly inside the
-                    ' panel's width. An opening that starts exactly on a panel boundary is listed
-                    ' under neither panel. recherche_ref still holds the last used row, and each
-                    ' row below increments it before drawing.
-                    If ._Tremie(i_tremie - 1)._yA > distprec And ._Tremie(i_tremie - 1)._yA < distprec + .Prefa_Ly(NumPredal - 1) And ._Tremie(i_tremie - 1)._type_chevetre = 2 Then
+                    ' An opening belongs to this panel only if its _yA lies within the panel's
+                    ' width, its start edge included. recherche_ref still holds the last used row,
+                    ' and each row below increments it before drawing.
+                    If ._Tremie(i_tremie - 1)._yA >= distprec And ._Tremie(i_tremie - 1)._yA < distprec + .Prefa_Ly(NumPredal - 1) And ._Tremie(i_tremie - 1)._type_chevetre = 2 Then
 
                         'Prépartion du portefeuille
                         recherche_ref += 1

@@ -350,6 +350,10 @@ Partial Module Code_Eurocode
                            rtf.NewLine()
                            ._Tremie(i - 1)._type_chevetre = 1
                            ysuspente = 0.3
+                        Else
+                           rtf.WriteString(" - trémie n°" & (i).ToString & ": renforcement nécessaire par renforts barres HA et chevêtre.")
+                           rtf.NewLine()
+                           If ._Tremie(i - 1)._Ly <= ._Tremie(i - 1)._Lx Then ysuspente = ._Tremie(i - 1)._Ly / 2 Else ysuspente = ._Tremie(i - 1)._Ly / 3
                         End If
                         Renforcement_Tremie_Chevetre_et_barresHA(i, PlanCont.IndexOf(pl) + 1, section_renfort, Section_Chevetre, 1, ysuspente, rtf)
                      End If

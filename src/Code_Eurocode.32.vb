@@ -257,9 +257,9 @@ Partial Module Code_Eurocode
             ' reassigned for the X direction.
             Lpx = Math.Max(._Tremie(i - 1)._xA, .Lx - ._Tremie(i - 1)._Lx - ._Tremie(i - 1)._xA)
             If ._Tremie(i - 1)._Cloison Then  'Cloison extensible seulement
-                PL = P_av + 0.005
+                PL = 0.005
             End If
-            PL = P_av * Lpx / 2
+            PL = (P_av + PL) * Lpx / 2
             ' calcul du Moment sur bord longitudinal, direction Y
             Mtremie_Y = PL * (._Tremie(i - 1)._Ly ^ 2) / 8
             fcd = bet.fck / bet.γcd

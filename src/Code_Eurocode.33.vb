@@ -35,10 +35,10 @@ Partial Module Code_Eurocode
             'Il faut prendre la zone la plus grande
             Long_porteuse = Math.Max(.[_Tremie](i - 1)._xA, .Lx - .[_Tremie](i - 1)._Lx - .[_Tremie](i - 1)._xA)
             If .[_Tremie](i - 1)._Cloison = True Then
-                L_ap = P1 + 0.005
+                L_ap = 0.005
             End If
             'Calcul moment
-            L_ap = (P1) * Long_porteuse / 2
+            L_ap = (P1 + L_ap) * Long_porteuse / 2
             'Verification aciers principaux
             Dim Fd, Fyd As Double
             With bet
@@ -407,7 +407,7 @@ Partial Module Code_Eurocode
                     End If
                 Next
                 'On rajoute le poids propre de la dalle
-                Long_Ap_Q_inst += 0.25 * .H
+                Long_Ap_Q_inst += 0.025 * .H
                 ' corde here is half the variable load. No extra joint steel is added while Q < 2
                 ' G and Q/2 < 0.005.
                 corde = long_Ap_Q * 0.5
@@ -455,11 +455,11 @@ Partial Module Code_Eurocode
                     Calcul_ELU_armature_flexion_poutre_rectangulaire(1, _
                                                                      General.PlanCont.IndexOf(Pl_c) + 1, _
                                                                      0, L_Ap, corde, PivA, _
-                                                                     0, 0, Nothing, 0, True)
+                                                                     0, 0, New Double(12) {}, 0, True)
                     'Choix du diamètre et du recouvrement
                     Dim bo As Integer
                     ' Takes the first of the six meshes whose As_long exceeds the area in PivA. If
-                    ' none does, indTS keeps its previous value.
+                    ' none does, the heaviest is taken with a warning.
                     For bo = 1 To 6
                         If PivA(1, General.PlanCont.IndexOf(Pl_c) + 1, 0) < aci.As_long(bo - 1) Then
                             'ajouté ci dessous le 20/03/09
@@ -467,6 +467,7 @@ Partial Module Code_Eurocode
                             Exit For
                         End If
                     Next
+                    If bo > 6 Then .Prefa_TS_joint.indTS = 5 : General.Aff.msg_Avertiss.Add("Travée n°" & (General.PlanCont.IndexOf(Pl_c) + 1).ToString & ": aciers de joint des prédalles supérieurs au treillis le plus lourd - A revoir")
                     Dim nita1 As Double = 0.7
                     Dim fctk05 As Double = bet.fctk05   'Pour les HA
                     If bet.fctk05 > 3.1 Then fctk05 = 3.1

@@ -35,9 +35,9 @@ Partial Module Code_Eurocode
                         If pl._Tremie.Count >= 1 Then
                             Dim nbTrem As Integer = pl._Tremie.Count
                             For j = 1 To nbTrem
-                                ' The comparisons are strict, so an opening lying exactly on a
-                                ' panel edge does not give that panel its own model.
-                                If pl._Tremie(j - 1)._yA > pas And pl._Tremie(j - 1)._yA < pas + .Prefa_Ly(i - 1) Then
+                                ' An opening starting exactly on the panel's start edge also
+                                ' gives that panel its own model.
+                                If pl._Tremie(j - 1)._yA >= pas And pl._Tremie(j - 1)._yA < pas + .Prefa_Ly(i - 1) Then
                                     ind = ind + 1
                                     .Prefa_modele.Add(ind)
                                     modif = False

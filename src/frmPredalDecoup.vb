@@ -216,8 +216,8 @@ Public Class frmPredalDecoup
             ' Last span: stop here, since PlanCont(i + 1) would be out of range.
             If i = PlanCont.Count - 1 Then Exit Sub
 
-            x1 = x2 + ech * (PlanCont(i).LappD - PlanCont(i + 1).Prefa_ReposG)
-            x2 = x1 + ech * (PlanCont(i + 1).Lx + PlanCont(i + 1).Prefa_ReposD)
+            x1 = x2 + ech * (PlanCont(i).LappD - PlanCont(i).Prefa_ReposD - PlanCont(i + 1).Prefa_ReposG)
+            x2 = x1 + ech * (PlanCont(i + 1).Prefa_ReposG + PlanCont(i + 1).Lx + PlanCont(i + 1).Prefa_ReposD)
 
         Next
 

@@ -21,6 +21,16 @@ Public Class PredallesTests
         General.Aff.Combinaison_ELU_ELS()
     End Sub
 
+    ''' <summary>The example's two spans in precast panels 2.40 m wide, their bearings chosen as reposLisse says.</summary>
+    Private Shared Function Exemple_en_predalles(reposLisse As Integer) As frmPlancher
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        For Each p In General.PlanCont
+            p.Prefa = True : p.Prefa_h = 0.05 : p.Prefa_L = 2.4 : p.Prefa_esp = 0.01 : p.Prefa_etai_L = 1.5 : p.Prefa_ReposLisse = reposLisse
+        Next
+        Return f
+    End Function
+
     ''' <summary>Runs Calcul; when the cutting window shows, answer(window) acts on it. Returns the message boxes.</summary>
     Private Shared Function Calcul(f As frmPlancher, answer As Action(Of frmPredalDecoup)) As List(Of String)
         Return Programme.Messages(Sub()
@@ -84,11 +94,7 @@ Public Class PredallesTests
     ''' <summary>The example's two spans on 2.40 m panels: "précédente" from the last panel meets, in reverse, the panels "suivante" met.</summary>
     <Fact>
     Public Sub Precedente_revient_sur_les_predalles_de_suivante()
-        Dim f = Programme.Demarrer()
-        Programme.Ouvrir(f, Programme.Exemple)
-        For Each p In General.PlanCont
-            p.Prefa = True : p.Prefa_h = 0.05 : p.Prefa_L = 2.4 : p.Prefa_esp = 0.01 : p.Prefa_etai_L = 1.5 : p.Prefa_ReposLisse = 2
-        Next
+        Dim f = Exemple_en_predalles(2)
         Calcul(f, Sub(d) d.BtnOK.PerformClick())
         Dim vus As New List(Of String)
         Dim voir = Sub(b As ToolStripItem)
@@ -151,6 +157,72 @@ Public Class PredallesTests
         Dim note = ArmaturesTests.Note()
         Assert.Contains("VEdi ≤ Vrdi", note)
         Assert.Contains("fctmfl (= 3,64MPa)", note)
+    End Sub
+
+    ''' <summary>
+    ''' The joint between panels gets a mesh of its own once Q reaches twice G, the slab's weight at 25 kN/m³ included,
+    ''' or 10 kN/m²: a 12 cm slab under Q 8 kN/m² alone; a 50 cm slab under Q 12 kN/m², whose joint needs more than
+    ''' the heaviest of the six meshes, takes that one and warns.
+    ''' </summary>
+    <Theory, InlineData(0.12, 0.0, 0.008, 2, False), InlineData(0.5, 0.006, 0.012, 5, True)>
+    Public Sub Le_joint_des_predalles_suit_la_charge(h As Double, g As Double, q As Double, treillis As Integer, avertissement As Boolean)
+        Dim f = Programme.Demarrer()
+        Projet()
+        With General.PlanCont(0)
+            .H = h : .Chge(0).P1 = g : .Chge(1).P1 = q
+        End With
+        General.Aff.Affich_Predal = False
+        Assert.Contains(Programme.Messages(Sub() f.mnuCalcul.PerformClick()), Function(t) t.Contains("Calcul terminé"))
+        Assert.Equal(treillis, General.PlanCont(0).Prefa_TS_joint.indTS)
+        Assert.Equal(avertissement, General.Aff.msg_Avertiss.Any(Function(t) t.Contains("aciers de joint")))
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>
+    ''' The span's joint mesh is one 4 m sheet, mark 1; on the plan of the complementary bottom steel (100 px/m from
+    ''' x 0, y 150) the top support's edge mesh below it carries the next mark, 2, found by matching that digit drawn
+    ''' alone in the plan's font.
+    ''' </summary>
+    <Fact>
+    Public Sub Le_treillis_de_rive_suit_les_reperes_des_treillis_de_joint()
+        Dim f = Programme.Demarrer()
+        Projet()
+        Calcul(f, Sub(d) d.BtnOK.PerformClick())
+        Using bmp As New Bitmap(930, 900), g = Graphics.FromImage(bmp), modele As New Bitmap(20, 20), gm = Graphics.FromImage(modele)
+            g.Clear(Color.White) : gm.Clear(Color.White)
+            Affichage_Coffrage_Ferraillage.Affichage_Dalle_Pleine(g, 1, 5, bmp.Width, bmp.Height)
+            gm.DrawString("2", New Font("Times New Roman", 9, FontStyle.Regular), Brushes.Black, 0, 0)
+            Dim points = (From x In Enumerable.Range(0, 20) From y In Enumerable.Range(0, 20) Where modele.GetPixel(x, y).R < 128 Select New Point(x, y)).ToList()
+            ' The edge mesh's circle: half the sheet from the left support, halfway down its part in the span.
+            Dim yc = CInt(150 + 100 * (General.PlanCont(0).LappH + General.PlanCont(0).Prefa_TS_RiveLaterale.X2acier / 2) + 10)
+            Assert.True((From x0 In Enumerable.Range(200, 20) From y0 In Enumerable.Range(yc - 15, 20)).Any(Function(o) points.All(Function(p) bmp.GetPixel(o.x0 + p.X, o.y0 + p.Y).R < 128)))
+        End Using
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>
+    ''' The example in precast panels on 5 cm bearings: the cutting window draws span 2's panels from 5 cm left of
+    ''' that span's left support face, the window's scale taken from span 1's panels.
+    ''' </summary>
+    <Fact>
+    Public Sub Le_decoupage_dessine_les_predalles_de_la_travee_2_sur_leur_appui()
+        Dim f = Exemple_en_predalles(3)
+        For Each p In General.PlanCont
+            p.Prefa_ReposG = 0.05 : p.Prefa_ReposD = 0.05
+        Next
+        Dim rouges As New List(Of Integer)
+        Calcul(f, Sub(d)
+                      Using b As New Bitmap(d.Pb.Width, d.Pb.Height)
+                          d.Pb.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+                          ' The columns of the panels' red sides.
+                          rouges.AddRange(From x In Enumerable.Range(0, b.Width) Where Enumerable.Range(0, b.Height).Count(Function(y) b.GetPixel(x, y).R > 200 AndAlso b.GetPixel(x, y).G < 80) > 30)
+                      End Using
+                      d.BtnOK.PerformClick()
+                  End Sub)
+        Dim p1 = General.PlanCont(0), p2 = General.PlanCont(1)
+        Dim ech = (rouges(1) - rouges(0)) / (p1.Prefa_ReposG + p1.Lx + p1.Prefa_ReposD)
+        Assert.InRange(rouges(2), rouges(1) + ech * (p1.LappD - p1.Prefa_ReposD - p2.Prefa_ReposG) - 1.5, rouges(1) + ech * (p1.LappD - p1.Prefa_ReposD - p2.Prefa_ReposG) + 1.5)
+        Programme.Arreter()
     End Sub
 
 End Class

@@ -1,13 +1,13 @@
 Public Class TremiesTests
 
-    ''' <summary>The test floor: one precast span 5 m × 6 m on 2.40 m panels, G 6.5 and Q 3.5 kN/m², 1 m × ly openings at x(A) 2 m and these y(A).</summary>
-    Private Shared Function Calcule(yA As Double(), Optional ly As Double = 1) As frmPlancher
+    ''' <summary>The test floor: one precast span 5 m × 6 m on 2.40 m panels, G 6.5 and Q 3.5 kN/m², lx × ly openings at x(A) 2 m and these y(A), under a partition or not.</summary>
+    Private Shared Function Calcule(yA As Double(), Optional ly As Double = 1, Optional cloison As Boolean = False, Optional lx As Double = 1) As frmPlancher
         Dim f = Programme.Demarrer()
         PredallesTests.Projet()
         With General.PlanCont(0)
             .Lx = 5 : .Prefa_L = 2.4 : .Prefa_etai_L = 1.5 : .Chge(0).P1 = 0.0065 : .Chge(1).P1 = 0.0035
             For Each c In .Chge : c.Lx = 5 : Next
-            For Each y In yA : ._Tremie.Add(New Tremie With {._xA = 2, ._yA = y, ._Lx = 1, ._Ly = ly}) : Next
+            For Each y In yA : ._Tremie.Add(New Tremie With {._xA = 2, ._yA = y, ._Lx = lx, ._Ly = ly, ._Cloison = cloison}) : Next
         End With
         General.aci.Ha_Lg = {True, True, True, True, True, False, False, False, False, False}.ToList()
         General.Aff.Affich_Predal = False
@@ -84,6 +84,41 @@ Public Class TremiesTests
         End With
         ' The last twelve rows: the mass line.
         Assert.EndsWith(avec.Substring(avec.Length - 12 * 450), dessin())
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>A partition on the opening adds 5 kN/m to the strip beside it: the steel across the span grows, in the embedded band (y(A) 0.7 m) and beside the trimmer (2.5 m).</summary>
+    <Theory, InlineData(0.7), InlineData(2.5)>
+    Public Sub La_cloison_sur_la_tremie_charge_ses_aciers(yA As Double)
+        Dim calcules = Function(cloison As Boolean)
+                           Calcule({yA}, cloison:=cloison)
+                           Return Double.Parse(Text.RegularExpressions.Regex.Match(ArmaturesTests.Note(), "sens NON porteur.*?aciers calculés = ([\d,]+)cm²").Groups(1).Value, New Globalization.CultureInfo("fr-FR"))
+                       End Function
+        Assert.True(calcules(True) > calcules(False))
+    End Sub
+
+    ''' <summary>A 1 × 0.60 m opening inside a panel, under a partition, takes HA bars and a trimmer, and the note says so.</summary>
+    <Fact>
+    Public Sub Une_petite_tremie_sous_cloison_prend_renforts_et_chevetre()
+        Calcule({0.5}, 0.6, True)
+        Assert.Contains("trémie n°1: renforcement nécessaire par renforts barres HA et chevêtre.", ArmaturesTests.Note())
+    End Sub
+
+    ''' <summary>
+    ''' A 0.30 × 0.30 m opening at y(A) 0, where panel 11 starts, is that panel's as one at 0.10 m is: the lists of
+    ''' panel 11's plan (1400 × 900, from x 950) end on the same row.
+    ''' </summary>
+    <Fact>
+    Public Sub La_tremie_au_bord_de_la_predalle_entre_dans_ses_listes()
+        Dim fin = Function(yA As Double)
+                      Calcule({yA}, 0.3, lx:=0.3)
+                      Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
+                          g.Clear(Color.White)
+                          Affichage_Coffrage_Ferraillage.Predalle(g, 1, bmp.Width, bmp.Height, 1, 1, "")
+                          Return Enumerable.Range(0, 900).Last(Function(y) Enumerable.Range(950, 450).Any(Function(x) bmp.GetPixel(x, y).R < 128))
+                      End Using
+                  End Function
+        Assert.Equal(fin(0.1), fin(0))
         Programme.Arreter()
     End Sub
 
