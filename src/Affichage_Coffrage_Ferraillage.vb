@@ -333,7 +333,7 @@ Partial Module Affichage_Coffrage_Ferraillage
                         If a3.L13acier > 0.01 Then
                             X1 = aR1 + red * (Pl1.LappG - a3.L13acier)
                         Else
-                            X1 = aR1 + red * (Pl1.LappG - a3.X1acier)
+                            X1 = aR1 + red * (Pl1.LappG + a3.X1acier)
                         End If
 
                         If a3.L23acier > 0.01 Then
@@ -540,13 +540,13 @@ Partial Module Affichage_Coffrage_Ferraillage
                     Select Case nbre
                         Case 1
                             X2 = aR1 + red * (Pl.LappG - Pl.TS_trav.Item(nbre - 1).L13acier)
-                            X3 = aR1 + red * (Pl.LappG + Pl.Lx + Pl.LappH - Pl.TS_trav.Item(nbre - 1).L23acier)
+                            X3 = aR1 + red * (Pl.LappG + Pl.Lx + Pl.TS_trav.Item(nbre - 1).L23acier)
                         Case 2
                             ' Whether the second layer runs full length or stops at its cut-off
                             ' points is decided by the first span's Lit2CouvertureTravee.
                             If PlanCont(0).Lit2CouvertureTravee Then
                                 X2 = aR1 + red * (Pl.LappG - Pl.TS_trav.Item(nbre - 1).L13acier)
-                                X3 = aR1 + red * (Pl.LappG + Pl.Lx + Pl.LappH - Pl.TS_trav.Item(nbre - 1).L23acier)
+                                X3 = aR1 + red * (Pl.LappG + Pl.Lx + Pl.TS_trav.Item(nbre - 1).L23acier)
                             Else
                                 X2 = aR1 + red * (Pl.LappG + Pl.TS_trav.Item(nbre - 1).X1acier)
                                 X3 = aR1 + red * (Pl.LappG + Pl.TS_trav.Item(nbre - 1).X2acier)
@@ -597,11 +597,11 @@ Partial Module Affichage_Coffrage_Ferraillage
                     Select Case nbre
                         Case 1
                             X2 = aR1 + red * (Pl.LappG - Pl.TS_trav.Item(nbre - 1).L13acier)
-                            X3 = aR1 + red * (Pl.LappG + Pl.Lx + Pl.LappH - Pl.TS_trav.Item(nbre - 1).L23acier)
+                            X3 = aR1 + red * (Pl.LappG + Pl.Lx + Pl.TS_trav.Item(nbre - 1).L23acier)
                         Case 2
                             If PlanCont(0).Lit2CouvertureTravee Then
                                 X2 = aR1 + red * (Pl.LappG - Pl.TS_trav.Item(nbre - 1).L13acier)
-                                X3 = aR1 + red * (Pl.LappG + Pl.Lx + Pl.LappH - Pl.TS_trav.Item(nbre - 1).L23acier)
+                                X3 = aR1 + red * (Pl.LappG + Pl.Lx + Pl.TS_trav.Item(nbre - 1).L23acier)
                             Else
                                 X2 = aR1 + red * (Pl.LappG + Pl.TS_trav.Item(nbre - 1).X1acier)
                                 X3 = aR1 + red * (Pl.LappG + Pl.TS_trav.Item(nbre - 1).X2acier)

@@ -528,12 +528,12 @@ Partial Module Code_Eurocode
             'Avec 5 cadres, on peut avoir de forts espacements. Avec 3 cadres, il est difficile d'avoir des petits espacements
             If j < 4 Then
                 ' The bar-count range comes from the spacing limits. Example: Ly 3.0, EspMax 0.33
-                ' and Espmin 0.10 give 9 + 1 = 10 to 30 bars. Math.Round rounds halves to even.
-                imin = Round(Math.Round(.Ly / .EspMaxPrincipal))
+                ' and Espmin 0.10 give 10 + 1 = 11 to 30 bars, so no gap exceeds EspMax.
+                imin = Ceiling(Math.Round(.Ly / .EspMaxPrincipal, 6))
                 imax = Int(.Ly / .EspminPrincipal)
                 long_diag = .Ly
             Else
-                imin = Round(Math.Round(.Lx / .EspMaxSecondaire))
+                imin = Ceiling(Math.Round(.Lx / .EspMaxSecondaire, 6))
                 imax = Int(.Lx / .EspminSecondaire)
                 long_diag = .Lx
             End If
@@ -640,7 +640,7 @@ Partial Module Code_Eurocode
         End If
 
         As_min_HA = 0.1
-        imin = Round(Math.Round(General.PlanCont(i1 - 1).Lx / General.PlanCont(i1 - 1).EspMaxSecondaire))
+        imin = Ceiling(Math.Round(General.PlanCont(i1 - 1).Lx / General.PlanCont(i1 - 1).EspMaxSecondaire, 6))
         imin = imin + 1
         imax = Int(General.PlanCont(i1 - 1).Lx / General.PlanCont(i1 - 1).EspminSecondaire)
 

@@ -314,14 +314,14 @@ Partial Module Code_Eurocode
         If j <= 3 Then
 
             ' The widest spacing gives the fewest bars. Example: Ly = 4, spacings 0.25 and
-            ' 0.10 give 16 to 40 bars, tried from fewer to more.
-            Espmax = Int(Pl.Ly / Pl.EspMaxPrincipal)
+            ' 0.10 give 17 to 40 bars, tried from fewer to more.
+            Espmax = Ceiling(Math.Round(Pl.Ly / Pl.EspMaxPrincipal, 6)) + 1
             Espmin = Int(Pl.Ly / Pl.EspminPrincipal)
             Lg = Pl.Ly
 
         Else
 
-            Espmax = Int(Pl.Lx / Pl.EspMaxSecondaire)
+            Espmax = Ceiling(Math.Round(Pl.Lx / Pl.EspMaxSecondaire, 6)) + 1
             Espmin = Int(Pl.Lx / Pl.EspminSecondaire)
             Lg = Pl.Lx
 
@@ -432,7 +432,7 @@ Partial Module Code_Eurocode
 
         End Select
 
-        Esp_Sec_Max = Int(Pl.Lx / Pl.EspMaxPrincipal)
+        Esp_Sec_Max = Ceiling(Math.Round(Pl.Lx / Pl.EspMaxPrincipal, 6)) + 1
         Esp_Sec_Min = Int(Pl.Lx / Pl.EspminPrincipal)
 
         For n_Esp = Esp_Sec_Max To Esp_Sec_Min

@@ -230,7 +230,7 @@ Partial Module Code_Eurocode
             rtf.BeginCell()
             ' The factor 10000 with a division by a span length gives the cm²/ml figure in the
             ' unit column. For example, As_1(1) = 0.0005 with Lx = 2.5 gives 0.0005·10000/2.5 =
-            ' 2.00. For j = 4 the first layer is divided by Lx, while for the other sections it is
+            ' 2.00. For j = 4 both layers are divided by Lx, while for the other sections they are
             ' divided by Ly.
             rtf.WriteString((As_1(1) * 10000 / PlanCont(i1 - 1).Lx).ToString("#0.00"))
             rtf.EndCell()
@@ -246,7 +246,7 @@ Partial Module Code_Eurocode
         If l > 1 Then
             rtf.DeclareCell(1000, , , 10, 10, 10, 10)
             rtf.BeginCell()
-            rtf.WriteString((As_1(2) * 10000 / PlanCont(i1 - 1).Ly).ToString("#0.00"))
+            rtf.WriteString((As_1(2) * 10000 / If(j = 4, PlanCont(i1 - 1).Lx, PlanCont(i1 - 1).Ly)).ToString("#0.00"))
             rtf.EndCell()
         End If
         rtf.EndRow()

@@ -587,7 +587,7 @@ Partial Module Code_Eurocode
 
                     Case 1  'TS
 
-                        If .LappB > 0.05 Then
+                        If .LappG > 0.05 Then
 
                             'appui gauche TS
 
@@ -628,6 +628,7 @@ Partial Module Code_Eurocode
                                         'type d'acier
                                         A = aci.Larg_TS(.TS_AppG(1).indTS)
                                         'longueur acier
+                                        .TS_AppG(1).LacierY.Clear()
                                         .TS_AppG(1).LacierY.Add(A)
                                         'nombre panneaux
                                         Lu = .Ly Mod A
@@ -690,6 +691,7 @@ Partial Module Code_Eurocode
                                             'type d'acier
                                             A = aci.Larg_TS(.TS_AppD(1).indTS)
                                             'longueur acier
+                                            .TS_AppD(1).LacierY.Clear()
                                             .TS_AppD(1).LacierY.Add(A)
                                             'nombre panneaux
                                             Lu = .Ly Mod A

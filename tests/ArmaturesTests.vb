@@ -83,4 +83,32 @@ Public Class ArmaturesTests
         Assert.True(Nombre(m, 1) > 0)
     End Sub
 
+    ''' <summary>
+    ''' No gap between bars exceeds the largest spacing allowed: the example 4.10 m wide with 15 % M0 on its supports
+    ''' (4.10 / 0.40 = 10.25 gaps, so 12 bars and not 11), and a 3 m × 5.30 m plate under light loads.
+    ''' </summary>
+    <Theory, InlineData(False), InlineData(True)>
+    Public Sub Les_barres_respectent_l_espacement_maximal(plaque As Boolean)
+        Dim f = If(plaque, Programme.Plaque(), Programme.Demarrer())
+        If plaque Then
+            With General.PlanCont(0)
+                .Lx = 3 : .Ly = 5.3 : .Chge(0).P1 = 0.001 : .Chge(1).P1 = 0.001
+                For Each c In .Chge : c.Lx = 3 : c.Ly = 5.3 : Next
+            End With
+        Else
+            Programme.Ouvrir(f, Programme.Exemple)
+            General.Aff.Reprise_M0_1_porteur = True
+            For Each p In General.PlanCont
+                p.Ly = 4.1
+                For Each c In p.Chge : c.Ly = 4.1 : Next
+            Next
+        End If
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        With General.PlanCont(0)
+            Assert.True(If(plaque, .LitInf(0), .LitSupG(0)).Scourant <= .EspMaxPrincipal)
+        End With
+        Programme.Ouvrir(f, Programme.Exemple)
+        Programme.Arreter()
+    End Sub
+
 End Class

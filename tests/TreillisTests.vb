@@ -115,4 +115,33 @@ Public Class TreillisTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>
+    ''' On the bottom plan (100 px/m from 0, 75), span 1's first panel line ends L23acier into the middle support, short of
+    ''' span 2's panels, which start L13acier before that support's right face: no black between them.
+    ''' </summary>
+    <Fact>
+    Public Sub Les_treillis_de_la_travee_1_s_arretent_dans_l_appui_central()
+        Deux_travees_TS()
+        Using b As New Bitmap(1450, 750), dessin = Graphics.FromImage(b)
+            dessin.Clear(Color.White)
+            Affichage_Coffrage_Ferraillage.Affichage_Dalle_Pleine(dessin, 1, 1, b.Width, b.Height)
+            Dim p1 = General.PlanCont(0), p2 = General.PlanCont(1)
+            Dim y = CInt(75 + 100 * (p1.LappH - p1.TS_trav(0).L33acier + p1.TS_trav(0).LacierY(0) / 2))
+            Dim x1 = CInt(100 * (p1.LappG + p1.Lx + p1.TS_trav(0).L23acier)) + 2, x2 = CInt(100 * (p1.LappG + p1.Lx + p1.LappD - p2.TS_trav(0).L13acier)) - 2
+            Assert.True(x2 >= x1)
+            Assert.DoesNotContain(Enumerable.Range(x1, x2 - x1 + 1), Function(x) b.GetPixel(x, y).GetBrightness() < 0.2)
+        End Using
+        Programme.Arreter()
+    End Sub
+
+    ''' <summary>The plate in TS with no bottom support (0 cm): its 0.20 m left support counts its sheets as the right one does.</summary>
+    <Fact>
+    Public Sub Sans_appui_bas_l_appui_gauche_compte_ses_treillis()
+        Dim f = Programme.Plaque()
+        General.PlanCont(0).LappB = 0
+        Calculer(f, 1, 1)
+        Assert.Equal(General.PlanCont(0).TS_AppD(0).LacierY, General.PlanCont(0).TS_AppG(0).LacierY)
+        Programme.Arreter()
+    End Sub
+
 End Class
