@@ -68,12 +68,14 @@ End Class
     <XmlIgnore> Public Property x As Double
     <XmlIgnore> Public Property y As Double
     <XmlIgnore> Public Property M As Double
+    <XmlIgnore> Public Property Num As Integer
 End Class
 
 <Serializable> Public Class M_y
     <XmlIgnore> Public Property x As Double
     <XmlIgnore> Public Property y As Double
     <XmlIgnore> Public Property M As Double
+    <XmlIgnore> Public Property Num As Integer
 End Class
 
 <Serializable> Public Class V_x

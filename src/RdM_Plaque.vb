@@ -306,6 +306,7 @@ Module RdM_Plaque
                                     .Item(ax - 1).M = Res.Mx(ii).M
                                     .Item(ax - 1).x = Res.Mx(ii).x
                                     .Item(ax - 1).y = Res.Mx(ii).y
+                                    .Item(ax - 1).Num = Res.Num
                                 End If
                             End With
                             With P1.ELU_Str_Env.Mx_Interval_min
@@ -313,6 +314,7 @@ Module RdM_Plaque
                                     .Item(ax - 1).M = Res.Mx(ii).M
                                     .Item(ax - 1).x = Res.Mx(ii).x
                                     .Item(ax - 1).y = Res.Mx(ii).y
+                                    .Item(ax - 1).Num = Res.Num
                                 End If
                             End With
                             ' My
@@ -321,6 +323,7 @@ Module RdM_Plaque
                                     .Item(ax - 1).M = Res.My(ii).M
                                     .Item(ax - 1).x = Res.My(ii).x
                                     .Item(ax - 1).y = Res.My(ii).y
+                                    .Item(ax - 1).Num = Res.Num
                                 End If
                             End With
                             With P1.ELU_Str_Env.My_Interval_min
@@ -328,6 +331,7 @@ Module RdM_Plaque
                                     .Item(ax - 1).M = Res.My(ii).M
                                     .Item(ax - 1).x = Res.My(ii).x
                                     .Item(ax - 1).y = Res.My(ii).y
+                                    .Item(ax - 1).Num = Res.Num
                                 End If
                             End With
                             ' Vx
@@ -1079,6 +1083,7 @@ Module RdM_Plaque
                         M_max = .Item(cpt).M
                         x_max = .Item(cpt).x
                         y_max = .Item(cpt).y
+                        Comb = Math.Max(.Item(cpt).Num - 1, 0)
                     End With
                     .DeclareCell(1000, &HFF000000, RtfAnsiTextWriter.VerticalAlign.Top, 10, 10, 10, 10)
                     .BeginCell(True)
@@ -1107,6 +1112,7 @@ Module RdM_Plaque
                         M_max = .Item(cpt).M
                         x_max = .Item(cpt).x
                         y_max = .Item(cpt).y
+                        Comb = Math.Max(.Item(cpt).Num - 1, 0)
                     End With
                     .DeclareCell(1000, &HFF000000, RtfAnsiTextWriter.VerticalAlign.Top, 10, 10, 10, 10)
                     .BeginCell(True)
@@ -1134,6 +1140,7 @@ Module RdM_Plaque
                         M_max = .Item(cpt).M
                         x_max = .Item(cpt).x
                         y_max = .Item(cpt).y
+                        Comb = Math.Max(.Item(cpt).Num - 1, 0)
                     End With
                     .DeclareCell(1000, &HFF000000, RtfAnsiTextWriter.VerticalAlign.Top, 10, 10, 10, 10)
                     .BeginCell(True)
@@ -1161,6 +1168,7 @@ Module RdM_Plaque
                         M_max = .Item(cpt).M
                         x_max = .Item(cpt).x
                         y_max = .Item(cpt).y
+                        Comb = Math.Max(.Item(cpt).Num - 1, 0)
                     End With
                     .DeclareCell(1000, &HFF000000, RtfAnsiTextWriter.VerticalAlign.Top, 10, 10, 10, 10)
                     .BeginCell(True)

@@ -331,7 +331,7 @@ Module RdM_Poutre
                         d = chge.P1 * Comb.Pond
                         e = chge.P1 * Comb.Pond
                     Else
-                        a = .Lcx - .a2 - chge.a
+                        a = .a1 + chge.a
                         b = .Lx - chge.a
 
                         d = chge.P2 * Comb.Pond
@@ -1131,6 +1131,7 @@ Module RdM_Poutre
             ' b and d are 1 and 0.8 up to fck 50; fck 60 gives 0.95 and 0.775.
             b = 1 - (General.bet.fck - 50) / 200
             d = 0.8 - (General.bet.fck - 50) / 400
+            z = 2.6 + 35 * ((90 - General.bet.fck) / 100) ^ 4    ' εcu2 in ‰ (EN 1992-1-1 table 3.1), read by δ2 below
         Else
             b = 1
             d = 0.8

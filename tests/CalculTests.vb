@@ -59,4 +59,18 @@ Public Class CalculTests
         Programme.Arreter()
     End Sub
 
+    <Fact>
+    Public Sub La_redistribution_d_un_beton_C55_a_sa_borne_delta1()
+        ' The example in C55/67 with δ 0.85: the bound δ1 of eq. 5.10b, with εcu2 from table 3.1,
+        ' lies between 0.54 and 1.
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        General.bet.fck = 55 : General.Aff.Redistrib_limit = True : General.Aff.δ = 0.85
+        Assert.Contains(Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        Assert.InRange(General.PlanCont(0).δ1, 0.54, 1.0)
+        ' The example's concrete and options back for the tests that follow.
+        Programme.Ouvrir(f, Programme.Exemple)
+        Programme.Arreter()
+    End Sub
+
 End Class

@@ -107,4 +107,21 @@ Public Class ConsoleTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>Le schéma 10 charge P1 sur les a premiers mètres de la travée et P2 sur le reste : avec P2 = P1, les moments sont ceux de la charge uniforme.</summary>
+    <Fact>
+    Public Sub Le_schema_10_charge_toute_la_travee()
+        Dim f = Programme.Demarrer()
+        Programme.Ouvrir(f, Programme.Exemple)
+        CalculTests.Calculer(f)
+        Dim M0 = CType(Moments(f).Clone(), Double(,,))
+        With General.PlanCont(0).Chge(0)
+            .schem = 10 : .a = 1 : .P2 = .P1
+        End With
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        For k = 0 To CInt(Math.Truncate(General.PlanCont(0).Lcx * 100))
+            Assert.Equal(M0(1, 1, k), Moments(f)(1, 1, k), 9)
+        Next
+        Programme.Arreter()
+    End Sub
+
 End Class

@@ -115,4 +115,24 @@ Public Class ResultatsTests
         Programme.Arreter()
     End Sub
 
+    ''' <summary>
+    ''' The plate with a second ELU combination at twice the first's factors: the strip moments' table names
+    ''' combination 2 as the one that gives the largest Mx.
+    ''' </summary>
+    <Fact>
+    Public Sub Le_tableau_des_moments_de_la_plaque_nomme_la_combinaison_la_plus_forte()
+        Dim f = Programme.Plaque()
+        For Each c In General.Combinaisons.Where(Function(x) x.Type > 1).ToList() : c.Num += 1 : Next
+        For Each c In General.Combinaisons.Where(Function(x) x.Type = 1).ToList()
+            General.Combinaisons.Add(New Combinaison With {.Num = 2, .Type = 1, .Trav = c.Trav, .Charge = c.Charge, .Pond = 2 * c.Pond})
+        Next
+        General.Aff.Combinaison_ELU_ELS()
+        General.det_Ndc.Moment_Flexion = 1
+        Assert.Contains(CalculTests.Calculer(f), Function(t) t.Contains("Calcul terminé"))
+        General.det_Ndc = New Detail_Ndc
+        Dim note = File.ReadAllText(Directory.GetFiles("Note_de_calcul", "Plancher_BA_*.rtf").Single())
+        Assert.Equal("2", Text.RegularExpressions.Regex.Match(note, "Mx - Max.*?comb\. n\\u176\?(\d+)", Text.RegularExpressions.RegexOptions.Singleline).Groups(1).Value)
+        Programme.Arreter()
+    End Sub
+
 End Class
