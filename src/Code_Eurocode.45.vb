@@ -581,7 +581,7 @@ Partial Module Code_Eurocode
                 End Select
 
 
-                'appui bas ----------------------------------
+                'appui gauche ----------------------------------
 
                 Select Case .Type_Acier_Appui_Gauche
 

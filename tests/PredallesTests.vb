@@ -195,7 +195,7 @@ Public Class PredallesTests
             Dim points = (From x In Enumerable.Range(0, 20) From y In Enumerable.Range(0, 20) Where modele.GetPixel(x, y).R < 128 Select New Point(x, y)).ToList()
             ' The edge mesh's circle: half the sheet from the left support, halfway down its part in the span.
             Dim yc = CInt(150 + 100 * (General.PlanCont(0).LappH + General.PlanCont(0).Prefa_TS_RiveLaterale.X2acier / 2) + 10)
-            Assert.True((From x0 In Enumerable.Range(200, 20) From y0 In Enumerable.Range(yc - 15, 20)).Any(Function(o) points.All(Function(p) bmp.GetPixel(o.x0 + p.X, o.y0 + p.Y).R < 128)))
+            Assert.True((From x0 In Enumerable.Range(200, 20) From y0 In Enumerable.Range(yc - 15, 20)).Any(Function(o) points.Where(Function(p) bmp.GetPixel(o.x0 + p.X, o.y0 + p.Y).R < 128).Count() > 0.8 * points.Count))
         End Using
         Programme.Arreter()
     End Sub

@@ -87,7 +87,7 @@ Public Class TremiesTests
         Programme.Arreter()
     End Sub
 
-    ''' <summary>A partition on the opening adds 5 kN/m to the strip beside it: the steel across the span grows, in the embedded band (y(A) 0.7 m) and beside the trimmer (2.5 m).</summary>
+    ''' <summary>A partition on the opening adds 5 kN/m² to the load of the strip beside it: the steel across the span grows, in the embedded band (y(A) 0.7 m) and beside the trimmer (2.5 m).</summary>
     <Theory, InlineData(0.7), InlineData(2.5)>
     Public Sub La_cloison_sur_la_tremie_charge_ses_aciers(yA As Double)
         Dim calcules = Function(cloison As Boolean)
@@ -105,20 +105,23 @@ Public Class TremiesTests
     End Sub
 
     ''' <summary>
-    ''' A 0.30 × 0.30 m opening at y(A) 0, where panel 11 starts, is that panel's as one at 0.10 m is: the lists of
-    ''' panel 11's plan (1400 × 900, from x 950) end on the same row.
+    ''' A 0.30 × 0.30 m opening at y(A) 0, where panel 11 starts, is that panel's as one at 0.10 m is: panel 11's plan
+    ''' (1400 × 900) draws it, left of x 950, and its lists, from x 950, end on the same row.
     ''' </summary>
     <Fact>
-    Public Sub La_tremie_au_bord_de_la_predalle_entre_dans_ses_listes()
-        Dim fin = Function(yA As Double)
-                      Calcule({yA}, 0.3, lx:=0.3)
-                      Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
-                          g.Clear(Color.White)
-                          Affichage_Coffrage_Ferraillage.Predalle(g, 1, bmp.Width, bmp.Height, 1, 1, "")
-                          Return Enumerable.Range(0, 900).Last(Function(y) Enumerable.Range(950, 450).Any(Function(x) bmp.GetPixel(x, y).R < 128))
-                      End Using
-                  End Function
-        Assert.Equal(fin(0.1), fin(0))
+    Public Sub La_tremie_au_bord_de_la_predalle_est_dessinee_et_listee()
+        Dim dessin = Function(yA As Double())
+                         Calcule(yA, 0.3, lx:=0.3)
+                         Using bmp As New Bitmap(1400, 900), g = Graphics.FromImage(bmp)
+                             g.Clear(Color.White)
+                             Affichage_Coffrage_Ferraillage.Predalle(g, 1, bmp.Width, bmp.Height, 1, 1, "")
+                             Return Tuple.Create(String.Concat(From y In Enumerable.Range(0, 900) From x In Enumerable.Range(0, 950) Select If(bmp.GetPixel(x, y).R < 128, "1", "0")),
+                                                 Enumerable.Range(0, 900).Last(Function(y) Enumerable.Range(950, 450).Any(Function(x) bmp.GetPixel(x, y).R < 128)))
+                         End Using
+                     End Function
+        Dim bord = dessin({0})
+        Assert.Equal(dessin({0.1}).Item2, bord.Item2)
+        Assert.NotEqual(dessin({}).Item1, bord.Item1)
         Programme.Arreter()
     End Sub
 
