@@ -744,7 +744,7 @@ Module RdM_Poutre
         Ic = (PP1 * bb + AA1 * bb / 2) * a ^ 3 / 6 + BB1 * a ^ 2 / 2
 
         ' constantes d'intégration après la descente de charge d'élasticité
-        Cste1 = -PP1 * bb ^ 3 / 6 - AA1 * bb ^ 4 / 24 + IIc * bb ^ 2 / 2 + Cc2 * bb + Ib
+        Cste1 = -PP1 * bb ^ 3 / 6 - AA1 * bb ^ 3 / 24 + IIc * bb ^ 2 / 2 + Cc2 * bb + Ib
         Cste2 = -PP1 * bb ^ 4 / 24 - AA1 * bb ^ 4 / 120 + IIc * bb ^ 3 / 6 + Cc2 * bb ^ 2 / 2 + Ib * bb + Ic
 
         ' calcul de la partie 1 
@@ -829,7 +829,7 @@ Module RdM_Poutre
         Ic = (PP1 * bb + AA1 * bb / 2) * a ^ 3 / 6 + BB1 * a ^ 2 / 2
 
         ' constantes d'intégration après la descente de charge d'élasticité
-        Cste1 = -PP1 * bb ^ 3 / 6 - AA1 * bb ^ 4 / 24 + IIc * bb ^ 2 / 2 + Cc2 * bb + Ib
+        Cste1 = -PP1 * bb ^ 3 / 6 - AA1 * bb ^ 3 / 24 + IIc * bb ^ 2 / 2 + Cc2 * bb + Ib
         Cste2 = -PP1 * bb ^ 4 / 24 - AA1 * bb ^ 4 / 120 + IIc * bb ^ 3 / 6 + Cc2 * bb ^ 2 / 2 + Ib * bb + Ic
 
         ' calcul de la partie 1 

@@ -10,13 +10,13 @@ Public Class ConsoleTests
         Return CType(GetType(frmPlancher).GetField("M", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Double(,,))
     End Function
 
-    ''' <summary>L'exemple, la travée 2 raccourcie à 1,5 m et son appui droit à 0 cm (à gauche : la travée 1 et son appui gauche).</summary>
-    Private Shared Function Console(Optional gauche As Boolean = False) As frmPlancher
+    ''' <summary>L'exemple, la travée 2 raccourcie à 1,5 m (ou lx) et son appui droit à 0 cm (à gauche : la travée 1 et son appui gauche).</summary>
+    Private Shared Function Console(Optional gauche As Boolean = False, Optional lx As Double = 1.5) As frmPlancher
         Dim f = Programme.Demarrer()
         Programme.Ouvrir(f, Programme.Exemple)
         With General.PlanCont(If(gauche, 0, 1))
-            .Lx = 1.5 : If gauche Then .LappG = 0 Else .LappD = 0
-            For Each c In .Chge : c.Lx = 1.5 : Next
+            .Lx = lx : If gauche Then .LappG = 0 Else .LappD = 0
+            For Each c In .Chge : c.Lx = lx : Next
         End With
         Return f
     End Function
@@ -122,6 +122,37 @@ Public Class ConsoleTests
             Assert.Equal(M0(1, 1, k), Moments(f)(1, 1, k), 9)
         Next
         Programme.Arreter()
+    End Sub
+
+    ''' <summary>
+    ''' Console de 3 m dont la charge permanente croît de 0 à l'encastrement à P1 à 2 m de lui, puis
+    ''' s'arrête : d'un seul tenant ou en deux moitiés (schéma 7), la flèche au bout est la même.
+    ''' </summary>
+    <Fact>
+    Public Sub La_fleche_d_une_console_sous_charge_triangulaire_ne_depend_pas_de_son_decoupage()
+        For Each gauche In {False, True}
+            Dim fleches = New List(Of String)
+            For Each morceaux In {({2.0}), ({1.0, 1.0})}
+                Dim f = Console(gauche, 3)
+                Dim t = If(gauche, 1, 2), g = General.PlanCont(t - 1).Chge(0), P = g.P1, a = If(gauche, 1.0, 0.0)
+                For Each b In morceaux
+                    Dim c = g
+                    If a <> If(gauche, 1.0, 0.0) Then
+                        c = New Charge With {.Num = 3, .Nature = g.Nature, .suspendue = g.suspendue, .Lx = 3}
+                        General.PlanCont(t - 1).Chge.Add(c)
+                        For Each cb In General.Combinaisons.Where(Function(x) x.Trav = t AndAlso x.Charge = 1).ToList()
+                            General.Combinaisons.Add(New Combinaison With {.Num = cb.Num, .Type = cb.Type, .Trav = t, .Charge = 3, .Pond = cb.Pond})
+                        Next
+                    End If
+                    c.schem = 7 : c.a = a : c.b = b
+                    c.P1 = P * If(gauche, 3 - a, a) / 2 : c.P2 = P * If(gauche, 3 - a - b, a + b) / 2
+                    a += b
+                Next
+                CalculTests.Calculer(f)
+                fleches.Add(Text.RegularExpressions.Regex.Matches(ArmaturesTests.Note(), "Fl totale\s+mm\s+(\S+)")(If(gauche, 0, 1)).Groups(1).Value)
+            Next
+            Assert.Equal(fleches(0), fleches(1))
+        Next
     End Sub
 
 End Class
